@@ -1,0 +1,3 @@
+Imports System.Data.SqlClient
+Partial Public Class frmTDVT
+End Class
