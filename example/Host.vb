@@ -1,0 +1,20 @@
+''' <summary>
+''' Starts one job of a part as the host estimate program would: Host.exe JOB [arguments].
+''' </summary>
+Module Host
+    Function Main(ByVal args As String()) As Integer
+        If args.Length = 0 Then
+            Console.WriteLine("Host.exe JOB [arguments]; see README.md for the jobs")
+            Return 1
+        End If
+        Dim Rest As String() = args.Skip(1).ToArray()
+        Select Case args(0)
+            Case "ErrHandler" : VelvaDorJobs.ErrHandler(Rest)
+            Case "TaiFile" : G8BaseJobs.TaiFile(Rest)
+            Case Else
+                Console.WriteLine("Unknown job: " & args(0))
+                Return 1
+        End Select
+        Return 0
+    End Function
+End Module
