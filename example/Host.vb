@@ -11,6 +11,8 @@ Module Host
         Select Case args(0)
             Case "ErrHandler" : VelvaDorJobs.ErrHandler(Rest)
             Case "TaiFile" : G8BaseJobs.TaiFile(Rest)
+            Case "G8Data" : G8DataJobs.G8Data(Rest)
+            Case "DoiMa" : G8DataJobs.DoiMa(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1

@@ -670,11 +670,11 @@ Connect:
         ' table.
         Dim Table As OleDb.OleDbDataReader = Cmd.ExecuteReader(CommandBehavior.SchemaOnly)
         Dim N As Integer = Table.FieldCount - 1
-        ListBaseFieldsInTable = New cBaseField(N) {}
+        Dim Result As cBaseField() = New cBaseField(N) {} : ListBaseFieldsInTable = Result
         Dim HaMa As Integer
         For HaMa = 0 To N
-            ListBaseFieldsInTable(HaMa) = New cBaseField
-            ListBaseFieldsInTable(HaMa).Name = Table.GetName(HaMa)
+            Result(HaMa) = New cBaseField
+            Result(HaMa).Name = Table.GetName(HaMa)
         Next
         SQL = Nothing : Cs = Nothing : Cmd = Nothing
         Table.Close() : Table = Nothing : Cn.Close() : Cn = Nothing
@@ -687,11 +687,11 @@ Connect:
         Dim Cmd As OleDb.OleDbCommand = New OleDb.OleDbCommand(SQL, Cn)
         Dim Table As OleDb.OleDbDataReader = Cmd.ExecuteReader(CommandBehavior.SchemaOnly)
         Dim N As Integer = Table.FieldCount - 1
-        ListBaseFieldsInTable = New cBaseField(N) {}
+        Dim Result As cBaseField() = New cBaseField(N) {} : ListBaseFieldsInTable = Result
         Dim HaMa As Integer
         For HaMa = 0 To N
-            ListBaseFieldsInTable(HaMa) = New cBaseField
-            ListBaseFieldsInTable(HaMa).Name = Table.GetName(HaMa)
+            Result(HaMa) = New cBaseField
+            Result(HaMa).Name = Table.GetName(HaMa)
         Next
         SQL = Nothing : Cmd = Nothing
         Table.Close() : Table = Nothing
@@ -710,20 +710,20 @@ Connect:
         ' value.
         Dim TableSchema As DataTable = Table.GetSchemaTable()
         Dim N As Integer = TableSchema.Rows.Count - 1
-        ListFieldsInTable = New cOleDbField(N) {}
+        Dim Result As cOleDbField() = New cOleDbField(N) {} : ListFieldsInTable = Result
         Dim HaMa As Integer
         Dim TableRow As DataRow
         For HaMa = 0 To N
-            ListFieldsInTable(HaMa) = New cOleDbField
+            Result(HaMa) = New cOleDbField
             TableRow = TableSchema.Rows(HaMa)
-            ListFieldsInTable(HaMa).Name = TableRow("ColumnName")
-            ListFieldsInTable(HaMa).Size = TableRow("ColumnSize")
-            ListFieldsInTable(HaMa).OleDbType = TableRow("ProviderType")
-            ListFieldsInTable(HaMa).AllowDbNull = TableRow("AllowDbNull")
-            ListFieldsInTable(HaMa).IsReadOnly = TableRow("IsReadOnly")
-            ListFieldsInTable(HaMa).IsUnique = TableRow("IsUnique")
-            ListFieldsInTable(HaMa).IsKey = TableRow("IsKey")
-            ListFieldsInTable(HaMa).IsAutoIncrement = TableRow("IsAutoIncrement")
+            Result(HaMa).Name = TableRow("ColumnName")
+            Result(HaMa).Size = TableRow("ColumnSize")
+            Result(HaMa).OleDbType = TableRow("ProviderType")
+            Result(HaMa).AllowDbNull = TableRow("AllowDbNull")
+            Result(HaMa).IsReadOnly = TableRow("IsReadOnly")
+            Result(HaMa).IsUnique = TableRow("IsUnique")
+            Result(HaMa).IsKey = TableRow("IsKey")
+            Result(HaMa).IsAutoIncrement = TableRow("IsAutoIncrement")
         Next
         SQL = Nothing : Cs = Nothing : Cmd = Nothing
         TableRow = Nothing : TableSchema = Nothing
@@ -738,20 +738,20 @@ Connect:
         Dim Table As OleDb.OleDbDataReader = Cmd.ExecuteReader(CommandBehavior.SchemaOnly)
         Dim TableSchema As DataTable = Table.GetSchemaTable()
         Dim N As Integer = TableSchema.Rows.Count - 1
-        ListFieldsInTable = New cOleDbField(N) {}
+        Dim Result As cOleDbField() = New cOleDbField(N) {} : ListFieldsInTable = Result
         Dim HaMa As Integer
         Dim TableRow As DataRow
         For HaMa = 0 To N
-            ListFieldsInTable(HaMa) = New cOleDbField
+            Result(HaMa) = New cOleDbField
             TableRow = TableSchema.Rows(HaMa)
-            ListFieldsInTable(HaMa).Name = TableRow("ColumnName")
-            ListFieldsInTable(HaMa).Size = TableRow("ColumnSize")
-            ListFieldsInTable(HaMa).OleDbType = TableRow("ProviderType")
-            ListFieldsInTable(HaMa).AllowDbNull = TableRow("AllowDbNull")
-            ListFieldsInTable(HaMa).IsReadOnly = TableRow("IsReadOnly")
-            ListFieldsInTable(HaMa).IsUnique = TableRow("IsUnique")
-            ListFieldsInTable(HaMa).IsKey = TableRow("IsKey")
-            ListFieldsInTable(HaMa).IsAutoIncrement = TableRow("IsAutoIncrement")
+            Result(HaMa).Name = TableRow("ColumnName")
+            Result(HaMa).Size = TableRow("ColumnSize")
+            Result(HaMa).OleDbType = TableRow("ProviderType")
+            Result(HaMa).AllowDbNull = TableRow("AllowDbNull")
+            Result(HaMa).IsReadOnly = TableRow("IsReadOnly")
+            Result(HaMa).IsUnique = TableRow("IsUnique")
+            Result(HaMa).IsKey = TableRow("IsKey")
+            Result(HaMa).IsAutoIncrement = TableRow("IsAutoIncrement")
         Next
         SQL = Nothing : Cmd = Nothing
         TableRow = Nothing : TableSchema = Nothing
@@ -856,7 +856,7 @@ Connect:
                 If FieldName(HaMa).ToUpper = FType(U).Name.ToUpper Then
                     S += 1
                     ReDim Preserve FindOleDbFields(S)
-                    FindOleDbFields(S) = FType(U)
+                    FindOleDbFields.SetValue(FType(U), S)
                     Exit For
                 End If
             Next
