@@ -30,6 +30,28 @@ Namespace FarPoint.Win.Spread.CellType
             Return Text
         End Function
 
+        ''' <summary>Draws the cell: its back colour and its text placed as the appearance aligns it.</summary>
+        Public Overridable Sub PaintCell(g As Graphics, r As Rectangle, Appearance As Appearance, Value As Object, IsSelected As Boolean, IsLocked As Boolean, ZoomFactor As Single)
+            If Not Appearance.BackColor.IsEmpty Then
+                Using b As New SolidBrush(Appearance.BackColor) : g.FillRectangle(b, r) : End Using
+            End If
+            Dim flags = TextFormatFlags.NoPrefix Or If(WordWrap, TextFormatFlags.WordBreak, TextFormatFlags.SingleLine Or TextFormatFlags.EndEllipsis)
+            Select Case Appearance.HorizontalAlignment
+                Case CellHorizontalAlignment.Center : flags = flags Or TextFormatFlags.HorizontalCenter
+                Case CellHorizontalAlignment.Right : flags = flags Or TextFormatFlags.Right
+                Case CellHorizontalAlignment.General
+                    Dim d As Double
+                    If ToDouble(Value, d) AndAlso Not TypeOf Value Is String Then flags = flags Or TextFormatFlags.Right
+            End Select
+            Select Case Appearance.VerticalAlignment
+                Case CellVerticalAlignment.Center : flags = flags Or TextFormatFlags.VerticalCenter
+                Case CellVerticalAlignment.Top : flags = flags Or TextFormatFlags.Top
+                Case Else : flags = flags Or TextFormatFlags.Bottom
+            End Select
+            Dim fore = If(Appearance.ForeColor.IsEmpty, SystemColors.WindowText, Appearance.ForeColor)
+            TextRenderer.DrawText(g, Format(Value), If(Appearance.Font, SystemFonts.DefaultFont), r, fore, flags)
+        End Sub
+
         Public Function Clone() As Object Implements ICloneable.Clone
             Return MemberwiseClone()
         End Function
@@ -48,6 +70,15 @@ Namespace FarPoint.Win.Spread.CellType
 
     Public Class GeneralCellType
         Inherits BaseCellType
+        ''' <summary>A .NET format string for numbers and dates, e.g. "0.00%".</summary>
+        Public Property FormatString As String
+
+        Public Overrides Function Format(Value As Object) As String
+            If Not String.IsNullOrEmpty(FormatString) AndAlso (TypeOf Value Is Date OrElse (TypeOf Value IsNot String AndAlso TypeOf Value Is IConvertible AndAlso ToDouble(Value, 0))) Then
+                Return DirectCast(Value, IFormattable).ToString(FormatString, CultureInfo.CurrentCulture)
+            End If
+            Return MyBase.Format(Value)
+        End Function
     End Class
 
     Public MustInherit Class EditBaseCellType
@@ -162,12 +193,19 @@ Namespace FarPoint.Win.Spread.CellType
         Public Property MaxDrop As Integer = 8
         Public Property EditorValue As ComboBoxEditorValue = ComboBoxEditorValue.String
         Public Property AutoSearch As Integer
+
+        Public Sub Clear()
+            Items = {}
+            ItemData = Nothing
+        End Sub
     End Class
 
     Public Class DateTimeCellType
         Inherits BaseCellType
         Public Property DateTimeFormat As DateTimeFormat
         Public Property UserDefinedFormat As String = ""
+        Public Property DateSeparator As String = CultureInfo.CurrentCulture.DateTimeFormat.DateSeparator
+        Public Property TimeSeparator As String = CultureInfo.CurrentCulture.DateTimeFormat.TimeSeparator
 
         Public Overrides Function Format(Value As Object) As String
             If TypeOf Value Is Date Then
@@ -177,7 +215,7 @@ Namespace FarPoint.Win.Spread.CellType
                     Case DateTimeFormat.ShortDateWithTime : Return d.ToShortDateString & " " & d.ToShortTimeString
                     Case DateTimeFormat.TimeOnly : Return d.ToLongTimeString
                     Case DateTimeFormat.UserDefined : Return d.ToString(UserDefinedFormat)
-                    Case Else : Return d.ToShortDateString
+                    Case Else : Return d.ToString(CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern.Replace("/", "'" & DateSeparator & "'"))
                 End Select
             End If
             Return MyBase.Format(Value)

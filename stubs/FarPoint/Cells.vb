@@ -179,9 +179,18 @@ Namespace FarPoint.Win.Spread
             End Set
         End Property
 
+        Public Property NoteIndicatorColor As Color
+            Get
+                Return Style.NoteIndicatorColor
+            End Get
+            Set(v As Color)
+                SetStyle(Sub(s) s.NoteIndicatorColor = v)
+            End Set
+        End Property
+
         Public Property StyleName As String
             Get
-                Return Style.Name
+                Return Sheet.Data(Area, Row1, Column1, False)?.Style.Name
             End Get
             Set(v As String)
                 SetStyle(Sub(s) s.Name = v)
@@ -209,6 +218,16 @@ Namespace FarPoint.Win.Spread
             End Get
         End Property
 
+        ''' <summary>The cell at an A1 address such as "B12" ($ signs allowed).</summary>
+        Default Public ReadOnly Property Item(Address As String) As Cell
+            Get
+                Dim m = Text.RegularExpressions.Regex.Match(Address.Replace("$", "").ToUpper, "^([A-Z]+)([0-9]+)$")
+                Dim c = 0
+                For Each ch In m.Groups(1).Value : c = c * 26 + Asc(ch) - 64 : Next
+                Return Item(CInt(m.Groups(2).Value) - 1, c - 1)
+            End Get
+        End Property
+
         Public Function [Get](Row As Integer, Column As Integer) As Cell
             Return Item(Row, Column)
         End Function
@@ -232,6 +251,16 @@ Namespace FarPoint.Win.Spread
                 Return If(Sheet.Axis(Area, IsRow, Index1, False), Sheet.AxisDefault(Area, IsRow))
             End Get
         End Property
+
+        Friend ReadOnly Property Style As StyleInfo
+            Get
+                Return SheetView.AxisStyle(Data, Area, IsRow)
+            End Get
+        End Property
+
+        Friend Sub SetStyle(Action As Action(Of StyleInfo))
+            SetAll(Sub(a) Action(SheetView.AxisStyle(a, Area, IsRow)))
+        End Sub
 
         Friend Sub SetAll(Action As Action(Of AxisData))
             For i = Index1 To Index2 : Action(Sheet.Axis(Area, IsRow, i, True)) : Next
@@ -292,82 +321,82 @@ Namespace FarPoint.Win.Spread
 
         Public Property Locked As Boolean
             Get
-                Return Data.Style.Locked
+                Return Style.Locked
             End Get
             Set(v As Boolean)
-                SetAll(Sub(a) a.Style.Locked = v)
+                SetStyle(Sub(s) s.Locked = v)
             End Set
         End Property
 
         Public Property BackColor As Color
             Get
-                Return Data.Style.BackColor
+                Return Style.BackColor
             End Get
             Set(v As Color)
-                SetAll(Sub(a) a.Style.BackColor = v)
+                SetStyle(Sub(s) s.BackColor = v)
             End Set
         End Property
 
         Public Property ForeColor As Color
             Get
-                Return Data.Style.ForeColor
+                Return Style.ForeColor
             End Get
             Set(v As Color)
-                SetAll(Sub(a) a.Style.ForeColor = v)
+                SetStyle(Sub(s) s.ForeColor = v)
             End Set
         End Property
 
         Public Property Font As Font
             Get
-                Return Data.Style.Font
+                Return Style.Font
             End Get
             Set(v As Font)
-                SetAll(Sub(a) a.Style.Font = v)
+                SetStyle(Sub(s) s.Font = v)
             End Set
         End Property
 
         Public Property HorizontalAlignment As CellHorizontalAlignment
             Get
-                Return Data.Style.HorizontalAlignment
+                Return Style.HorizontalAlignment
             End Get
             Set(v As CellHorizontalAlignment)
-                SetAll(Sub(a) a.Style.HorizontalAlignment = v)
+                SetStyle(Sub(s) s.HorizontalAlignment = v)
             End Set
         End Property
 
         Public Property VerticalAlignment As CellVerticalAlignment
             Get
-                Return Data.Style.VerticalAlignment
+                Return Style.VerticalAlignment
             End Get
             Set(v As CellVerticalAlignment)
-                SetAll(Sub(a) a.Style.VerticalAlignment = v)
+                SetStyle(Sub(s) s.VerticalAlignment = v)
             End Set
         End Property
 
         Public Property Border As FarPoint.Win.Border
             Get
-                Return Data.Style.Border
+                Return Style.Border
             End Get
             Set(v As FarPoint.Win.Border)
-                SetAll(Sub(a) a.Style.Border = v)
+                SetStyle(Sub(s) s.Border = v)
             End Set
         End Property
 
         Public Property CellType As CellType.BaseCellType
             Get
-                Return Data.Style.CellType
+                Return Style.CellType
             End Get
             Set(v As CellType.BaseCellType)
-                SetAll(Sub(a) a.Style.CellType = v)
+                SetStyle(Sub(s) s.CellType = v)
             End Set
         End Property
 
         Public Property StyleName As String
             Get
-                Return Data.Style.Name
+                Return Style.Name
             End Get
             Set(v As String)
-                SetAll(Sub(a) a.Style.Name = v)
+                SetStyle(Sub(s) s.Name = v)
             End Set
         End Property
     End Class
@@ -561,13 +590,13 @@ Namespace FarPoint.Win.Spread
         ''' <summary>Column header: its rows; sheet columns are shared. Row header: the sheet's rows.</summary>
         Public ReadOnly Property Rows As Rows
             Get
-                Return New Rows(Sheet, If(Area = SheetArea.ColumnHeader, SheetArea.ColumnHeader, SheetArea.Cells))
+                Return New Rows(Sheet, Area)
             End Get
         End Property
 
         Public ReadOnly Property Columns As Columns
             Get
-                Return New Columns(Sheet, If(Area = SheetArea.RowHeader, SheetArea.RowHeader, SheetArea.Cells))
+                Return New Columns(Sheet, Area)
             End Get
         End Property
 

@@ -20,6 +20,8 @@ Namespace FarPoint.Win.Spread
         Public Property TabStripButtonPolicy As TabStripButtonPolicy
         Public Property TabStripInsertTab As Boolean = True
         Public Property TabStripRatio As Double = 0.5
+        Public ReadOnly Property TabStrip As New TabStrip
+        Public ReadOnly Property NamedStyles As New NamedStyleCollection
         Public Property TextTipAppearance As New TipAppearance
         Public Property TextTipPolicy As Integer
         Public Property ScrollTipAppearance As New TipAppearance
@@ -242,6 +244,34 @@ Namespace FarPoint.Win.Spread
             MyBase.ClearItems()
             Owner.Invalidate()
         End Sub
+    End Class
+
+    ''' <summary>The control's named styles, which a cell, row or column takes through its StyleName.</summary>
+    Public Class NamedStyleCollection
+        Inherits Collections.ObjectModel.Collection(Of NamedStyle)
+
+        Public Sub AddRange(Styles As NamedStyle())
+            For Each s In Styles : Add(s) : Next
+        End Sub
+
+        Public Function Find(Name As String) As NamedStyle
+            For Each s In Me
+                If s.Name = Name Then Return s
+            Next
+            Return Nothing
+        End Function
+
+        Default Public Overloads ReadOnly Property Item(Name As String) As NamedStyle
+            Get
+                Return Find(Name)
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>The sheet tabs' settings.</summary>
+    Public Class TabStrip
+        Public Property ButtonPolicy As TabStripButtonPolicy
+        Public Property BackColor As Color = SystemColors.Control
     End Class
 
     Public Class LeaveCellEventArgs

@@ -22,7 +22,7 @@ Namespace FarPoint.Win.Spread
     Friend Class AxisData
         Public Size As Single = -1, Visible As Boolean = True, Label As String, PageBreak As Boolean
         Public Tag As Object, DataField As String, Resizable As Boolean = True
-        Public Style As New StyleInfo
+        Public Style As New StyleInfo, HeaderStyle As New StyleInfo
         Public Cells As New Dictionary(Of Integer, CellData)
         Public HeaderCells As New Dictionary(Of Integer, CellData)
     End Class
@@ -63,6 +63,17 @@ Namespace FarPoint.Win.Spread
         Public Property LockBackColor As Color = Color.Empty
         Public Property LockForeColor As Color = Color.Empty
         Public Property Tag As Object
+        Public Property PrintInfo As New PrintInfo
+
+        Public ReadOnly Property SheetCornerStyle As StyleInfo
+            Get
+                Return SheetCorner.DefaultStyle
+            End Get
+        End Property
+
+        Public Sub Dispose()
+            DataSource = Nothing
+        End Sub
         Public Property ActiveRowIndex As Integer
         Public Property ActiveColumnIndex As Integer
 
@@ -129,13 +140,18 @@ Namespace FarPoint.Win.Spread
 
         ''' <summary>The list, the default and the cell area of one kind of row or column.</summary>
         Friend Function AxisList(Area As SheetArea, IsRow As Boolean) As List(Of AxisData)
-            If IsRow Then Return If(Area = SheetArea.ColumnHeader, HeaderRowList, RowList)
-            Return If(Area = SheetArea.RowHeader, HeaderColList, ColList)
+            If IsRow Then Return If(Area = SheetArea.ColumnHeader OrElse Area = SheetArea.Corner, HeaderRowList, RowList)
+            Return If(Area = SheetArea.RowHeader OrElse Area = SheetArea.Corner, HeaderColList, ColList)
+        End Function
+
+        ''' <summary>A sheet row's style, or its style in the row header (likewise for columns and the column header).</summary>
+        Friend Shared Function AxisStyle(A As AxisData, Area As SheetArea, IsRow As Boolean) As StyleInfo
+            Return If((IsRow AndAlso Area = SheetArea.RowHeader) OrElse (Not IsRow AndAlso Area = SheetArea.ColumnHeader), A.HeaderStyle, A.Style)
         End Function
 
         Friend Function AxisDefault(Area As SheetArea, IsRow As Boolean) As AxisData
-            If IsRow Then Return If(Area = SheetArea.ColumnHeader, DefaultHeaderRow, DefaultRow)
-            Return If(Area = SheetArea.RowHeader, DefaultHeaderCol, DefaultCol)
+            If IsRow Then Return If(Area = SheetArea.ColumnHeader OrElse Area = SheetArea.Corner, DefaultHeaderRow, DefaultRow)
+            Return If(Area = SheetArea.RowHeader OrElse Area = SheetArea.Corner, DefaultHeaderCol, DefaultCol)
         End Function
 
         Friend Function Axis(Area As SheetArea, IsRow As Boolean, Index As Integer, Create As Boolean) As AxisData
@@ -324,19 +340,33 @@ Namespace FarPoint.Win.Spread
             Return s
         End Function
 
-        ''' <summary>The cell's style with what it leaves unset taken from its row, then its column, then the sheet.</summary>
+        ''' <summary>The cell's style with what it leaves unset taken from its row, then its column, then the sheet
+        ''' (or header); each level's named style (the control's NamedStyles) comes right after it.</summary>
         Friend Function GetStyle(Area As SheetArea, Row As Integer, Column As Integer) As StyleInfo
-            Dim s = If(Data(Area, Row, Column, False)?.Style?.Copy, New StyleInfo)
-            s.Inherit(Axis(Area, True, Row, False)?.Style)
-            s.Inherit(Axis(Area, False, Column, False)?.Style)
-            If Area = SheetArea.Cells Then
-                s.Inherit(AxisDefault(Area, True).Style) : s.Inherit(AxisDefault(Area, False).Style)
-                s.Inherit(DefaultStyle)
-            Else
-                s.Inherit(If(Area = SheetArea.ColumnHeader, ColumnHeader, RowHeader).DefaultStyle)
-            End If
+            Dim s As New StyleInfo
+            AddLevel(s, Data(Area, Row, Column, False)?.Style)
+            Dim ra = Axis(Area, True, Row, False), ca = Axis(Area, False, Column, False)
+            If ra IsNot Nothing Then AddLevel(s, AxisStyle(ra, Area, True))
+            If ca IsNot Nothing Then AddLevel(s, AxisStyle(ca, Area, False))
+            Select Case Area
+                Case SheetArea.Cells : AddLevel(s, DefaultRow.Style) : AddLevel(s, DefaultCol.Style) : AddLevel(s, DefaultStyle)
+                Case SheetArea.ColumnHeader : AddLevel(s, ColumnHeader.DefaultStyle)
+                Case SheetArea.RowHeader : AddLevel(s, RowHeader.DefaultStyle)
+                Case Else : AddLevel(s, SheetCorner.DefaultStyle)
+            End Select
             Return s
         End Function
+
+        Private Sub AddLevel(S As StyleInfo, Level As StyleInfo)
+            If Level Is Nothing Then Return
+            S.Inherit(Level)
+            Dim name = Level.Name
+            For depth = 1 To 5
+                Dim n = If(Owner Is Nothing OrElse String.IsNullOrEmpty(name), Nothing, Owner.NamedStyles.Find(name))
+                If n Is Nothing Then Return
+                S.Inherit(n) : name = n.Parent
+            Next
+        End Sub
 
         Friend Function GetStyle(Row As Integer, Column As Integer) As StyleInfo
             Return GetStyle(SheetArea.Cells, Row, Column)
@@ -617,9 +647,11 @@ Namespace FarPoint.Win.Spread
 #End Region
 
         ''' <summary>The height that shows the row's text whole, wrapped where the cell wraps.</summary>
-        Public Function GetPreferredRowHeight(Row As Integer) As Single
+        Public Function GetPreferredRowHeight(Row As Integer, Optional IgnoreHiddenColumns As Boolean = False, Optional IgnoreMergedCells As Boolean = False) As Single
             Dim h As Single = 0
             For c = 0 To ColumnCount - 1
+                If IgnoreHiddenColumns AndAlso Not Columns(c).Visible Then Continue For
+                If IgnoreMergedCells AndAlso GetSpanCell(Row, c) IsNot Nothing Then Continue For
                 Dim s = GetStyle(Row, c), f = If(s.Font, If(Owner?.Font, SystemFonts.DefaultFont))
                 Dim t = GetText(Row, c)
                 Dim flags = TextFormatFlags.NoPadding Or If(GetCellType(Row, c).WordWrap, TextFormatFlags.WordBreak, TextFormatFlags.SingleLine)

@@ -109,7 +109,7 @@ Namespace FarPoint.Win.Spread
         Friend mBackColor As Color = Color.Empty, mForeColor As Color = Color.Empty
         Friend mFont As Font, mBorder As FarPoint.Win.Border, mCellType As CellType.BaseCellType
         Friend mHAlign As CellHorizontalAlignment?, mVAlign As CellVerticalAlignment?, mLocked As Boolean?
-        Friend mNote As String
+        Friend mNote As String, mNoteIndicatorColor As Color = Color.Empty
 
         Public Property Name As String
         Public Property Parent As String
@@ -186,6 +186,15 @@ Namespace FarPoint.Win.Spread
             End Set
         End Property
 
+        Public Property NoteIndicatorColor As Color
+            Get
+                Return mNoteIndicatorColor
+            End Get
+            Set(value As Color)
+                mNoteIndicatorColor = value
+            End Set
+        End Property
+
         Public Sub New()
         End Sub
 
@@ -205,6 +214,7 @@ Namespace FarPoint.Win.Spread
             If Not mVAlign.HasValue Then mVAlign = Other.mVAlign
             If Not mLocked.HasValue Then mLocked = Other.mLocked
             If mNote Is Nothing Then mNote = Other.mNote
+            If mNoteIndicatorColor.IsEmpty Then mNoteIndicatorColor = Other.mNoteIndicatorColor
         End Sub
 
         Friend Function Copy() As StyleInfo
@@ -230,6 +240,17 @@ Namespace FarPoint.Win.Spread
             MyBase.New(Name)
             Me.Parent = Parent
         End Sub
+    End Class
+
+    ''' <summary>What the painter hands a cell type: the cell's resolved colours, font and alignment.</summary>
+    Public Class Appearance
+        Public Property BackColor As Color
+        Public Property ForeColor As Color
+        Public Property Font As Font
+        Public Property HorizontalAlignment As CellHorizontalAlignment
+        Public Property VerticalAlignment As CellVerticalAlignment
+        Public Property SelectionBackColor As Color
+        Public Property SelectionForeColor As Color
     End Class
 
     ''' <summary>The look of the text tips shown over the grid.</summary>
