@@ -175,6 +175,7 @@ Namespace FarPoint.Win.Spread
             End Get
             Set(v As Integer)
                 Sheet.Data(Area, Row1, Column1, True).RowSpan = v
+                Sheet.MaxRowSpan = Math.Max(Sheet.MaxRowSpan, v)
                 Sheet.Changed()
             End Set
         End Property
@@ -477,99 +478,84 @@ Namespace FarPoint.Win.Spread
         End Function
     End Class
 
-    ''' <summary>The rows of a sheet or header: Count, Item, Get, Add, Remove.</summary>
-    Public Class Rows
-        Private ReadOnly Sheet As SheetView, Area As SheetArea
+    ''' <summary>The rows or columns of a sheet or header: Count, Item, Get, Default, Add, Remove.</summary>
+    Public MustInherit Class RowColumnCollection(Of T)
+        Friend ReadOnly Sheet As SheetView, Area As SheetArea, IsRow As Boolean
 
-        Friend Sub New(Sheet As SheetView, Area As SheetArea)
-            Me.Sheet = Sheet : Me.Area = Area
+        Friend Sub New(Sheet As SheetView, Area As SheetArea, IsRow As Boolean)
+            Me.Sheet = Sheet : Me.Area = Area : Me.IsRow = IsRow
         End Sub
 
-        Default Public ReadOnly Property Item(Index As Integer) As Row
+        Friend MustOverride Function Make(Index As Integer, Index2 As Integer) As T
+
+        Default Public ReadOnly Property Item(Index As Integer) As T
             Get
-                Return New Row(Sheet, Area, Index, Index)
+                Return Make(Index, Index)
             End Get
         End Property
 
-        Default Public ReadOnly Property Item(Index As Integer, Index2 As Integer) As Row
+        Default Public ReadOnly Property Item(Index As Integer, Index2 As Integer) As T
             Get
-                Return New Row(Sheet, Area, Index, Index2)
+                Return Make(Index, Index2)
             End Get
         End Property
 
-        Public Function [Get](Index As Integer) As Row
-            Return Item(Index)
+        Public Function [Get](Index As Integer) As T
+            Return Make(Index, Index)
         End Function
 
-        Public ReadOnly Property [Default] As Row
+        Public ReadOnly Property [Default] As T
             Get
-                Return Item(-1)
+                Return Make(-1, -1)
             End Get
         End Property
 
         Public Property Count As Integer
             Get
-                Return Sheet.AxisList(Area, True).Count
+                Return Sheet.AxisList(Area, IsRow).Count
             End Get
             Set(v As Integer)
-                If Area = SheetArea.Cells Then Sheet.RowCount = v Else SheetView.Resize(Sheet.AxisList(Area, True), v)
+                If Area <> SheetArea.Cells Then
+                    SheetView.Resize(Sheet.AxisList(Area, IsRow), v)
+                ElseIf IsRow Then
+                    Sheet.RowCount = v
+                Else
+                    Sheet.ColumnCount = v
+                End If
             End Set
         End Property
 
         Public Sub Add(Index As Integer, Count As Integer)
-            Sheet.AddRows(Index, Count)
+            If IsRow Then Sheet.AddRows(Index, Count) Else Sheet.AddColumns(Index, Count)
         End Sub
 
         Public Sub Remove(Index As Integer, Count As Integer)
-            Sheet.RemoveRows(Index, Count)
+            If IsRow Then Sheet.RemoveRows(Index, Count) Else Sheet.RemoveColumns(Index, Count)
         End Sub
     End Class
 
-    Public Class Columns
-        Private ReadOnly Sheet As SheetView, Area As SheetArea
+    Public Class Rows
+        Inherits RowColumnCollection(Of Row)
 
         Friend Sub New(Sheet As SheetView, Area As SheetArea)
-            Me.Sheet = Sheet : Me.Area = Area
+            MyBase.New(Sheet, Area, True)
         End Sub
 
-        Default Public ReadOnly Property Item(Index As Integer) As Column
-            Get
-                Return New Column(Sheet, Area, Index, Index)
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(Index As Integer, Index2 As Integer) As Column
-            Get
-                Return New Column(Sheet, Area, Index, Index2)
-            End Get
-        End Property
-
-        Public Function [Get](Index As Integer) As Column
-            Return Item(Index)
+        Friend Overrides Function Make(Index As Integer, Index2 As Integer) As Row
+            Return New Row(Sheet, Area, Index, Index2)
         End Function
+    End Class
 
-        Public ReadOnly Property [Default] As Column
-            Get
-                Return Item(-1)
-            End Get
-        End Property
+    Public Class Columns
+        Inherits RowColumnCollection(Of Column)
 
-        Public Property Count As Integer
-            Get
-                Return Sheet.AxisList(Area, False).Count
-            End Get
-            Set(v As Integer)
-                If Area = SheetArea.Cells Then Sheet.ColumnCount = v Else SheetView.Resize(Sheet.AxisList(Area, False), v)
-            End Set
-        End Property
-
-        Public Sub Add(Index As Integer, Count As Integer)
-            Sheet.AddColumns(Index, Count)
+        Friend Sub New(Sheet As SheetView, Area As SheetArea)
+            MyBase.New(Sheet, Area, False)
         End Sub
 
-        Public Sub Remove(Index As Integer, Count As Integer)
-            Sheet.RemoveColumns(Index, Count)
-        End Sub
+        Friend Overrides Function Make(Index As Integer, Index2 As Integer) As Column
+            Return New Column(Sheet, Area, Index, Index2)
+        End Function
     End Class
 
     ''' <summary>The column header, the row header or the corner of a sheet.</summary>
@@ -579,6 +565,7 @@ Namespace FarPoint.Win.Spread
         Friend Sub New(Sheet As SheetView, Area As SheetArea)
             Me.Sheet = Sheet : Me.Area = Area
             Cells = New Cells(Sheet, Area)
+            If Area = SheetArea.RowHeader Then AutoText = HeaderAutoText.Numbers
         End Sub
 
         Public ReadOnly Property Cells As Cells

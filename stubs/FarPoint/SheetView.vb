@@ -41,6 +41,8 @@ Namespace FarPoint.Win.Spread
         Friend Selections As New List(Of CellRange)
         ''' <summary>The rows and columns on screen; the painter keeps them up to date.</summary>
         Friend TopRow, LeftColumn, BottomRow, RightColumn As Integer
+        ''' <summary>The tallest span ever set: how far up GetSpanCell looks.</summary>
+        Friend MaxRowSpan As Integer = 1
         Private mView As DataView, mDataSource As Object
 
         Public Property SheetName As String = "Sheet1"
@@ -445,6 +447,7 @@ Namespace FarPoint.Win.Spread
                     Dim d = Data(SheetArea.Cells, r, c, False)
                     Dim dr As DataRow = Nothing
                     If d Is Nothing AndAlso BoundField(r, c, dr) Is Nothing Then Continue For
+                    If DataOnly AndAlso d IsNot Nothing AndAlso d.Value Is Nothing AndAlso d.Formula Is Nothing AndAlso dr Is Nothing Then Continue For
                     SetValue(r, c, Nothing)
                     If Not DataOnly AndAlso d IsNot Nothing Then RowList(r).Cells.Remove(c)
                 Next
@@ -477,7 +480,7 @@ Namespace FarPoint.Win.Spread
                     If src Is Nothing Then Continue For
                     Dim d = Data(SheetArea.Cells, ToRow + r, ToColumn + c, True)
                     d.Formula = src.Formula
-                    If Not DataOnly Then d.Style = src.Style : d.Tag = src.Tag : d.RowSpan = src.RowSpan : d.ColumnSpan = src.ColumnSpan
+                    If Not DataOnly Then d.Style = src.Style : d.Tag = src.Tag : d.RowSpan = src.RowSpan : d.ColumnSpan = src.ColumnSpan : MaxRowSpan = Math.Max(MaxRowSpan, src.RowSpan)
                 Next
             Next
         End Sub
@@ -521,6 +524,7 @@ Namespace FarPoint.Win.Spread
         Public Sub AddSpanCell(Row As Integer, Column As Integer, RowCount As Integer, ColumnCount As Integer)
             Dim d = Data(SheetArea.Cells, Row, Column, True)
             d.RowSpan = RowCount : d.ColumnSpan = ColumnCount
+            MaxRowSpan = Math.Max(MaxRowSpan, RowCount)
             Changed()
         End Sub
 
@@ -532,7 +536,7 @@ Namespace FarPoint.Win.Spread
 
         ''' <summary>The span that covers the cell, Nothing when it is in none.</summary>
         Public Function GetSpanCell(Row As Integer, Column As Integer) As CellRange
-            For r = Math.Min(Row, RowList.Count - 1) To 0 Step -1
+            For r = Math.Min(Row, RowList.Count - 1) To Math.Max(0, Row - MaxRowSpan + 1) Step -1
                 Dim a = RowList(r)
                 If a Is Nothing Then Continue For
                 For Each p In a.Cells
