@@ -1,4 +1,5 @@
 Imports System.Data
+Imports System.Drawing
 Imports FarPoint.Win.Spread
 Imports FarPoint.Win.Spread.CellType
 
@@ -64,5 +65,21 @@ Public Class FarPointTests
         Assert.Equal(5, s.GetLastNonEmptyRow(NonEmptyItemFlag.Data))
         Assert.Equal(2, s.GetSpanCell(2, 1).Row)
         Assert.Equal({"A", "B", "Z", "AA"}, {s.Columns(0).Label, s.Columns(1).Label, s.ColumnHeader.Cells(0, 25).Text, SheetView.ColumnLetters(26)})
+    End Sub
+
+    <Fact>
+    Public Sub StylesComeFromCellRowColumnSheetAndNamedStyle()
+        Dim grid As New FpSpread
+        Dim s As New SheetView With {.RowCount = 4, .ColumnCount = 3}
+        grid.Sheets.Add(s)
+        grid.NamedStyles.Add(New NamedStyle("Khoa") With {.Locked = True})
+        s.Columns(0).StyleName = "Khoa"
+        s.DefaultStyle.ForeColor = Color.Green
+        s.Rows(2).BackColor = Color.Red
+        s.Columns(1).BackColor = Color.Yellow
+        s.Cells(2, 2).BackColor = Color.Blue
+        Assert.True(s.Cells(1, 0).Locked)
+        Assert.False(s.Cells(1, 1).Locked)
+        Assert.Equal({Color.Red, Color.Yellow, Color.Blue, Color.Green}, {s.Cells(2, 1).BackColor, s.Cells(1, 1).BackColor, s.Cells(2, 2).BackColor, s.Cells(3, 2).ForeColor})
     End Sub
 End Class

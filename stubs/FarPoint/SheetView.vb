@@ -362,7 +362,7 @@ Namespace FarPoint.Win.Spread
         Private Sub AddLevel(S As StyleInfo, Level As StyleInfo)
             If Level Is Nothing Then Return
             S.Inherit(Level)
-            Dim name = Level.Name
+            Dim name = If(String.IsNullOrEmpty(Level.Name), Level.Parent, Level.Name)
             For depth = 1 To 5
                 Dim n = If(Owner Is Nothing OrElse String.IsNullOrEmpty(name), Nothing, Owner.NamedStyles.Find(name))
                 If n Is Nothing Then Return
