@@ -68,8 +68,6 @@ Namespace FarPoint.Win.Spread
             End Set
         End Property
 
-        Public Property EditMode As Boolean
-
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
 
