@@ -30,28 +30,6 @@ Namespace FarPoint.Win.Spread.CellType
             Return Text
         End Function
 
-        ''' <summary>Draws the cell: its back colour and its text placed as the appearance aligns it.</summary>
-        Public Overridable Sub PaintCell(g As Graphics, r As Rectangle, Appearance As Appearance, Value As Object, IsSelected As Boolean, IsLocked As Boolean, ZoomFactor As Single)
-            If Not Appearance.BackColor.IsEmpty Then
-                Using b As New SolidBrush(Appearance.BackColor) : g.FillRectangle(b, r) : End Using
-            End If
-            Dim flags = TextFormatFlags.NoPrefix Or If(WordWrap, TextFormatFlags.WordBreak, TextFormatFlags.SingleLine Or TextFormatFlags.EndEllipsis)
-            Select Case Appearance.HorizontalAlignment
-                Case CellHorizontalAlignment.Center : flags = flags Or TextFormatFlags.HorizontalCenter
-                Case CellHorizontalAlignment.Right : flags = flags Or TextFormatFlags.Right
-                Case CellHorizontalAlignment.General
-                    Dim d As Double
-                    If ToDouble(Value, d) AndAlso Not TypeOf Value Is String Then flags = flags Or TextFormatFlags.Right
-            End Select
-            Select Case Appearance.VerticalAlignment
-                Case CellVerticalAlignment.Center : flags = flags Or TextFormatFlags.VerticalCenter
-                Case CellVerticalAlignment.Top : flags = flags Or TextFormatFlags.Top
-                Case Else : flags = flags Or TextFormatFlags.Bottom
-            End Select
-            Dim fore = If(Appearance.ForeColor.IsEmpty, SystemColors.WindowText, Appearance.ForeColor)
-            TextRenderer.DrawText(g, Format(Value), If(Appearance.Font, SystemFonts.DefaultFont), r, fore, flags)
-        End Sub
-
         Public Function Clone() As Object Implements ICloneable.Clone
             Return MemberwiseClone()
         End Function

@@ -242,17 +242,6 @@ Namespace FarPoint.Win.Spread
         End Sub
     End Class
 
-    ''' <summary>What the painter hands a cell type: the cell's resolved colours, font and alignment.</summary>
-    Public Class Appearance
-        Public Property BackColor As Color
-        Public Property ForeColor As Color
-        Public Property Font As Font
-        Public Property HorizontalAlignment As CellHorizontalAlignment
-        Public Property VerticalAlignment As CellVerticalAlignment
-        Public Property SelectionBackColor As Color
-        Public Property SelectionForeColor As Color
-    End Class
-
     ''' <summary>The look of the text tips shown over the grid.</summary>
     Public Class TipAppearance
         Public Property BackColor As Color = SystemColors.Info
