@@ -80,7 +80,7 @@ Namespace FarPoint.CalcEngine
             Private P As Integer
 
             Sub New(Formula As String)
-                S = Formula.TrimStart("="c, " "c)
+                S = Formula.TrimStart()
                 If S.StartsWith("=") Then S = S.Substring(1)
             End Sub
 
