@@ -82,4 +82,18 @@ Public Class FarPointTests
         Assert.False(s.Cells(1, 1).Locked)
         Assert.Equal({Color.Red, Color.Yellow, Color.Blue, Color.Green}, {s.Cells(2, 1).BackColor, s.Cells(1, 1).BackColor, s.Cells(2, 2).BackColor, s.Cells(3, 2).ForeColor})
     End Sub
+
+    <Fact>
+    Public Sub ClipboardCopiesTextAndPastesIntoUnlockedCells()
+        Dim s As New SheetView With {.RowCount = 4, .ColumnCount = 3}
+        s.Cells(0, 0).Value = "a" : s.Cells(0, 1).Value = 1.5 : s.Cells(1, 0).Value = "007"
+        s.AddSelection(0, 0, 2, 2)
+        s.ClipboardCopy()
+        Assert.Equal("a" & vbTab & "1.5" & vbCrLf & "007" & vbTab & vbCrLf, Clipboard.GetText)
+        s.ClearSelection()
+        s.Cells(3, 2).Value = "keep" : s.Cells(3, 2).Locked = True
+        s.SetActiveCell(2, 1)
+        s.ClipboardPaste()
+        Assert.Equal(New Object() {"a", 1.5, "007", "keep"}, {s.GetValue(2, 1), s.GetValue(2, 2), s.GetValue(3, 1), s.GetValue(3, 2)})
+    End Sub
 End Class

@@ -22,11 +22,11 @@ Namespace FarPoint.Win.Spread.CellType
             Return Convert.ToString(Value, CultureInfo.CurrentCulture)
         End Function
 
-        ''' <summary>The value typed Text stands for: a number where it reads as one, else the text.</summary>
+        ''' <summary>The value typed Text stands for: a number where the number shows as the same text ("12.5", not "007"), else the text.</summary>
         Public Overridable Function Parse(Text As String) As Object
             If String.IsNullOrEmpty(Text) Then Return Nothing
             Dim d As Double
-            If Double.TryParse(Text, NumberStyles.Float, CultureInfo.CurrentCulture, d) Then Return d
+            If Double.TryParse(Text, NumberStyles.Float, CultureInfo.CurrentCulture, d) AndAlso Format(d) = Text Then Return d
             Return Text
         End Function
 

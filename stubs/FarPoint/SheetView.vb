@@ -632,16 +632,17 @@ Namespace FarPoint.Win.Spread
             ClearRange(s.Row, s.Column, s.RowCount, s.ColumnCount, True)
         End Sub
 
-        ''' <summary>Pastes tab-separated clipboard text from the active cell on; locked cells of a protected sheet keep their values.</summary>
+        ''' <summary>Pastes tab-separated clipboard text from the selection's corner (else the active cell) on; locked cells of a protected sheet keep their values.</summary>
         Public Sub ClipboardPaste(Optional Options As ClipboardPasteOptions = ClipboardPasteOptions.All)
             If Not Clipboard.ContainsText Then Return
             Dim lines = Clipboard.GetText.Replace(vbCrLf, vbLf).TrimEnd(ChrW(10)).Split(ChrW(10))
+            Dim sel = GetSelection(0), r0 = If(sel Is Nothing OrElse sel.Row < 0, ActiveRowIndex, sel.Row), c0 = If(sel Is Nothing OrElse sel.Column < 0, ActiveColumnIndex, sel.Column)
             For i = 0 To lines.Length - 1
-                Dim r = ActiveRowIndex + i
+                Dim r = r0 + i
                 If r >= RowCount Then Exit For
                 Dim parts = lines(i).Split(ChrW(9))
                 For j = 0 To parts.Length - 1
-                    Dim c = ActiveColumnIndex + j
+                    Dim c = c0 + j
                     If c >= ColumnCount Then Exit For
                     If Protect AndAlso GetStyle(r, c).Locked Then Continue For
                     SetText(r, c, parts(j))
