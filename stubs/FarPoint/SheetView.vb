@@ -310,11 +310,11 @@ Namespace FarPoint.Win.Spread
             Return Nothing
         End Function
 
+        ''' <summary>Sets the value; a formula the cell holds stays and is still what the cell reads (ClearRange and SetFormula remove it).</summary>
         Friend Sub SetValue(Area As SheetArea, Row As Integer, Column As Integer, Value As Object)
             If TypeOf Value Is DBNull Then Value = Nothing
             Dim dr As DataRow = Nothing, f = If(Area = SheetArea.Cells, BoundField(Row, Column, dr), Nothing)
             Dim d = Data(Area, Row, Column, f Is Nothing OrElse Data(Area, Row, Column, False) IsNot Nothing)
-            If d IsNot Nothing Then d.Formula = Nothing
             If f IsNot Nothing Then
                 dr(f) = If(Value Is Nothing, DBNull.Value, If(TypeOf Value Is String AndAlso CStr(Value) = "" AndAlso dr.Table.Columns(f).DataType IsNot GetType(String), DBNull.Value, Value))
             ElseIf d IsNot Nothing Then
@@ -449,6 +449,7 @@ Namespace FarPoint.Win.Spread
                     If d Is Nothing AndAlso BoundField(r, c, dr) Is Nothing Then Continue For
                     If DataOnly AndAlso d IsNot Nothing AndAlso d.Value Is Nothing AndAlso d.Formula Is Nothing AndAlso dr Is Nothing Then Continue For
                     SetValue(r, c, Nothing)
+                    If d IsNot Nothing Then d.Formula = Nothing
                     If Not DataOnly AndAlso d IsNot Nothing Then RowList(r).Cells.Remove(c)
                 Next
             Next
@@ -476,10 +477,9 @@ Namespace FarPoint.Win.Spread
             For r = 0 To RowCount - 1
                 For c = 0 To ColumnCount - 1
                     SetValue(ToRow + r, ToColumn + c, values(r, c))
-                    Dim src = datas(r, c)
+                    Dim src = datas(r, c), d = Data(SheetArea.Cells, ToRow + r, ToColumn + c, src IsNot Nothing)
+                    If d IsNot Nothing Then d.Formula = src?.Formula
                     If src Is Nothing Then Continue For
-                    Dim d = Data(SheetArea.Cells, ToRow + r, ToColumn + c, True)
-                    d.Formula = src.Formula
                     If Not DataOnly Then d.Style = src.Style : d.Tag = src.Tag : d.RowSpan = src.RowSpan : d.ColumnSpan = src.ColumnSpan : MaxRowSpan = Math.Max(MaxRowSpan, src.RowSpan)
                 Next
             Next
@@ -645,6 +645,7 @@ Namespace FarPoint.Win.Spread
                     Dim c = c0 + j
                     If c >= ColumnCount Then Exit For
                     If Protect AndAlso GetStyle(r, c).Locked Then Continue For
+                    SetFormula(r, c, Nothing)
                     SetText(r, c, parts(j))
                 Next
             Next
