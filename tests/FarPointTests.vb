@@ -65,6 +65,11 @@ Public Class FarPointTests
         Assert.Equal(5, s.GetLastNonEmptyRow(NonEmptyItemFlag.Data))
         Assert.Equal(2, s.GetSpanCell(2, 1).Row)
         Assert.Equal({"A", "B", "Z", "AA"}, {s.Columns(0).Label, s.Columns(1).Label, s.ColumnHeader.Cells(0, 25).Text, SheetView.ColumnLetters(26)})
+        s.Cells(9, 4).Formula = "=1+1"
+        s.Cells(9, 4).Value = 5
+        Assert.Equal("1+1", s.Cells(9, 4).Formula)
+        s.ClearRange(9, 4, 1, 1, True)
+        Assert.Equal(5, s.GetLastNonEmptyRow(NonEmptyItemFlag.Data))
     End Sub
 
     <Fact>
