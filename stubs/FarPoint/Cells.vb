@@ -175,13 +175,23 @@ Namespace FarPoint.Win.Spread
             End Get
             Set(v As Integer)
                 Sheet.Data(Area, Row1, Column1, True).RowSpan = v
+                Sheet.MaxRowSpan = Math.Max(Sheet.MaxRowSpan, v)
                 Sheet.Changed()
+            End Set
+        End Property
+
+        Public Property NoteIndicatorColor As Color
+            Get
+                Return Style.NoteIndicatorColor
+            End Get
+            Set(v As Color)
+                SetStyle(Sub(s) s.NoteIndicatorColor = v)
             End Set
         End Property
 
         Public Property StyleName As String
             Get
-                Return Style.Name
+                Return Sheet.Data(Area, Row1, Column1, False)?.Style.Name
             End Get
             Set(v As String)
                 SetStyle(Sub(s) s.Name = v)
@@ -209,6 +219,16 @@ Namespace FarPoint.Win.Spread
             End Get
         End Property
 
+        ''' <summary>The cell at an A1 address such as "B12" ($ signs allowed).</summary>
+        Default Public ReadOnly Property Item(Address As String) As Cell
+            Get
+                Dim m = Text.RegularExpressions.Regex.Match(Address.Replace("$", "").ToUpper, "^([A-Z]+)([0-9]+)$")
+                Dim c = 0
+                For Each ch In m.Groups(1).Value : c = c * 26 + Asc(ch) - 64 : Next
+                Return Item(CInt(m.Groups(2).Value) - 1, c - 1)
+            End Get
+        End Property
+
         Public Function [Get](Row As Integer, Column As Integer) As Cell
             Return Item(Row, Column)
         End Function
@@ -232,6 +252,16 @@ Namespace FarPoint.Win.Spread
                 Return If(Sheet.Axis(Area, IsRow, Index1, False), Sheet.AxisDefault(Area, IsRow))
             End Get
         End Property
+
+        Friend ReadOnly Property Style As StyleInfo
+            Get
+                Return SheetView.AxisStyle(Data, Area, IsRow)
+            End Get
+        End Property
+
+        Friend Sub SetStyle(Action As Action(Of StyleInfo))
+            SetAll(Sub(a) Action(SheetView.AxisStyle(a, Area, IsRow)))
+        End Sub
 
         Friend Sub SetAll(Action As Action(Of AxisData))
             For i = Index1 To Index2 : Action(Sheet.Axis(Area, IsRow, i, True)) : Next
@@ -292,82 +322,82 @@ Namespace FarPoint.Win.Spread
 
         Public Property Locked As Boolean
             Get
-                Return Data.Style.Locked
+                Return Style.Locked
             End Get
             Set(v As Boolean)
-                SetAll(Sub(a) a.Style.Locked = v)
+                SetStyle(Sub(s) s.Locked = v)
             End Set
         End Property
 
         Public Property BackColor As Color
             Get
-                Return Data.Style.BackColor
+                Return Style.BackColor
             End Get
             Set(v As Color)
-                SetAll(Sub(a) a.Style.BackColor = v)
+                SetStyle(Sub(s) s.BackColor = v)
             End Set
         End Property
 
         Public Property ForeColor As Color
             Get
-                Return Data.Style.ForeColor
+                Return Style.ForeColor
             End Get
             Set(v As Color)
-                SetAll(Sub(a) a.Style.ForeColor = v)
+                SetStyle(Sub(s) s.ForeColor = v)
             End Set
         End Property
 
         Public Property Font As Font
             Get
-                Return Data.Style.Font
+                Return Style.Font
             End Get
             Set(v As Font)
-                SetAll(Sub(a) a.Style.Font = v)
+                SetStyle(Sub(s) s.Font = v)
             End Set
         End Property
 
         Public Property HorizontalAlignment As CellHorizontalAlignment
             Get
-                Return Data.Style.HorizontalAlignment
+                Return Style.HorizontalAlignment
             End Get
             Set(v As CellHorizontalAlignment)
-                SetAll(Sub(a) a.Style.HorizontalAlignment = v)
+                SetStyle(Sub(s) s.HorizontalAlignment = v)
             End Set
         End Property
 
         Public Property VerticalAlignment As CellVerticalAlignment
             Get
-                Return Data.Style.VerticalAlignment
+                Return Style.VerticalAlignment
             End Get
             Set(v As CellVerticalAlignment)
-                SetAll(Sub(a) a.Style.VerticalAlignment = v)
+                SetStyle(Sub(s) s.VerticalAlignment = v)
             End Set
         End Property
 
         Public Property Border As FarPoint.Win.Border
             Get
-                Return Data.Style.Border
+                Return Style.Border
             End Get
             Set(v As FarPoint.Win.Border)
-                SetAll(Sub(a) a.Style.Border = v)
+                SetStyle(Sub(s) s.Border = v)
             End Set
         End Property
 
         Public Property CellType As CellType.BaseCellType
             Get
-                Return Data.Style.CellType
+                Return Style.CellType
             End Get
             Set(v As CellType.BaseCellType)
-                SetAll(Sub(a) a.Style.CellType = v)
+                SetStyle(Sub(s) s.CellType = v)
             End Set
         End Property
 
         Public Property StyleName As String
             Get
-                Return Data.Style.Name
+                Return Style.Name
             End Get
             Set(v As String)
-                SetAll(Sub(a) a.Style.Name = v)
+                SetStyle(Sub(s) s.Name = v)
             End Set
         End Property
     End Class
@@ -448,99 +478,84 @@ Namespace FarPoint.Win.Spread
         End Function
     End Class
 
-    ''' <summary>The rows of a sheet or header: Count, Item, Get, Add, Remove.</summary>
-    Public Class Rows
-        Private ReadOnly Sheet As SheetView, Area As SheetArea
+    ''' <summary>The rows or columns of a sheet or header: Count, Item, Get, Default, Add, Remove.</summary>
+    Public MustInherit Class RowColumnCollection(Of T)
+        Friend ReadOnly Sheet As SheetView, Area As SheetArea, IsRow As Boolean
 
-        Friend Sub New(Sheet As SheetView, Area As SheetArea)
-            Me.Sheet = Sheet : Me.Area = Area
+        Friend Sub New(Sheet As SheetView, Area As SheetArea, IsRow As Boolean)
+            Me.Sheet = Sheet : Me.Area = Area : Me.IsRow = IsRow
         End Sub
 
-        Default Public ReadOnly Property Item(Index As Integer) As Row
+        Friend MustOverride Function Make(Index As Integer, Index2 As Integer) As T
+
+        Default Public ReadOnly Property Item(Index As Integer) As T
             Get
-                Return New Row(Sheet, Area, Index, Index)
+                Return Make(Index, Index)
             End Get
         End Property
 
-        Default Public ReadOnly Property Item(Index As Integer, Index2 As Integer) As Row
+        Default Public ReadOnly Property Item(Index As Integer, Index2 As Integer) As T
             Get
-                Return New Row(Sheet, Area, Index, Index2)
+                Return Make(Index, Index2)
             End Get
         End Property
 
-        Public Function [Get](Index As Integer) As Row
-            Return Item(Index)
+        Public Function [Get](Index As Integer) As T
+            Return Make(Index, Index)
         End Function
 
-        Public ReadOnly Property [Default] As Row
+        Public ReadOnly Property [Default] As T
             Get
-                Return Item(-1)
+                Return Make(-1, -1)
             End Get
         End Property
 
         Public Property Count As Integer
             Get
-                Return Sheet.AxisList(Area, True).Count
+                Return Sheet.AxisList(Area, IsRow).Count
             End Get
             Set(v As Integer)
-                If Area = SheetArea.Cells Then Sheet.RowCount = v Else SheetView.Resize(Sheet.AxisList(Area, True), v)
+                If Area <> SheetArea.Cells Then
+                    SheetView.Resize(Sheet.AxisList(Area, IsRow), v)
+                ElseIf IsRow Then
+                    Sheet.RowCount = v
+                Else
+                    Sheet.ColumnCount = v
+                End If
             End Set
         End Property
 
         Public Sub Add(Index As Integer, Count As Integer)
-            Sheet.AddRows(Index, Count)
+            If IsRow Then Sheet.AddRows(Index, Count) Else Sheet.AddColumns(Index, Count)
         End Sub
 
         Public Sub Remove(Index As Integer, Count As Integer)
-            Sheet.RemoveRows(Index, Count)
+            If IsRow Then Sheet.RemoveRows(Index, Count) Else Sheet.RemoveColumns(Index, Count)
         End Sub
     End Class
 
-    Public Class Columns
-        Private ReadOnly Sheet As SheetView, Area As SheetArea
+    Public Class Rows
+        Inherits RowColumnCollection(Of Row)
 
         Friend Sub New(Sheet As SheetView, Area As SheetArea)
-            Me.Sheet = Sheet : Me.Area = Area
+            MyBase.New(Sheet, Area, True)
         End Sub
 
-        Default Public ReadOnly Property Item(Index As Integer) As Column
-            Get
-                Return New Column(Sheet, Area, Index, Index)
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(Index As Integer, Index2 As Integer) As Column
-            Get
-                Return New Column(Sheet, Area, Index, Index2)
-            End Get
-        End Property
-
-        Public Function [Get](Index As Integer) As Column
-            Return Item(Index)
+        Friend Overrides Function Make(Index As Integer, Index2 As Integer) As Row
+            Return New Row(Sheet, Area, Index, Index2)
         End Function
+    End Class
 
-        Public ReadOnly Property [Default] As Column
-            Get
-                Return Item(-1)
-            End Get
-        End Property
+    Public Class Columns
+        Inherits RowColumnCollection(Of Column)
 
-        Public Property Count As Integer
-            Get
-                Return Sheet.AxisList(Area, False).Count
-            End Get
-            Set(v As Integer)
-                If Area = SheetArea.Cells Then Sheet.ColumnCount = v Else SheetView.Resize(Sheet.AxisList(Area, False), v)
-            End Set
-        End Property
-
-        Public Sub Add(Index As Integer, Count As Integer)
-            Sheet.AddColumns(Index, Count)
+        Friend Sub New(Sheet As SheetView, Area As SheetArea)
+            MyBase.New(Sheet, Area, False)
         End Sub
 
-        Public Sub Remove(Index As Integer, Count As Integer)
-            Sheet.RemoveColumns(Index, Count)
-        End Sub
+        Friend Overrides Function Make(Index As Integer, Index2 As Integer) As Column
+            Return New Column(Sheet, Area, Index, Index2)
+        End Function
     End Class
 
     ''' <summary>The column header, the row header or the corner of a sheet.</summary>
@@ -550,6 +565,7 @@ Namespace FarPoint.Win.Spread
         Friend Sub New(Sheet As SheetView, Area As SheetArea)
             Me.Sheet = Sheet : Me.Area = Area
             Cells = New Cells(Sheet, Area)
+            If Area = SheetArea.RowHeader Then AutoText = HeaderAutoText.Numbers
         End Sub
 
         Public ReadOnly Property Cells As Cells
@@ -561,13 +577,13 @@ Namespace FarPoint.Win.Spread
         ''' <summary>Column header: its rows; sheet columns are shared. Row header: the sheet's rows.</summary>
         Public ReadOnly Property Rows As Rows
             Get
-                Return New Rows(Sheet, If(Area = SheetArea.ColumnHeader, SheetArea.ColumnHeader, SheetArea.Cells))
+                Return New Rows(Sheet, Area)
             End Get
         End Property
 
         Public ReadOnly Property Columns As Columns
             Get
-                Return New Columns(Sheet, If(Area = SheetArea.RowHeader, SheetArea.RowHeader, SheetArea.Cells))
+                Return New Columns(Sheet, Area)
             End Get
         End Property
 
