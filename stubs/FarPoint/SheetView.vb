@@ -20,7 +20,7 @@ Namespace FarPoint.Win.Spread
 
     ''' <summary>What one row or column holds; a row also keeps its cells and its row-header cells.</summary>
     Friend Class AxisData
-        Public Size As Single = -1, Visible As Boolean = True, Label As String, PageBreak As Boolean
+        Public Size As Single = -1, Visible As Boolean = True, PageBreak As Boolean
         Public Tag As Object, DataField As String, Resizable As Boolean = True
         Public Style As New StyleInfo, HeaderStyle As New StyleInfo
         Public Cells As New Dictionary(Of Integer, CellData)
@@ -73,11 +73,12 @@ Namespace FarPoint.Win.Spread
             End Get
         End Property
 
+        Public Property ActiveRowIndex As Integer
+        Public Property ActiveColumnIndex As Integer
+
         Public Sub Dispose()
             DataSource = Nothing
         End Sub
-        Public Property ActiveRowIndex As Integer
-        Public Property ActiveColumnIndex As Integer
 
         Public ReadOnly Property ColumnHeader As New SheetHeader(Me, SheetArea.ColumnHeader)
         Public ReadOnly Property RowHeader As New SheetHeader(Me, SheetArea.RowHeader)
@@ -100,7 +101,8 @@ Namespace FarPoint.Win.Spread
         Public Sub Reset()
             DataSource = Nothing
             RowList.Clear() : ColList.Clear() : HeaderRowList.Clear() : HeaderColList.Clear() : CornerCells.Clear() : Selections.Clear()
-            DefaultStyle = New StyleInfo
+            DefaultStyle = New StyleInfo : MaxRowSpan = 1
+            DefaultRow = New AxisData With {.Size = 20} : DefaultCol = New AxisData With {.Size = 60}
             RowCount = 3 : ColumnCount = 3
             ColumnHeader.RowCount = 1 : RowHeader.ColumnCount = 1
             ActiveRowIndex = 0 : ActiveColumnIndex = 0
@@ -159,10 +161,8 @@ Namespace FarPoint.Win.Spread
         Friend Function Axis(Area As SheetArea, IsRow As Boolean, Index As Integer, Create As Boolean) As AxisData
             If Index < 0 Then Return AxisDefault(Area, IsRow)
             Dim l = AxisList(Area, IsRow)
-            If Index >= l.Count Then
-                If Not Create Then Return Nothing
-                Resize(l, Index + 1)
-            End If
+            ' Past the last row or column a setter's write goes nowhere, as the sheet keeps its size.
+            If Index >= l.Count Then Return If(Create, New AxisData, Nothing)
             If l(Index) Is Nothing AndAlso Create Then l(Index) = New AxisData
             Return l(Index)
         End Function
