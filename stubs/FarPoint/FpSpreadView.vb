@@ -325,17 +325,15 @@ Namespace FarPoint.Win.Spread
         End Function
 
         Private Sub PaintHeader(g As Graphics, Area As SheetArea, Row As Integer, Col As Integer, rc As Rectangle, Active As Boolean)
-            Dim st = Sheet.GetStyle(Area, Row, Col), t = Sheet.GetText(Area, Row, Col)
+            ' A header cell takes its own style, then the header's; the sheet's rows and columns style the cells only.
+            Dim st = If(Sheet.Data(Area, Row, Col, False)?.Style?.Copy, New StyleInfo), t = Sheet.GetText(Area, Row, Col)
+            st.Inherit(If(Area = SheetArea.ColumnHeader, Sheet.ColumnHeader, Sheet.RowHeader).DefaultStyle)
             Dim app As New Appearance With {.BackColor = If(st.BackColor.IsEmpty, SystemColors.Control, st.BackColor), .ForeColor = If(st.ForeColor.IsEmpty, SystemColors.ControlText, st.ForeColor),
                 .Font = If(st.Font, Font), .HorizontalAlignment = If(st.HorizontalAlignment = CellHorizontalAlignment.General, CellHorizontalAlignment.Center, st.HorizontalAlignment),
                 .VerticalAlignment = If(st.VerticalAlignment = CellVerticalAlignment.General, CellVerticalAlignment.Center, st.VerticalAlignment)}
-            If st.CellType IsNot Nothing Then
-                st.CellType.PaintCell(g, rc, app, t, False, False, 1)
-            Else
-                If Active Then app.BackColor = Color.FromArgb(255, 222, 160)
-                Using b As New SolidBrush(app.BackColor) : g.FillRectangle(b, rc) : End Using
-                BaseCellType.DrawText(g, rc, app, t)
-            End If
+            If Active AndAlso st.BackColor.IsEmpty Then app.BackColor = Color.FromArgb(255, 222, 160)
+            Using b As New SolidBrush(app.BackColor) : g.FillRectangle(b, rc) : End Using
+            If st.CellType IsNot Nothing Then st.CellType.PaintCell(g, rc, app, t, False, False, 1) Else BaseCellType.DrawText(g, rc, app, t)
             g.DrawRectangle(SystemPens.ControlDark, rc.X, rc.Y, rc.Width - 1, rc.Height - 1)
         End Sub
 
@@ -673,10 +671,13 @@ Namespace FarPoint.Win.Spread.CellType
             End Select
             Select Case app.VerticalAlignment
                 Case CellVerticalAlignment.Top : fl = fl Or TextFormatFlags.Top
-                Case CellVerticalAlignment.Center : fl = fl Or TextFormatFlags.VerticalCenter
-                Case Else : fl = fl Or TextFormatFlags.Bottom
+                Case CellVerticalAlignment.Bottom : fl = fl Or TextFormatFlags.Bottom
+                Case Else : fl = fl Or TextFormatFlags.VerticalCenter
             End Select
-            TextRenderer.DrawText(g, Text, app.Font, Rectangle.FromLTRB(r.Left + 2, r.Top + 1, r.Right - 3, r.Bottom - 2), app.ForeColor, fl)
+            Dim tr = Rectangle.FromLTRB(r.Left + 2, r.Top + 1, r.Right - 3, r.Bottom - 2)
+            ' Text wider than the cell shows its start.
+            If Not Wrap AndAlso TextRenderer.MeasureText(g, Text, app.Font).Width > tr.Width Then fl = fl And Not (TextFormatFlags.Right Or TextFormatFlags.HorizontalCenter)
+            TextRenderer.DrawText(g, Text, app.Font, tr, app.ForeColor, fl)
         End Sub
     End Class
 
