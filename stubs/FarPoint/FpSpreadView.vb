@@ -325,9 +325,7 @@ Namespace FarPoint.Win.Spread
         End Function
 
         Private Sub PaintHeader(g As Graphics, Area As SheetArea, Row As Integer, Col As Integer, rc As Rectangle, Active As Boolean)
-            ' A header cell takes its own style, then the header's; the sheet's rows and columns style the cells only.
-            Dim st = If(Sheet.Data(Area, Row, Col, False)?.Style?.Copy, New StyleInfo), t = Sheet.GetText(Area, Row, Col)
-            st.Inherit(If(Area = SheetArea.ColumnHeader, Sheet.ColumnHeader, Sheet.RowHeader).DefaultStyle)
+            Dim st = Sheet.GetStyle(Area, Row, Col), t = Sheet.GetText(Area, Row, Col)
             Dim app As New Appearance With {.BackColor = If(st.BackColor.IsEmpty, SystemColors.Control, st.BackColor), .ForeColor = If(st.ForeColor.IsEmpty, SystemColors.ControlText, st.ForeColor),
                 .Font = If(st.Font, Font), .HorizontalAlignment = If(st.HorizontalAlignment = CellHorizontalAlignment.General, CellHorizontalAlignment.Center, st.HorizontalAlignment),
                 .VerticalAlignment = If(st.VerticalAlignment = CellVerticalAlignment.General, CellVerticalAlignment.Center, st.VerticalAlignment)}
