@@ -429,8 +429,9 @@ Namespace FarPoint.Win.Spread
         End Function
 
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
+            ' The parts' KeyDown handlers run first; keys move and edit whatever they set (012 suppresses every key press only to keep typing out).
             MyBase.OnKeyDown(e)
-            If e.Handled OrElse Sheet Is Nothing Then Return
+            If Sheet Is Nothing Then Return
             If EditMode AndAlso Not EditKey(e) Then Return
             Navigate(e)
         End Sub
