@@ -150,6 +150,7 @@ Namespace FarPoint.Win.Spread
         Private Sub LayoutView()
             If Laying OrElse Sheet Is Nothing Then Return
             Laying = True
+            If Sheet.TopRow < Sheet.FrozenRowCount Then Sheet.TopRow = Sheet.FrozenRowCount
             Dim rows = ShownRows(), cols = ShownColumns(), area = GridArea()
             Dim lastRow = -1, lastCol = -1
             For r = Sheet.RowCount - 1 To 0 Step -1
@@ -401,6 +402,13 @@ Namespace FarPoint.Win.Spread
                 RaiseEvent EnterCell(Me, New EnterCellEventArgs(Row, Col))
             End If
             ShowActiveCell(VerticalPosition.Nearest, HorizontalPosition.Nearest)
+            ' Hidden rows or columns in view leave the cell short of the viewport's edge: step on to it.
+            Do While Row > Sheet.BottomRow AndAlso Sheet.TopRow < Row
+                SetTopRow(Sheet.TopRow + 1)
+            Loop
+            Do While Col > Sheet.RightColumn AndAlso Sheet.LeftColumn < Col
+                ScrollTo(Sheet, Sheet.TopRow, Sheet.LeftColumn + 1)
+            Loop
             Return True
         End Function
 
