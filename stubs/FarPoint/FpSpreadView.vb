@@ -19,6 +19,7 @@ Namespace FarPoint.Win.Spread
         Private WithEvents VBar As New VScrollBar With {.Visible = False}, HBar As New HScrollBar With {.Visible = False}
         Private WithEvents Editor As New TextBox With {.Visible = False, .BorderStyle = BorderStyle.None}
         Private WithEvents Combo As New ComboBox With {.Visible = False}
+        ' Field initialisers run in the constructor: the scroll bars and editors become child controls there.
         Private ReadOnly ViewReady As Boolean = AddViewControls()
         Private EditRow As Integer = -1, EditCol As Integer = -1, AnchorRow As Integer, AnchorCol As Integer
         Private Dragging As Boolean, Laying As Boolean
