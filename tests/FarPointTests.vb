@@ -65,6 +65,11 @@ Public Class FarPointTests
         Assert.Equal(5, s.GetLastNonEmptyRow(NonEmptyItemFlag.Data))
         Assert.Equal(2, s.GetSpanCell(2, 1).Row)
         Assert.Equal({"A", "B", "Z", "AA"}, {s.Columns(0).Label, s.Columns(1).Label, s.ColumnHeader.Cells(0, 25).Text, SheetView.ColumnLetters(26)})
+        s.Cells(9, 4).Formula = "=1+1"
+        s.Cells(9, 4).Value = 5
+        Assert.Equal("1+1", s.Cells(9, 4).Formula)
+        s.ClearRange(9, 4, 1, 1, True)
+        Assert.Equal(5, s.GetLastNonEmptyRow(NonEmptyItemFlag.Data))
     End Sub
 
     <Fact>
@@ -81,5 +86,19 @@ Public Class FarPointTests
         Assert.True(s.Cells(1, 0).Locked)
         Assert.False(s.Cells(1, 1).Locked)
         Assert.Equal({Color.Red, Color.Yellow, Color.Blue, Color.Green}, {s.Cells(2, 1).BackColor, s.Cells(1, 1).BackColor, s.Cells(2, 2).BackColor, s.Cells(3, 2).ForeColor})
+    End Sub
+
+    <Fact>
+    Public Sub ClipboardCopiesTextAndPastesIntoUnlockedCells()
+        Dim s As New SheetView With {.RowCount = 4, .ColumnCount = 3}
+        s.Cells(0, 0).Value = "a" : s.Cells(0, 1).Value = 1.5 : s.Cells(1, 0).Value = "007"
+        s.AddSelection(0, 0, 2, 2)
+        s.ClipboardCopy()
+        Assert.Equal("a" & vbTab & "1.5" & vbCrLf & "007" & vbTab & vbCrLf, Clipboard.GetText)
+        s.ClearSelection()
+        s.Cells(3, 2).Value = "keep" : s.Cells(3, 2).Locked = True
+        s.SetActiveCell(2, 1)
+        s.ClipboardPaste()
+        Assert.Equal(New Object() {"a", 1.5, "007", "keep"}, {s.GetValue(2, 1), s.GetValue(2, 2), s.GetValue(3, 1), s.GetValue(3, 2)})
     End Sub
 End Class

@@ -20,7 +20,7 @@ Namespace FarPoint.Win.Spread
 
     ''' <summary>What one row or column holds; a row also keeps its cells and its row-header cells.</summary>
     Friend Class AxisData
-        Public Size As Single = -1, Visible As Boolean = True, Label As String, PageBreak As Boolean
+        Public Size As Single = -1, Visible As Boolean = True, PageBreak As Boolean
         Public Tag As Object, DataField As String, Resizable As Boolean = True
         Public Style As New StyleInfo, HeaderStyle As New StyleInfo
         Public Cells As New Dictionary(Of Integer, CellData)
@@ -73,11 +73,12 @@ Namespace FarPoint.Win.Spread
             End Get
         End Property
 
+        Public Property ActiveRowIndex As Integer
+        Public Property ActiveColumnIndex As Integer
+
         Public Sub Dispose()
             DataSource = Nothing
         End Sub
-        Public Property ActiveRowIndex As Integer
-        Public Property ActiveColumnIndex As Integer
 
         Public ReadOnly Property ColumnHeader As New SheetHeader(Me, SheetArea.ColumnHeader)
         Public ReadOnly Property RowHeader As New SheetHeader(Me, SheetArea.RowHeader)
@@ -100,7 +101,8 @@ Namespace FarPoint.Win.Spread
         Public Sub Reset()
             DataSource = Nothing
             RowList.Clear() : ColList.Clear() : HeaderRowList.Clear() : HeaderColList.Clear() : CornerCells.Clear() : Selections.Clear()
-            DefaultStyle = New StyleInfo
+            DefaultStyle = New StyleInfo : MaxRowSpan = 1
+            DefaultRow = New AxisData With {.Size = 20} : DefaultCol = New AxisData With {.Size = 60}
             RowCount = 3 : ColumnCount = 3
             ColumnHeader.RowCount = 1 : RowHeader.ColumnCount = 1
             ActiveRowIndex = 0 : ActiveColumnIndex = 0
@@ -159,10 +161,8 @@ Namespace FarPoint.Win.Spread
         Friend Function Axis(Area As SheetArea, IsRow As Boolean, Index As Integer, Create As Boolean) As AxisData
             If Index < 0 Then Return AxisDefault(Area, IsRow)
             Dim l = AxisList(Area, IsRow)
-            If Index >= l.Count Then
-                If Not Create Then Return Nothing
-                Resize(l, Index + 1)
-            End If
+            ' Past the last row or column a setter's write goes nowhere, as the sheet keeps its size.
+            If Index >= l.Count Then Return If(Create, New AxisData, Nothing)
             If l(Index) Is Nothing AndAlso Create Then l(Index) = New AxisData
             Return l(Index)
         End Function
@@ -310,11 +310,11 @@ Namespace FarPoint.Win.Spread
             Return Nothing
         End Function
 
+        ''' <summary>Sets the value; a formula the cell holds stays and is still what the cell reads (ClearRange and SetFormula remove it).</summary>
         Friend Sub SetValue(Area As SheetArea, Row As Integer, Column As Integer, Value As Object)
             If TypeOf Value Is DBNull Then Value = Nothing
             Dim dr As DataRow = Nothing, f = If(Area = SheetArea.Cells, BoundField(Row, Column, dr), Nothing)
             Dim d = Data(Area, Row, Column, f Is Nothing OrElse Data(Area, Row, Column, False) IsNot Nothing)
-            If d IsNot Nothing Then d.Formula = Nothing
             If f IsNot Nothing Then
                 dr(f) = If(Value Is Nothing, DBNull.Value, If(TypeOf Value Is String AndAlso CStr(Value) = "" AndAlso dr.Table.Columns(f).DataType IsNot GetType(String), DBNull.Value, Value))
             ElseIf d IsNot Nothing Then
@@ -449,6 +449,7 @@ Namespace FarPoint.Win.Spread
                     If d Is Nothing AndAlso BoundField(r, c, dr) Is Nothing Then Continue For
                     If DataOnly AndAlso d IsNot Nothing AndAlso d.Value Is Nothing AndAlso d.Formula Is Nothing AndAlso dr Is Nothing Then Continue For
                     SetValue(r, c, Nothing)
+                    If d IsNot Nothing Then d.Formula = Nothing
                     If Not DataOnly AndAlso d IsNot Nothing Then RowList(r).Cells.Remove(c)
                 Next
             Next
@@ -476,10 +477,9 @@ Namespace FarPoint.Win.Spread
             For r = 0 To RowCount - 1
                 For c = 0 To ColumnCount - 1
                     SetValue(ToRow + r, ToColumn + c, values(r, c))
-                    Dim src = datas(r, c)
+                    Dim src = datas(r, c), d = Data(SheetArea.Cells, ToRow + r, ToColumn + c, src IsNot Nothing)
+                    If d IsNot Nothing Then d.Formula = src?.Formula
                     If src Is Nothing Then Continue For
-                    Dim d = Data(SheetArea.Cells, ToRow + r, ToColumn + c, True)
-                    d.Formula = src.Formula
                     If Not DataOnly Then d.Style = src.Style : d.Tag = src.Tag : d.RowSpan = src.RowSpan : d.ColumnSpan = src.ColumnSpan : MaxRowSpan = Math.Max(MaxRowSpan, src.RowSpan)
                 Next
             Next
@@ -632,18 +632,20 @@ Namespace FarPoint.Win.Spread
             ClearRange(s.Row, s.Column, s.RowCount, s.ColumnCount, True)
         End Sub
 
-        ''' <summary>Pastes tab-separated clipboard text from the active cell on; locked cells of a protected sheet keep their values.</summary>
+        ''' <summary>Pastes tab-separated clipboard text from the selection's corner (else the active cell) on; locked cells of a protected sheet keep their values.</summary>
         Public Sub ClipboardPaste(Optional Options As ClipboardPasteOptions = ClipboardPasteOptions.All)
             If Not Clipboard.ContainsText Then Return
             Dim lines = Clipboard.GetText.Replace(vbCrLf, vbLf).TrimEnd(ChrW(10)).Split(ChrW(10))
+            Dim sel = GetSelection(0), r0 = If(sel Is Nothing OrElse sel.Row < 0, ActiveRowIndex, sel.Row), c0 = If(sel Is Nothing OrElse sel.Column < 0, ActiveColumnIndex, sel.Column)
             For i = 0 To lines.Length - 1
-                Dim r = ActiveRowIndex + i
+                Dim r = r0 + i
                 If r >= RowCount Then Exit For
                 Dim parts = lines(i).Split(ChrW(9))
                 For j = 0 To parts.Length - 1
-                    Dim c = ActiveColumnIndex + j
+                    Dim c = c0 + j
                     If c >= ColumnCount Then Exit For
                     If Protect AndAlso GetStyle(r, c).Locked Then Continue For
+                    SetFormula(r, c, Nothing)
                     SetText(r, c, parts(j))
                 Next
             Next
