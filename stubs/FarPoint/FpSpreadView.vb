@@ -445,10 +445,18 @@ Namespace FarPoint.Win.Spread
             Navigate(e)
         End Sub
 
-        ''' <summary>F2 (or the key the input map gives StartEditing) edits; arrows, Tab, Enter, pages, Home and End move the active cell; Space ticks a check box.</summary>
+        ''' <summary>F2 (or the key the input map gives StartEditing) edits; Ctrl+C/X/V use the clipboard (AutoClipboard); arrows, Tab,
+        ''' Enter, pages, Home and End move the active cell; Space ticks a check box.</summary>
         Private Sub Navigate(e As KeyEventArgs)
             If e.KeyCode = Keys.F2 OrElse Equals(GetInputMap(InputMapMode.WhenFocused).Get(New Keystroke(e.KeyCode, e.Modifiers)), SpreadActions.StartEditing) Then
                 StartEdit(False, Nothing) : Return
+            End If
+            If e.Control AndAlso AutoClipboard Then
+                Select Case e.KeyCode
+                    Case Keys.C : Sheet.ClipboardCopy() : Return
+                    Case Keys.X : Sheet.ClipboardCut() : Return
+                    Case Keys.V : Sheet.ClipboardPaste() : Return
+                End Select
             End If
             Dim r = Sheet.ActiveRowIndex, c = Sheet.ActiveColumnIndex, page = Math.Max(1, Sheet.BottomRow - FirstScrollRow())
             Select Case e.KeyCode
