@@ -19,6 +19,7 @@ Namespace FarPoint.Win.Spread
         Private WithEvents VBar As New VScrollBar With {.Visible = False}, HBar As New HScrollBar With {.Visible = False}
         Private WithEvents Editor As New TextBox With {.Visible = False, .BorderStyle = BorderStyle.None}
         Private WithEvents Combo As New ComboBox With {.Visible = False}
+        ' Field initialisers run in the constructor: the scroll bars and editors become child controls there.
         Private ReadOnly ViewReady As Boolean = AddViewControls()
         Private EditRow As Integer = -1, EditCol As Integer = -1, AnchorRow As Integer, AnchorCol As Integer
         Private Dragging As Boolean, Laying As Boolean
@@ -150,6 +151,7 @@ Namespace FarPoint.Win.Spread
         Private Sub LayoutView()
             If Laying OrElse Sheet Is Nothing Then Return
             Laying = True
+            If Sheet.TopRow < Sheet.FrozenRowCount Then Sheet.TopRow = Sheet.FrozenRowCount
             Dim rows = ShownRows(), cols = ShownColumns(), area = GridArea()
             Dim lastRow = -1, lastCol = -1
             For r = Sheet.RowCount - 1 To 0 Step -1
@@ -329,13 +331,9 @@ Namespace FarPoint.Win.Spread
             Dim app As New Appearance With {.BackColor = If(st.BackColor.IsEmpty, SystemColors.Control, st.BackColor), .ForeColor = If(st.ForeColor.IsEmpty, SystemColors.ControlText, st.ForeColor),
                 .Font = If(st.Font, Font), .HorizontalAlignment = If(st.HorizontalAlignment = CellHorizontalAlignment.General, CellHorizontalAlignment.Center, st.HorizontalAlignment),
                 .VerticalAlignment = If(st.VerticalAlignment = CellVerticalAlignment.General, CellVerticalAlignment.Center, st.VerticalAlignment)}
-            If st.CellType IsNot Nothing Then
-                st.CellType.PaintCell(g, rc, app, t, False, False, 1)
-            Else
-                If Active Then app.BackColor = Color.FromArgb(255, 222, 160)
-                Using b As New SolidBrush(app.BackColor) : g.FillRectangle(b, rc) : End Using
-                BaseCellType.DrawText(g, rc, app, t)
-            End If
+            If Active AndAlso st.BackColor.IsEmpty Then app.BackColor = Color.FromArgb(255, 222, 160)
+            Using b As New SolidBrush(app.BackColor) : g.FillRectangle(b, rc) : End Using
+            If st.CellType IsNot Nothing Then st.CellType.PaintCell(g, rc, app, t, False, False, 1) Else BaseCellType.DrawText(g, rc, app, t)
             g.DrawRectangle(SystemPens.ControlDark, rc.X, rc.Y, rc.Width - 1, rc.Height - 1)
         End Sub
 
@@ -405,6 +403,13 @@ Namespace FarPoint.Win.Spread
                 RaiseEvent EnterCell(Me, New EnterCellEventArgs(Row, Col))
             End If
             ShowActiveCell(VerticalPosition.Nearest, HorizontalPosition.Nearest)
+            ' Hidden rows or columns in view leave the cell short of the viewport's edge: step on to it.
+            Do While Row > Sheet.BottomRow AndAlso Sheet.TopRow < Row
+                SetTopRow(Sheet.TopRow + 1)
+            Loop
+            Do While Col > Sheet.RightColumn AndAlso Sheet.LeftColumn < Col
+                ScrollTo(Sheet, Sheet.TopRow, Sheet.LeftColumn + 1)
+            Loop
             Return True
         End Function
 
@@ -433,16 +438,25 @@ Namespace FarPoint.Win.Spread
         End Function
 
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
+            ' The parts' KeyDown handlers run first; keys move and edit whatever they set (012 suppresses every key press only to keep typing out).
             MyBase.OnKeyDown(e)
-            If e.Handled OrElse Sheet Is Nothing Then Return
+            If Sheet Is Nothing Then Return
             If EditMode AndAlso Not EditKey(e) Then Return
             Navigate(e)
         End Sub
 
-        ''' <summary>F2 (or the key the input map gives StartEditing) edits; arrows, Tab, Enter, pages, Home and End move the active cell; Space ticks a check box.</summary>
+        ''' <summary>F2 (or the key the input map gives StartEditing) edits; Ctrl+C/X/V use the clipboard (AutoClipboard); arrows, Tab,
+        ''' Enter, pages, Home and End move the active cell; Space ticks a check box.</summary>
         Private Sub Navigate(e As KeyEventArgs)
             If e.KeyCode = Keys.F2 OrElse Equals(GetInputMap(InputMapMode.WhenFocused).Get(New Keystroke(e.KeyCode, e.Modifiers)), SpreadActions.StartEditing) Then
                 StartEdit(False, Nothing) : Return
+            End If
+            If e.Control AndAlso AutoClipboard Then
+                Select Case e.KeyCode
+                    Case Keys.C : Sheet.ClipboardCopy() : Return
+                    Case Keys.X : Sheet.ClipboardCut() : Return
+                    Case Keys.V : Sheet.ClipboardPaste() : Return
+                End Select
             End If
             Dim r = Sheet.ActiveRowIndex, c = Sheet.ActiveColumnIndex, page = Math.Max(1, Sheet.BottomRow - FirstScrollRow())
             Select Case e.KeyCode
@@ -673,10 +687,13 @@ Namespace FarPoint.Win.Spread.CellType
             End Select
             Select Case app.VerticalAlignment
                 Case CellVerticalAlignment.Top : fl = fl Or TextFormatFlags.Top
-                Case CellVerticalAlignment.Center : fl = fl Or TextFormatFlags.VerticalCenter
-                Case Else : fl = fl Or TextFormatFlags.Bottom
+                Case CellVerticalAlignment.Bottom : fl = fl Or TextFormatFlags.Bottom
+                Case Else : fl = fl Or TextFormatFlags.VerticalCenter
             End Select
-            TextRenderer.DrawText(g, Text, app.Font, Rectangle.FromLTRB(r.Left + 2, r.Top + 1, r.Right - 3, r.Bottom - 2), app.ForeColor, fl)
+            Dim tr = Rectangle.FromLTRB(r.Left + 2, r.Top + 1, r.Right - 3, r.Bottom - 2)
+            ' Text wider than the cell shows its start.
+            If Not Wrap AndAlso TextRenderer.MeasureText(g, Text, app.Font).Width > tr.Width Then fl = fl And Not (TextFormatFlags.Right Or TextFormatFlags.HorizontalCenter)
+            TextRenderer.DrawText(g, Text, app.Font, tr, app.ForeColor, fl)
         End Sub
     End Class
 
