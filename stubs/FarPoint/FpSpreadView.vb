@@ -605,7 +605,8 @@ Namespace FarPoint.Win.Spread
             End If
         End Sub
 
-        ''' <summary>Ends editing. Commit writes the text through the cell type into the sheet (a bound row too) and raises Change;
+        ''' <summary>Ends editing. Commit writes the text through the cell type into the sheet (a bound row too, a typed value
+        ''' replacing a formula) and raises Change;
         ''' text the cell cannot take keeps the editor open and gives False.</summary>
         Private Function StopEdit(Commit As Boolean) As Boolean
             If Not EditMode Then Return True
@@ -613,6 +614,7 @@ Namespace FarPoint.Win.Spread
             If Commit AndAlso t <> Sheet.GetText(SheetArea.Cells, r, c) Then
                 Try
                     Sheet.Cells(r, c).Text = t
+                    Sheet.SetFormula(r, c, Nothing)
                 Catch ex As Exception When TypeOf ex Is ArgumentException OrElse TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidCastException
                     Return False
                 End Try
