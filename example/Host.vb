@@ -11,6 +11,8 @@ Module Host
         Select Case args(0)
             Case "ErrHandler" : VelvaDorJobs.ErrHandler(Rest)
             Case "TaiFile" : G8BaseJobs.TaiFile(Rest)
+            Case "TimCongTac" : TimCongTacJobs.TimCongTac(Rest)
+            Case "LocDuLieu" : TimCongTacJobs.LocDuLieu(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1

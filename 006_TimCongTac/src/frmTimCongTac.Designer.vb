@@ -192,6 +192,7 @@ Partial Class frmTimCongTac
         Me.Controls.Add(Me.cmdDong)
         Me.Controls.Add(Me.cmdThayToanBo)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmTimCongTac"

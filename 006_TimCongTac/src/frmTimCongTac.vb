@@ -175,9 +175,8 @@ Public Class frmTimCongTac
                                 If ActiveSheet.Columns(Cot).Locked <> True Then
                                     NoiDung = Cell.Text
                                     ' Replaces every occurrence in the cell, ignoring case, using
-                                    ' the search text as typed rather than the trimmed form used
-                                    ' for matching.
-                                    NoiDung = Replace(NoiDung, NoiDungDangTim, NoiDungThay, 1, , CompareMethod.Text)
+                                    ' the trimmed search text that matched.
+                                    NoiDung = Replace(NoiDung, NoiDungDangTim.Trim, NoiDungThay, 1, , CompareMethod.Text)
                                     ' The formula is cleared first so the new literal value is not
                                     ' recomputed from it.
                                     Cell.Formula = Nothing
