@@ -65,6 +65,7 @@ Module TimCongTacJobs
         AddHandler Tim.VuaThayThe, Sub(ByRef Sheet As SheetView, ByRef Cell As Cell) Console.WriteLine(
             "VuaThayThe: row " & Sheet.ActiveRowIndex & ", column " & Sheet.ActiveColumnIndex & " = " & Cell.Text)
         Tim.TimCongTac(True)
+        Console.WriteLine("Active cell: row " & grdCT.ActiveSheet.ActiveRowIndex & ", column " & grdCT.ActiveSheet.ActiveColumnIndex)
         Console.WriteLine("ThayDoi: " & Tim.ThayDoi & ", TongDongThayDoi: " & Tim.TongDongThayDoi)
         If Tim.DongThayDoi IsNot Nothing Then Console.WriteLine("DongThayDoi: " & String.Join(" ", Tim.DongThayDoi))
         Tim.Destructor()
