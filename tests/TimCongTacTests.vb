@@ -77,14 +77,15 @@ Public Class TimCongTacTests
                          Nut(Tim, "cmdTimKiem").PerformClick()
                          Nut(Tim, "cmdTimKiem").PerformClick()
                          Assert.Equal({2, 2}, {Sheet.ActiveRowIndex, Sheet.ActiveColumnIndex})
-                         Sheet.AddSelection(5, 1, 4, 2)
+                         Sheet.AddSelection(6, 1, 3, 2)
                          Nut(Tim, "optTimVungChon").Checked = True
                          Nut(Tim, "cbTim").Text = "ak"
                          Nut(Tim, "cmdTimKiem").PerformClick()
-                         Assert.Equal({5, 1}, {Sheet.ActiveRowIndex, Sheet.ActiveColumnIndex})
+                         Assert.Equal({6, 1}, {Sheet.ActiveRowIndex, Sheet.ActiveColumnIndex})
                      End Sub, Sub() Tim.TimCongTac(True))
         Assert.False(Tim.ThayDoi)
         Tim.Destructor()
+        Grid.FindForm.Dispose()
     End Sub
 
     <Fact>
@@ -113,6 +114,7 @@ Public Class TimCongTacTests
         Assert.Equal(DataRowState.Modified, Bang.Rows(9).RowState)
         Assert.Equal(DataRowState.Unchanged, Bang.Rows(4).RowState)
         Tim.Destructor()
+        Grid.FindForm.Dispose()
     End Sub
 
     <Fact>
@@ -141,5 +143,6 @@ Public Class TimCongTacTests
                      End Sub, Sub() Loc.HienThi())
         Assert.True(Loc.CoLocDuLieu)
         Loc.Destructor()
+        Grid.FindForm.Dispose()
     End Sub
 End Class
