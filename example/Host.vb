@@ -13,6 +13,8 @@ Module Host
             Case "TaiFile" : G8BaseJobs.TaiFile(Rest)
             Case "G8Data" : G8DataJobs.G8Data(Rest)
             Case "DoiMa" : G8DataJobs.DoiMa(Rest)
+            Case "TimCongTac" : TimCongTacJobs.TimCongTac(Rest)
+            Case "LocDuLieu" : TimCongTacJobs.LocDuLieu(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1
