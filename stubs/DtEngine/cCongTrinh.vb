@@ -24,26 +24,13 @@ End Class
 
 ''' <summary>Names of the price and norm databases the project uses, and its fuel list.</summary>
 Public Class cCSDL
+    Inherits cCoNhienLieu
     Public TenThuMuc As String
     Public TenBangDonGia As String
     Public TenTepGiaVL As String
     Public TenBangGiaVLGoc As String
     Public TenBangGiaVLTb As String
     Public TenBangGiaMayTb As String
-    Private ReadOnly mNhienLieus As New List(Of cNhienLieu)
-    Public ReadOnly Property TongNhienLieu() As Short
-        Get
-            Return mNhienLieus.Count - 1
-        End Get
-    End Property
-    Public ReadOnly Property NhienLieus(ByVal Index As Integer) As cNhienLieu
-        Get
-            Return mNhienLieus(Index)
-        End Get
-    End Property
-    Public Sub ThemNhienLieu(ByVal NhienLieu As cNhienLieu)
-        mNhienLieus.Add(NhienLieu)
-    End Sub
     ''' <summary>The fuel list is the one the host added; returns its last index.</summary>
     Public Function XacDinhHeThongNhienLieu() As Integer
         Return TongNhienLieu
@@ -52,6 +39,7 @@ End Class
 
 ''' <summary>A category (hạng mục): its tasks, fuels, wage and allowance settings.</summary>
 Public Class cHangMuc
+    Inherits cCoNhienLieu
     Public Ten As String
     Public Hien As Boolean = True
     Public STT As Short
@@ -66,7 +54,6 @@ Public Class cHangMuc
     Public HsrMayShow As String
     Public TextBuNL As String
     Private ReadOnly mCongTacs As New List(Of cCongTac)
-    Private ReadOnly mNhienLieus As New List(Of cNhienLieu)
     Public ReadOnly Property TongCongTac() As Integer
         Get
             Return mCongTacs.Count - 1
@@ -112,6 +99,22 @@ Public Class cHangMuc
         Next
         Return Ds
     End Function
+    Public Sub XoaNhienLieu()
+        mNhienLieus.Clear()
+    End Sub
+    ''' <summary>Takes the project database's fuel list as the category's own.</summary>
+    Public Sub NhanHeThongNhienLieuTuCSDL()
+        mNhienLieus.Clear()
+        If CSDL Is Nothing Then Exit Sub
+        For i As Integer = 0 To CSDL.TongNhienLieu
+            mNhienLieus.Add(CSDL.NhienLieus(i))
+        Next
+    End Sub
+End Class
+
+''' <summary>A fuel list; TongNhienLieu is its last index.</summary>
+Public MustInherit Class cCoNhienLieu
+    Protected ReadOnly mNhienLieus As New List(Of cNhienLieu)
     Public ReadOnly Property TongNhienLieu() As Short
         Get
             Return mNhienLieus.Count - 1
@@ -124,16 +127,5 @@ Public Class cHangMuc
     End Property
     Public Sub ThemNhienLieu(ByVal NhienLieu As cNhienLieu)
         mNhienLieus.Add(NhienLieu)
-    End Sub
-    Public Sub XoaNhienLieu()
-        mNhienLieus.Clear()
-    End Sub
-    ''' <summary>Takes the project database's fuel list as the category's own.</summary>
-    Public Sub NhanHeThongNhienLieuTuCSDL()
-        mNhienLieus.Clear()
-        If CSDL Is Nothing Then Exit Sub
-        For i As Integer = 0 To CSDL.TongNhienLieu
-            mNhienLieus.Add(CSDL.NhienLieus(i))
-        Next
     End Sub
 End Class

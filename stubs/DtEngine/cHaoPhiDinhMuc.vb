@@ -52,22 +52,9 @@ End Class
 
 ''' <summary>A machine's fuels and its operator's wage.</summary>
 Public Class cMayThiCong
+    Inherits cCoNhienLieu
     Public MaChuan As String
     Public LuongThoLai As Double
-    Private ReadOnly mNhienLieus As New List(Of cNhienLieu)
-    Public ReadOnly Property TongNhienLieu() As Integer
-        Get
-            Return mNhienLieus.Count - 1
-        End Get
-    End Property
-    Public ReadOnly Property NhienLieus(ByVal Index As Integer) As cNhienLieu
-        Get
-            Return mNhienLieus(Index)
-        End Get
-    End Property
-    Public Sub ThemNhienLieu(ByVal NhienLieu As cNhienLieu)
-        mNhienLieus.Add(NhienLieu)
-    End Sub
 End Class
 
 ''' <summary>A fuel: its norm and its base and current prices.</summary>
