@@ -11,6 +11,10 @@ Module Host
         Select Case args(0)
             Case "ErrHandler" : VelvaDorJobs.ErrHandler(Rest)
             Case "TaiFile" : G8BaseJobs.TaiFile(Rest)
+            Case "PhanTichVatTu" : G8LenCaoJobs.PhanTichVatTu(Rest)
+            Case "ThongKeLenCao" : G8LenCaoJobs.ThongKeLenCao(Rest)
+            Case "VatLieuNgang" : G8LenCaoJobs.VatLieuNgang(Rest)
+            Case "ThongKeThep" : BrivaLiaJobs.ThongKeThep(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1

@@ -2,7 +2,7 @@
 ''' Rectangular block of sheet cells, given by inclusive first and last row and column, that can be
 ''' drawn with title-style or content-style gridlines.
 ''' </summary>
-Friend Class cVungDinhDang
+Public Class cVungDinhDang
     Friend DongDau, DongCuoi, CotDau, CotCuoi As UShort
     Friend Sub New()
     End Sub
@@ -10,7 +10,7 @@ Friend Class cVungDinhDang
     ''' Arguments come as first row, first column, last row, last column, which is not the order of
     ''' the field declarations.
     ''' </summary>
-    Friend Sub New(ByVal Dong1 As UShort, ByVal Cot1 As UShort, ByVal Dong2 As UShort, ByVal Cot2 As UShort)
+    Public Sub New(ByVal Dong1 As UShort, ByVal Cot1 As UShort, ByVal Dong2 As UShort, ByVal Cot2 As UShort)
         DongDau = Dong1
         DongCuoi = Dong2
         CotDau = Cot1
@@ -20,7 +20,7 @@ Friend Class cVungDinhDang
     ''' Later assignments overwrite the borders of cells already covered by earlier ones, so the
     ''' order of these four steps decides the final look.
     ''' </summary>
-    Friend Function KeLuoiTieuDe(ByRef Sheet As FarPoint.Win.Spread.SheetView) As Integer
+    Public Function KeLuoiTieuDe(ByRef Sheet As FarPoint.Win.Spread.SheetView) As Integer
         Dim Cell As FarPoint.Win.Spread.Cell
         Cell = Sheet.Cells(DongDau, CotDau, DongCuoi, CotCuoi)
         Cell.Border = New FarPoint.Win.LineBorder(System.Drawing.Color.Black, 1, True, True, False, True)
@@ -54,7 +54,7 @@ Friend Class cVungDinhDang
     ''' Sides are given as left, top, right, bottom. The four ranges do not overlap, so together
     ''' they cover every cell of the block exactly once.
     ''' </summary>
-    Friend Function KeLuoiNoiDung(ByRef Sheet As FarPoint.Win.Spread.SheetView) As Integer
+    Public Function KeLuoiNoiDung(ByRef Sheet As FarPoint.Win.Spread.SheetView) As Integer
         Dim Cell As FarPoint.Win.Spread.Cell
         Dim Line1, Line2, Line3, Line4 As FarPoint.Win.ComplexBorderSide
         Dim Border1 As FarPoint.Win.ComplexBorder
