@@ -15,9 +15,7 @@ Module BrivaLiaJobs
         Job.cmbDonVi = DonVi
         Job.TieuDeBanDau()
         Console.WriteLine("ThongKeThep (True = error): " & Job.ThongKeThep())
-        For r As Integer = 0 To Job.DongKTHMuc(CongTrinh.TongHangMuc)
-            Console.WriteLine(String.Join(" | ", Enumerable.Range(0, 5).Select(Function(c) Spread.Sheets(1).Cells(r, c).Text)))
-        Next
+        G8LenCaoJobs.InBang(Spread.Sheets(1), Job.DongKTHMuc(CongTrinh.TongHangMuc), 4)
         DuAnMau.HienThi(Spread, "Host ThongKeThep", DonVi)
     End Sub
 End Module

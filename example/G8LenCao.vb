@@ -11,7 +11,7 @@ Module G8LenCaoJobs
         Dim Spread = DuAnMau.TaoBangTinh(CongTrinh, "Tổng hợp vật tư")
         Dim Job As New MaterialAnalysis With {.shTongHopVL = Spread.Sheets(1), .CongTrinh = CongTrinh, .TenCongTrinh = DuAnMau.TenCongTrinh, .CotKhoiLuong = "E"c}
         Console.WriteLine("PhanTichVatTuTheoVatLieu: " & Job.PhanTichVatTuTheoVatLieu())
-        InDongTong(Spread.Sheets(1), Job.DongKTHMuc, 10)
+        InBang(Spread.Sheets(1), Job.DongKTHMuc(CongTrinh.TongHangMuc), 10)
         DuAnMau.HienThi(Spread, "Host PhanTichVatTu")
     End Sub
 
@@ -20,11 +20,7 @@ Module G8LenCaoJobs
         Dim Spread = DuAnMau.TaoBangTinh(CongTrinh, "Vật liệu lên cao")
         Dim Job As New cThongKeVatTu With {.shtThep = Spread.Sheets(1), .CongTrinh = CongTrinh, .TenCongTrinh = DuAnMau.TenCongTrinh, .LamTronKhoiLuong = 3}
         Console.WriteLine("ThongKeVatLieuCongTrinh: " & Job.ThongKeVatLieuCongTrinh())
-        For i As Integer = 0 To CongTrinh.TongHangMuc
-            For r As Integer = Job.DongBDHMuc(i) + 4 To Job.DongKTHMuc(i)
-                Console.WriteLine(Spread.Sheets(1).Cells(r, 1).Text & " " & Spread.Sheets(1).Cells(r, 2).Text & ": " & Spread.Sheets(1).Cells(r, 4).Text)
-            Next
-        Next
+        InBang(Spread.Sheets(1), Job.DongKTHMuc(CongTrinh.TongHangMuc), 4)
         DuAnMau.HienThi(Spread, "Host ThongKeLenCao")
     End Sub
 
@@ -34,7 +30,7 @@ Module G8LenCaoJobs
         Dim Job As New cThongKeVatLieuNgang With {.shVatLieuNgang = Spread.Sheets(1), .CongTrinh = CongTrinh, .TenCongTrinh = DuAnMau.TenCongTrinh,
             .CotMaDonGia = "B"c, .CotTenCongTac = "C"c, .CotDonVi = "D"c, .CotKhoiLuong = "E"c, .MaxColVatLieu = 3}
         Console.WriteLine("ThongKeVatLieuNgang: " & Job.ThongKeVatLieuNgang())
-        InDongTong(Spread.Sheets(1), Job.DongKTHMuc, 9)
+        InBang(Spread.Sheets(1), Job.DongKTHMuc(CongTrinh.TongHangMuc), 9)
         Dim Chon As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
         For i As Integer = 0 To CongTrinh.TongHangMuc
             Chon.Items.Add(CongTrinh.HangMucs(i).Ten)
@@ -43,9 +39,9 @@ Module G8LenCaoJobs
         DuAnMau.HienThi(Spread, "Host VatLieuNgang", Chon)
     End Sub
 
-    ''' <summary>Prints the total row of each category, columns 0 to CotCuoi.</summary>
-    Private Sub InDongTong(ByVal Sheet As FarPoint.Win.Spread.SheetView, ByVal Dong() As Integer, ByVal CotCuoi As Integer)
-        For Each r As Integer In Dong
+    ''' <summary>Prints the report's rows down to the last category's total row, columns 0 to CotCuoi.</summary>
+    Sub InBang(ByVal Sheet As FarPoint.Win.Spread.SheetView, ByVal DongCuoi As Integer, ByVal CotCuoi As Integer)
+        For r As Integer = 0 To DongCuoi
             Console.WriteLine(String.Join(" | ", Enumerable.Range(0, CotCuoi + 1).Select(Function(c) Sheet.Cells(r, c).Text)))
         Next
     End Sub

@@ -98,7 +98,6 @@ Public Class cVungDinhDang
         Line4 = Nothing
         Cell = Nothing
         Border1 = Nothing
-        Sheet = Nothing
     End Function
     ''' <summary>
     ''' Same layout as the black version, with every line in the given color.
