@@ -22,11 +22,11 @@ Namespace FarPoint.Win.Spread.CellType
             Return Convert.ToString(Value, CultureInfo.CurrentCulture)
         End Function
 
-        ''' <summary>The value typed Text stands for: a number where it reads as one, else the text.</summary>
+        ''' <summary>The value typed Text stands for: a number where the number shows as the same text ("12.5", not "007"), else the text.</summary>
         Public Overridable Function Parse(Text As String) As Object
             If String.IsNullOrEmpty(Text) Then Return Nothing
             Dim d As Double
-            If Double.TryParse(Text, NumberStyles.Float, CultureInfo.CurrentCulture, d) Then Return d
+            If Double.TryParse(Text, NumberStyles.Float, CultureInfo.CurrentCulture, d) AndAlso Format(d) = Text Then Return d
             Return Text
         End Function
 
@@ -48,6 +48,15 @@ Namespace FarPoint.Win.Spread.CellType
 
     Public Class GeneralCellType
         Inherits BaseCellType
+        ''' <summary>A .NET format string for numbers and dates, e.g. "0.00%".</summary>
+        Public Property FormatString As String
+
+        Public Overrides Function Format(Value As Object) As String
+            If Not String.IsNullOrEmpty(FormatString) AndAlso (TypeOf Value Is Date OrElse (TypeOf Value IsNot String AndAlso TypeOf Value Is IConvertible AndAlso ToDouble(Value, 0))) Then
+                Return DirectCast(Value, IFormattable).ToString(FormatString, CultureInfo.CurrentCulture)
+            End If
+            Return MyBase.Format(Value)
+        End Function
     End Class
 
     Public MustInherit Class EditBaseCellType
@@ -162,12 +171,19 @@ Namespace FarPoint.Win.Spread.CellType
         Public Property MaxDrop As Integer = 8
         Public Property EditorValue As ComboBoxEditorValue = ComboBoxEditorValue.String
         Public Property AutoSearch As Integer
+
+        Public Sub Clear()
+            Items = {}
+            ItemData = Nothing
+        End Sub
     End Class
 
     Public Class DateTimeCellType
         Inherits BaseCellType
         Public Property DateTimeFormat As DateTimeFormat
         Public Property UserDefinedFormat As String = ""
+        Public Property DateSeparator As String = CultureInfo.CurrentCulture.DateTimeFormat.DateSeparator
+        Public Property TimeSeparator As String = CultureInfo.CurrentCulture.DateTimeFormat.TimeSeparator
 
         Public Overrides Function Format(Value As Object) As String
             If TypeOf Value Is Date Then
@@ -177,7 +193,7 @@ Namespace FarPoint.Win.Spread.CellType
                     Case DateTimeFormat.ShortDateWithTime : Return d.ToShortDateString & " " & d.ToShortTimeString
                     Case DateTimeFormat.TimeOnly : Return d.ToLongTimeString
                     Case DateTimeFormat.UserDefined : Return d.ToString(UserDefinedFormat)
-                    Case Else : Return d.ToShortDateString
+                    Case Else : Return d.ToString(CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern.Replace("/", "'" & DateSeparator & "'"))
                 End Select
             End If
             Return MyBase.Format(Value)

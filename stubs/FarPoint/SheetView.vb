@@ -20,9 +20,9 @@ Namespace FarPoint.Win.Spread
 
     ''' <summary>What one row or column holds; a row also keeps its cells and its row-header cells.</summary>
     Friend Class AxisData
-        Public Size As Single = -1, Visible As Boolean = True, Label As String, PageBreak As Boolean
+        Public Size As Single = -1, Visible As Boolean = True, PageBreak As Boolean
         Public Tag As Object, DataField As String, Resizable As Boolean = True
-        Public Style As New StyleInfo
+        Public Style As New StyleInfo, HeaderStyle As New StyleInfo
         Public Cells As New Dictionary(Of Integer, CellData)
         Public HeaderCells As New Dictionary(Of Integer, CellData)
     End Class
@@ -41,6 +41,8 @@ Namespace FarPoint.Win.Spread
         Friend Selections As New List(Of CellRange)
         ''' <summary>The rows and columns on screen; the painter keeps them up to date.</summary>
         Friend TopRow, LeftColumn, BottomRow, RightColumn As Integer
+        ''' <summary>The tallest span ever set: how far up GetSpanCell looks.</summary>
+        Friend MaxRowSpan As Integer = 1
         Private mView As DataView, mDataSource As Object
 
         Public Property SheetName As String = "Sheet1"
@@ -63,8 +65,20 @@ Namespace FarPoint.Win.Spread
         Public Property LockBackColor As Color = Color.Empty
         Public Property LockForeColor As Color = Color.Empty
         Public Property Tag As Object
+        Public Property PrintInfo As New PrintInfo
+
+        Public ReadOnly Property SheetCornerStyle As StyleInfo
+            Get
+                Return SheetCorner.DefaultStyle
+            End Get
+        End Property
+
         Public Property ActiveRowIndex As Integer
         Public Property ActiveColumnIndex As Integer
+
+        Public Sub Dispose()
+            DataSource = Nothing
+        End Sub
 
         Public ReadOnly Property ColumnHeader As New SheetHeader(Me, SheetArea.ColumnHeader)
         Public ReadOnly Property RowHeader As New SheetHeader(Me, SheetArea.RowHeader)
@@ -87,7 +101,8 @@ Namespace FarPoint.Win.Spread
         Public Sub Reset()
             DataSource = Nothing
             RowList.Clear() : ColList.Clear() : HeaderRowList.Clear() : HeaderColList.Clear() : CornerCells.Clear() : Selections.Clear()
-            DefaultStyle = New StyleInfo
+            DefaultStyle = New StyleInfo : MaxRowSpan = 1
+            DefaultRow = New AxisData With {.Size = 20} : DefaultCol = New AxisData With {.Size = 60}
             RowCount = 3 : ColumnCount = 3
             ColumnHeader.RowCount = 1 : RowHeader.ColumnCount = 1
             ActiveRowIndex = 0 : ActiveColumnIndex = 0
@@ -129,22 +144,25 @@ Namespace FarPoint.Win.Spread
 
         ''' <summary>The list, the default and the cell area of one kind of row or column.</summary>
         Friend Function AxisList(Area As SheetArea, IsRow As Boolean) As List(Of AxisData)
-            If IsRow Then Return If(Area = SheetArea.ColumnHeader, HeaderRowList, RowList)
-            Return If(Area = SheetArea.RowHeader, HeaderColList, ColList)
+            If IsRow Then Return If(Area = SheetArea.ColumnHeader OrElse Area = SheetArea.Corner, HeaderRowList, RowList)
+            Return If(Area = SheetArea.RowHeader OrElse Area = SheetArea.Corner, HeaderColList, ColList)
+        End Function
+
+        ''' <summary>A sheet row's style, or its style in the row header (likewise for columns and the column header).</summary>
+        Friend Shared Function AxisStyle(A As AxisData, Area As SheetArea, IsRow As Boolean) As StyleInfo
+            Return If((IsRow AndAlso Area = SheetArea.RowHeader) OrElse (Not IsRow AndAlso Area = SheetArea.ColumnHeader), A.HeaderStyle, A.Style)
         End Function
 
         Friend Function AxisDefault(Area As SheetArea, IsRow As Boolean) As AxisData
-            If IsRow Then Return If(Area = SheetArea.ColumnHeader, DefaultHeaderRow, DefaultRow)
-            Return If(Area = SheetArea.RowHeader, DefaultHeaderCol, DefaultCol)
+            If IsRow Then Return If(Area = SheetArea.ColumnHeader OrElse Area = SheetArea.Corner, DefaultHeaderRow, DefaultRow)
+            Return If(Area = SheetArea.RowHeader OrElse Area = SheetArea.Corner, DefaultHeaderCol, DefaultCol)
         End Function
 
         Friend Function Axis(Area As SheetArea, IsRow As Boolean, Index As Integer, Create As Boolean) As AxisData
             If Index < 0 Then Return AxisDefault(Area, IsRow)
             Dim l = AxisList(Area, IsRow)
-            If Index >= l.Count Then
-                If Not Create Then Return Nothing
-                Resize(l, Index + 1)
-            End If
+            ' Past the last row or column a setter's write goes nowhere, as the sheet keeps its size.
+            If Index >= l.Count Then Return If(Create, New AxisData, Nothing)
             If l(Index) Is Nothing AndAlso Create Then l(Index) = New AxisData
             Return l(Index)
         End Function
@@ -292,11 +310,11 @@ Namespace FarPoint.Win.Spread
             Return Nothing
         End Function
 
+        ''' <summary>Sets the value; a formula the cell holds stays and is still what the cell reads (ClearRange and SetFormula remove it).</summary>
         Friend Sub SetValue(Area As SheetArea, Row As Integer, Column As Integer, Value As Object)
             If TypeOf Value Is DBNull Then Value = Nothing
             Dim dr As DataRow = Nothing, f = If(Area = SheetArea.Cells, BoundField(Row, Column, dr), Nothing)
             Dim d = Data(Area, Row, Column, f Is Nothing OrElse Data(Area, Row, Column, False) IsNot Nothing)
-            If d IsNot Nothing Then d.Formula = Nothing
             If f IsNot Nothing Then
                 dr(f) = If(Value Is Nothing, DBNull.Value, If(TypeOf Value Is String AndAlso CStr(Value) = "" AndAlso dr.Table.Columns(f).DataType IsNot GetType(String), DBNull.Value, Value))
             ElseIf d IsNot Nothing Then
@@ -324,19 +342,33 @@ Namespace FarPoint.Win.Spread
             Return s
         End Function
 
-        ''' <summary>The cell's style with what it leaves unset taken from its row, then its column, then the sheet.</summary>
+        ''' <summary>The cell's style with what it leaves unset taken from its row, then its column, then the sheet
+        ''' (or header); each level's named style (the control's NamedStyles) comes right after it.</summary>
         Friend Function GetStyle(Area As SheetArea, Row As Integer, Column As Integer) As StyleInfo
-            Dim s = If(Data(Area, Row, Column, False)?.Style?.Copy, New StyleInfo)
-            s.Inherit(Axis(Area, True, Row, False)?.Style)
-            s.Inherit(Axis(Area, False, Column, False)?.Style)
-            If Area = SheetArea.Cells Then
-                s.Inherit(AxisDefault(Area, True).Style) : s.Inherit(AxisDefault(Area, False).Style)
-                s.Inherit(DefaultStyle)
-            Else
-                s.Inherit(If(Area = SheetArea.ColumnHeader, ColumnHeader, RowHeader).DefaultStyle)
-            End If
+            Dim s As New StyleInfo
+            AddLevel(s, Data(Area, Row, Column, False)?.Style)
+            Dim ra = Axis(Area, True, Row, False), ca = Axis(Area, False, Column, False)
+            If ra IsNot Nothing Then AddLevel(s, AxisStyle(ra, Area, True))
+            If ca IsNot Nothing Then AddLevel(s, AxisStyle(ca, Area, False))
+            Select Case Area
+                Case SheetArea.Cells : AddLevel(s, DefaultRow.Style) : AddLevel(s, DefaultCol.Style) : AddLevel(s, DefaultStyle)
+                Case SheetArea.ColumnHeader : AddLevel(s, ColumnHeader.DefaultStyle)
+                Case SheetArea.RowHeader : AddLevel(s, RowHeader.DefaultStyle)
+                Case Else : AddLevel(s, SheetCorner.DefaultStyle)
+            End Select
             Return s
         End Function
+
+        Private Sub AddLevel(S As StyleInfo, Level As StyleInfo)
+            If Level Is Nothing Then Return
+            S.Inherit(Level)
+            Dim name = If(String.IsNullOrEmpty(Level.Name), Level.Parent, Level.Name)
+            For depth = 1 To 5
+                Dim n = If(Owner Is Nothing OrElse String.IsNullOrEmpty(name), Nothing, Owner.NamedStyles.Find(name))
+                If n Is Nothing Then Return
+                S.Inherit(n) : name = n.Parent
+            Next
+        End Sub
 
         Friend Function GetStyle(Row As Integer, Column As Integer) As StyleInfo
             Return GetStyle(SheetArea.Cells, Row, Column)
@@ -415,7 +447,9 @@ Namespace FarPoint.Win.Spread
                     Dim d = Data(SheetArea.Cells, r, c, False)
                     Dim dr As DataRow = Nothing
                     If d Is Nothing AndAlso BoundField(r, c, dr) Is Nothing Then Continue For
+                    If DataOnly AndAlso d IsNot Nothing AndAlso d.Value Is Nothing AndAlso d.Formula Is Nothing AndAlso dr Is Nothing Then Continue For
                     SetValue(r, c, Nothing)
+                    If d IsNot Nothing Then d.Formula = Nothing
                     If Not DataOnly AndAlso d IsNot Nothing Then RowList(r).Cells.Remove(c)
                 Next
             Next
@@ -443,11 +477,10 @@ Namespace FarPoint.Win.Spread
             For r = 0 To RowCount - 1
                 For c = 0 To ColumnCount - 1
                     SetValue(ToRow + r, ToColumn + c, values(r, c))
-                    Dim src = datas(r, c)
+                    Dim src = datas(r, c), d = Data(SheetArea.Cells, ToRow + r, ToColumn + c, src IsNot Nothing)
+                    If d IsNot Nothing Then d.Formula = src?.Formula
                     If src Is Nothing Then Continue For
-                    Dim d = Data(SheetArea.Cells, ToRow + r, ToColumn + c, True)
-                    d.Formula = src.Formula
-                    If Not DataOnly Then d.Style = src.Style : d.Tag = src.Tag : d.RowSpan = src.RowSpan : d.ColumnSpan = src.ColumnSpan
+                    If Not DataOnly Then d.Style = src.Style : d.Tag = src.Tag : d.RowSpan = src.RowSpan : d.ColumnSpan = src.ColumnSpan : MaxRowSpan = Math.Max(MaxRowSpan, src.RowSpan)
                 Next
             Next
         End Sub
@@ -491,6 +524,7 @@ Namespace FarPoint.Win.Spread
         Public Sub AddSpanCell(Row As Integer, Column As Integer, RowCount As Integer, ColumnCount As Integer)
             Dim d = Data(SheetArea.Cells, Row, Column, True)
             d.RowSpan = RowCount : d.ColumnSpan = ColumnCount
+            MaxRowSpan = Math.Max(MaxRowSpan, RowCount)
             Changed()
         End Sub
 
@@ -502,7 +536,7 @@ Namespace FarPoint.Win.Spread
 
         ''' <summary>The span that covers the cell, Nothing when it is in none.</summary>
         Public Function GetSpanCell(Row As Integer, Column As Integer) As CellRange
-            For r = Math.Min(Row, RowList.Count - 1) To 0 Step -1
+            For r = Math.Min(Row, RowList.Count - 1) To Math.Max(0, Row - MaxRowSpan + 1) Step -1
                 Dim a = RowList(r)
                 If a Is Nothing Then Continue For
                 For Each p In a.Cells
@@ -598,18 +632,20 @@ Namespace FarPoint.Win.Spread
             ClearRange(s.Row, s.Column, s.RowCount, s.ColumnCount, True)
         End Sub
 
-        ''' <summary>Pastes tab-separated clipboard text from the active cell on; locked cells of a protected sheet keep their values.</summary>
+        ''' <summary>Pastes tab-separated clipboard text from the selection's corner (else the active cell) on; locked cells of a protected sheet keep their values.</summary>
         Public Sub ClipboardPaste(Optional Options As ClipboardPasteOptions = ClipboardPasteOptions.All)
             If Not Clipboard.ContainsText Then Return
             Dim lines = Clipboard.GetText.Replace(vbCrLf, vbLf).TrimEnd(ChrW(10)).Split(ChrW(10))
+            Dim sel = GetSelection(0), r0 = If(sel Is Nothing OrElse sel.Row < 0, ActiveRowIndex, sel.Row), c0 = If(sel Is Nothing OrElse sel.Column < 0, ActiveColumnIndex, sel.Column)
             For i = 0 To lines.Length - 1
-                Dim r = ActiveRowIndex + i
+                Dim r = r0 + i
                 If r >= RowCount Then Exit For
                 Dim parts = lines(i).Split(ChrW(9))
                 For j = 0 To parts.Length - 1
-                    Dim c = ActiveColumnIndex + j
+                    Dim c = c0 + j
                     If c >= ColumnCount Then Exit For
                     If Protect AndAlso GetStyle(r, c).Locked Then Continue For
+                    SetFormula(r, c, Nothing)
                     SetText(r, c, parts(j))
                 Next
             Next
@@ -617,9 +653,11 @@ Namespace FarPoint.Win.Spread
 #End Region
 
         ''' <summary>The height that shows the row's text whole, wrapped where the cell wraps.</summary>
-        Public Function GetPreferredRowHeight(Row As Integer) As Single
+        Public Function GetPreferredRowHeight(Row As Integer, Optional IgnoreHiddenColumns As Boolean = False, Optional IgnoreMergedCells As Boolean = False) As Single
             Dim h As Single = 0
             For c = 0 To ColumnCount - 1
+                If IgnoreHiddenColumns AndAlso Not Columns(c).Visible Then Continue For
+                If IgnoreMergedCells AndAlso GetSpanCell(Row, c) IsNot Nothing Then Continue For
                 Dim s = GetStyle(Row, c), f = If(s.Font, If(Owner?.Font, SystemFonts.DefaultFont))
                 Dim t = GetText(Row, c)
                 Dim flags = TextFormatFlags.NoPadding Or If(GetCellType(Row, c).WordWrap, TextFormatFlags.WordBreak, TextFormatFlags.SingleLine)
