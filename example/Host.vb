@@ -15,6 +15,10 @@ Module Host
             Case "DoiMa" : G8DataJobs.DoiMa(Rest)
             Case "TimCongTac" : TimCongTacJobs.TimCongTac(Rest)
             Case "LocDuLieu" : TimCongTacJobs.LocDuLieu(Rest)
+            Case "PhanTichVatTu" : G8LenCaoJobs.PhanTichVatTu(Rest)
+            Case "ThongKeLenCao" : G8LenCaoJobs.ThongKeLenCao(Rest)
+            Case "VatLieuNgang" : G8LenCaoJobs.VatLieuNgang(Rest)
+            Case "ThongKeThep" : BrivaLiaJobs.ThongKeThep(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1
