@@ -3,89 +3,10 @@
 Imports FarPoint.Win.Spread.Model
 
 Namespace FarPoint.Win.Spread
-    ''' <summary>One cell, or a block of cells whose setters apply to every cell in it.</summary>
-    Public Class Cell
-        Friend ReadOnly Sheet As SheetView, Area As SheetArea
-        Friend ReadOnly Row1, Column1, Row2, Column2 As Integer
-
-        Friend Sub New(Sheet As SheetView, Area As SheetArea, Row1 As Integer, Column1 As Integer, Row2 As Integer, Column2 As Integer)
-            Me.Sheet = Sheet : Me.Area = Area : Me.Row1 = Row1 : Me.Column1 = Column1 : Me.Row2 = Row2 : Me.Column2 = Column2
-        End Sub
-
-        Private Sub ForEach(Action As Action(Of Integer, Integer))
-            For r = Row1 To Row2
-                For c = Column1 To Column2 : Action(r, c) : Next
-            Next
-            Sheet.Changed()
-        End Sub
-
-        Private Sub SetStyle(Action As Action(Of StyleInfo))
-            ForEach(Sub(r, c) Action(Sheet.Data(Area, r, c, True).Style))
-        End Sub
-
-        Private ReadOnly Property Style As StyleInfo
-            Get
-                Return Sheet.GetStyle(Area, Row1, Column1)
-            End Get
-        End Property
-
-        Public ReadOnly Property Row As Row
-            Get
-                Return New Row(Sheet, If(Area = SheetArea.ColumnHeader, SheetArea.ColumnHeader, SheetArea.Cells), Row1, Row1)
-            End Get
-        End Property
-
-        Public ReadOnly Property Column As Column
-            Get
-                Return New Column(Sheet, If(Area = SheetArea.RowHeader, SheetArea.RowHeader, SheetArea.Cells), Column1, Column1)
-            End Get
-        End Property
-
-        Public Property Value As Object
-            Get
-                Return Sheet.GetValue(Area, Row1, Column1)
-            End Get
-            Set(v As Object)
-                ForEach(Sub(r, c) Sheet.SetValue(Area, r, c, v))
-            End Set
-        End Property
-
-        Public Property Text As String
-            Get
-                Return Sheet.GetText(Area, Row1, Column1)
-            End Get
-            Set(v As String)
-                ForEach(Sub(r, c) Sheet.SetText(Area, r, c, v))
-            End Set
-        End Property
-
-        ''' <summary>The formula without its leading "=".</summary>
-        Public Property Formula As String
-            Get
-                Return If(Sheet.Data(Area, Row1, Column1, False)?.Formula, "")
-            End Get
-            Set(v As String)
-                ForEach(Sub(r, c) Sheet.SetFormula(r, c, v))
-            End Set
-        End Property
-
-        Public Property Note As String
-            Get
-                Return Style.Note
-            End Get
-            Set(v As String)
-                SetStyle(Sub(s) s.Note = v)
-            End Set
-        End Property
-
-        Public Property Tag As Object
-            Get
-                Return Sheet.Data(Area, Row1, Column1, False)?.Tag
-            End Get
-            Set(v As Object)
-                ForEach(Sub(r, c) Sheet.Data(Area, r, c, True).Tag = v)
-            End Set
-        End Property
+    ''' <summary>The style settings that a block of cells, a row and a column share.</summary>
+    Public MustInherit Class StyledRange
+        Friend MustOverride ReadOnly Property Style As StyleInfo
+        Friend MustOverride Sub SetStyle(Action As Action(Of StyleInfo))
 
         Public Property Locked As Boolean
             Get
@@ -156,6 +77,92 @@ Namespace FarPoint.Win.Spread
             End Get
             Set(v As CellType.BaseCellType)
                 SetStyle(Sub(s) s.CellType = v)
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>One cell, or a block of cells whose setters apply to every cell in it.</summary>
+    Public Class Cell
+        Inherits StyledRange
+        Friend ReadOnly Sheet As SheetView, Area As SheetArea
+        Friend ReadOnly Row1, Column1, Row2, Column2 As Integer
+
+        Friend Sub New(Sheet As SheetView, Area As SheetArea, Row1 As Integer, Column1 As Integer, Row2 As Integer, Column2 As Integer)
+            Me.Sheet = Sheet : Me.Area = Area : Me.Row1 = Row1 : Me.Column1 = Column1 : Me.Row2 = Row2 : Me.Column2 = Column2
+        End Sub
+
+        Private Sub ForEach(Action As Action(Of Integer, Integer))
+            For r = Row1 To Row2
+                For c = Column1 To Column2 : Action(r, c) : Next
+            Next
+            Sheet.Changed()
+        End Sub
+
+        Friend Overrides Sub SetStyle(Action As Action(Of StyleInfo))
+            ForEach(Sub(r, c) Action(Sheet.Data(Area, r, c, True).Style))
+        End Sub
+
+        Friend Overrides ReadOnly Property Style As StyleInfo
+            Get
+                Return Sheet.GetStyle(Area, Row1, Column1)
+            End Get
+        End Property
+
+        Public ReadOnly Property Row As Row
+            Get
+                Return New Row(Sheet, If(Area = SheetArea.ColumnHeader, SheetArea.ColumnHeader, SheetArea.Cells), Row1, Row1)
+            End Get
+        End Property
+
+        Public ReadOnly Property Column As Column
+            Get
+                Return New Column(Sheet, If(Area = SheetArea.RowHeader, SheetArea.RowHeader, SheetArea.Cells), Column1, Column1)
+            End Get
+        End Property
+
+        Public Property Value As Object
+            Get
+                Return Sheet.GetValue(Area, Row1, Column1)
+            End Get
+            Set(v As Object)
+                ForEach(Sub(r, c) Sheet.SetValue(Area, r, c, v))
+            End Set
+        End Property
+
+        Public Property Text As String
+            Get
+                Return Sheet.GetText(Area, Row1, Column1)
+            End Get
+            Set(v As String)
+                ForEach(Sub(r, c) Sheet.SetText(Area, r, c, v))
+            End Set
+        End Property
+
+        ''' <summary>The formula without its leading "=".</summary>
+        Public Property Formula As String
+            Get
+                Return If(Sheet.Data(Area, Row1, Column1, False)?.Formula, "")
+            End Get
+            Set(v As String)
+                ForEach(Sub(r, c) Sheet.SetFormula(r, c, v))
+            End Set
+        End Property
+
+        Public Property Note As String
+            Get
+                Return Style.Note
+            End Get
+            Set(v As String)
+                SetStyle(Sub(s) s.Note = v)
+            End Set
+        End Property
+
+        Public Property Tag As Object
+            Get
+                Return Sheet.Data(Area, Row1, Column1, False)?.Tag
+            End Get
+            Set(v As Object)
+                ForEach(Sub(r, c) Sheet.Data(Area, r, c, True).Tag = v)
             End Set
         End Property
 
@@ -240,6 +247,7 @@ Namespace FarPoint.Win.Spread
 
     ''' <summary>What a row and a column share: size, visibility, lock, label and style, over Index to Index2 (-1: the default).</summary>
     Public MustInherit Class RowColumnBase
+        Inherits StyledRange
         Friend ReadOnly Sheet As SheetView, Area As SheetArea, IsRow As Boolean
         Friend ReadOnly Index1, Index2 As Integer
 
@@ -253,13 +261,13 @@ Namespace FarPoint.Win.Spread
             End Get
         End Property
 
-        Friend ReadOnly Property Style As StyleInfo
+        Friend Overrides ReadOnly Property Style As StyleInfo
             Get
                 Return SheetView.AxisStyle(Data, Area, IsRow)
             End Get
         End Property
 
-        Friend Sub SetStyle(Action As Action(Of StyleInfo))
+        Friend Overrides Sub SetStyle(Action As Action(Of StyleInfo))
             SetAll(Sub(a) Action(SheetView.AxisStyle(a, Area, IsRow)))
         End Sub
 
@@ -317,78 +325,6 @@ Namespace FarPoint.Win.Spread
             End Get
             Set(v As Object)
                 SetAll(Sub(a) a.Tag = v)
-            End Set
-        End Property
-
-        Public Property Locked As Boolean
-            Get
-                Return Style.Locked
-            End Get
-            Set(v As Boolean)
-                SetStyle(Sub(s) s.Locked = v)
-            End Set
-        End Property
-
-        Public Property BackColor As Color
-            Get
-                Return Style.BackColor
-            End Get
-            Set(v As Color)
-                SetStyle(Sub(s) s.BackColor = v)
-            End Set
-        End Property
-
-        Public Property ForeColor As Color
-            Get
-                Return Style.ForeColor
-            End Get
-            Set(v As Color)
-                SetStyle(Sub(s) s.ForeColor = v)
-            End Set
-        End Property
-
-        Public Property Font As Font
-            Get
-                Return Style.Font
-            End Get
-            Set(v As Font)
-                SetStyle(Sub(s) s.Font = v)
-            End Set
-        End Property
-
-        Public Property HorizontalAlignment As CellHorizontalAlignment
-            Get
-                Return Style.HorizontalAlignment
-            End Get
-            Set(v As CellHorizontalAlignment)
-                SetStyle(Sub(s) s.HorizontalAlignment = v)
-            End Set
-        End Property
-
-        Public Property VerticalAlignment As CellVerticalAlignment
-            Get
-                Return Style.VerticalAlignment
-            End Get
-            Set(v As CellVerticalAlignment)
-                SetStyle(Sub(s) s.VerticalAlignment = v)
-            End Set
-        End Property
-
-        Public Property Border As FarPoint.Win.Border
-            Get
-                Return Style.Border
-            End Get
-            Set(v As FarPoint.Win.Border)
-                SetStyle(Sub(s) s.Border = v)
-            End Set
-        End Property
-
-        Public Property CellType As CellType.BaseCellType
-            Get
-                Return Style.CellType
-            End Get
-            Set(v As CellType.BaseCellType)
-                SetStyle(Sub(s) s.CellType = v)
             End Set
         End Property
 
