@@ -66,7 +66,7 @@ Public Class G8BaseTests
     End Sub
 
     <Fact>
-    Sub TaiFileXuong_StopButton_CancelsAndDeletesTheTarget()
+    Sub TaiFileXuong_StopButton_Cancels()
         Dim Listener = Serve(New Byte(200000) {}, Stall:=True)
         Dim Target = TempFile()
         Dim Client As New cWebClient
