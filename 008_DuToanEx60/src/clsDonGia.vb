@@ -529,7 +529,7 @@ Thoat:
     ''' <summary>
     ''' Resolves and opens, in this order, the norm database, its norm list file, the optional
     ''' mortar appendix and the three price lists. The norm type is read first because the
-    ''' mortar code conversions depend on it. Returns JaldevanErr at the first missing table,
+    ''' mortar code conversions depend on it. Returns KhoatErr at the first missing table,
     ''' leaving the later names and connections as they were. Returns 0 when all tables exist.
     ''' </summary>
     Private Function KetNoiCSDLVatTu() As Integer
@@ -540,7 +540,7 @@ Thoat:
         cDataProcess.CreateConnection(CnDinhMuc, TenTepDinhMuc)
         Dim CoBang As Boolean
         CoBang = cDataProcess.CheckExistATableInAccessFile(CnDinhMuc, TenBangDinhMuc)
-        If Not CoBang Then Return JaldevanErr
+        If Not CoBang Then Return KhoatErr
         txtDinhMuc.Text = TenBangDinhMuc
         ' The norm list table name is the norm table name prefixed with "CV".
         TenBangCVDM = "CV" & TenBangDinhMuc
@@ -550,7 +550,7 @@ Thoat:
         TenTepCVDM = TenTepDinhMuc.Substring(0, TenTepDinhMuc.Length - "DinhMuc.mdb".Length) & "CVDM.mdb"
         cDataProcess.CreateConnection(CnCVDM, TenTepCVDM)
         CoBang = cDataProcess.CheckExistATableInAccessFile(CnCVDM, TenBangCVDM)
-        If Not CoBang Then Return JaldevanErr
+        If Not CoBang Then Return KhoatErr
         DungPLV = False
         XacDinhTenBangTrongThamChieu(eLoaiCSDL.DonGia, eLoaiCSDL.PLVua, TenBangPLV, KetNoiSD)
         ' The mortar appendix is optional. A missing table clears its name and leaves DungPLV
@@ -570,21 +570,21 @@ Thoat:
         TenTepVatLieu = XacDinhTenTep(KetNoiSD, eLoaiCSDL.VatLieu)
         cDataProcess.CreateConnection(CnVatLieu, TenTepVatLieu)
         CoBang = cDataProcess.CheckExistATableInAccessFile(CnVatLieu, TenBangVatLieu)
-        If Not CoBang Then Return JaldevanErr
+        If Not CoBang Then Return KhoatErr
         txtVatLieu.Text = TenBangVatLieu
 
         XacDinhTenBangTrongThamChieu(eLoaiCSDL.DonGia, eLoaiCSDL.NhanCong, TenBangNhanCong, KetNoiSD)
         TenTepNhanCong = XacDinhTenTep(KetNoiSD, eLoaiCSDL.NhanCong)
         cDataProcess.CreateConnection(CnNhanCong, TenTepNhanCong)
         CoBang = cDataProcess.CheckExistATableInAccessFile(CnNhanCong, TenBangNhanCong)
-        If Not CoBang Then Return JaldevanErr
+        If Not CoBang Then Return KhoatErr
         txtNhanCong.Text = TenBangNhanCong
 
         XacDinhTenBangTrongThamChieu(eLoaiCSDL.DonGia, eLoaiCSDL.May, TenBangMay, KetNoiSD)
         TenTepMay = XacDinhTenTep(KetNoiSD, eLoaiCSDL.May)
         cDataProcess.CreateConnection(CnMay, TenTepMay)
         CoBang = cDataProcess.CheckExistATableInAccessFile(CnMay, TenBangMay)
-        If Not CoBang Then Return JaldevanErr
+        If Not CoBang Then Return KhoatErr
         txtMay.Text = TenBangMay
     End Function
     ''' <summary>

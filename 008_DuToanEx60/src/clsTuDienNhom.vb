@@ -229,7 +229,7 @@ ErrHandle:
     Public WriteOnly Property pErrFileName() As String
         Set(ByVal Value As String)
             ErrFileName = Value
-            ErrHdObject.pFileName() = ErrFileName
+            ErrHdObject.pFileName = ErrFileName
             CMObj.pErrFileName = ErrFileName
         End Set
     End Property

@@ -110,6 +110,9 @@ Namespace FarPoint.Win.Spread
         Public Sub SetActiveViewport(RowViewportIndex As Integer, ColumnViewportIndex As Integer)
         End Sub
 
+        Public Sub SetActiveViewport(SheetIndex As Integer, RowViewportIndex As Integer, ColumnViewportIndex As Integer)
+        End Sub
+
         ''' <summary>Scrolls so that the active cell is on screen, at the given place.</summary>
         Public Sub ShowActiveCell(Vertical As VerticalPosition, Horizontal As HorizontalPosition)
             Dim s = ActiveSheet
@@ -281,6 +284,10 @@ Namespace FarPoint.Win.Spread
         Public Property Cancel As Boolean
         Public Sub New(Row As Integer, Column As Integer, NewRow As Integer, NewColumn As Integer)
             Me.Row = Row : Me.Column = Column : Me.NewRow = NewRow : Me.NewColumn = NewColumn
+        End Sub
+        ' The view (a SpreadView) is not kept: the parts pass Nothing.
+        Public Sub New(View As Object, Row As Integer, Column As Integer, NewRow As Integer, NewColumn As Integer)
+            Me.New(Row, Column, NewRow, NewColumn)
         End Sub
     End Class
 
