@@ -88,21 +88,21 @@ Public Class cDataProcess
 		Dim DataTable As System.Data.DataTable = Reader.GetSchemaTable
 		' A table with no columns gives -1 here and an empty array.
 		Dim UBound As Integer = DataTable.Rows.Count - 1
-		ReDim ListFieldsInTable(UBound)
+		Dim Result(UBound) As cOleDbField : ListFieldsInTable = Result
 		Dim i As Integer
 		Dim DataRow As System.Data.DataRow
 		For i = 0 To UBound
-			ListFieldsInTable(i) = New cOleDbField
+			Result(i) = New cOleDbField
 			DataRow = DataTable.Rows(i)
-			ListFieldsInTable(i).Name = CStr(DataRow("ColumnName"))
+			Result(i).Name = CStr(DataRow("ColumnName"))
 			' CShort throws OverflowException if the provider reports a column size above 32767.
-			ListFieldsInTable(i).Size = CShort(DataRow("ColumnSize"))
-			ListFieldsInTable(i).OleDbType = CType(CInt(DataRow("ProviderType")), OleDbType)
-			ListFieldsInTable(i).AllowDbNull = CBool(DataRow("AllowDbNull"))
-			ListFieldsInTable(i).IsReadOnly = CBool(DataRow("IsReadOnly"))
-			ListFieldsInTable(i).IsUnique = CBool(DataRow("IsUnique"))
-			ListFieldsInTable(i).IsKey = CBool(DataRow("IsKey"))
-			ListFieldsInTable(i).IsAutoIncrement = CBool(DataRow("IsAutoIncrement"))
+			Result(i).Size = CShort(DataRow("ColumnSize"))
+			Result(i).OleDbType = CType(CInt(DataRow("ProviderType")), OleDbType)
+			Result(i).AllowDbNull = CBool(DataRow("AllowDbNull"))
+			Result(i).IsReadOnly = CBool(DataRow("IsReadOnly"))
+			Result(i).IsUnique = CBool(DataRow("IsUnique"))
+			Result(i).IsKey = CBool(DataRow("IsKey"))
+			Result(i).IsAutoIncrement = CBool(DataRow("IsAutoIncrement"))
 		Next i
 
 		SQL = Nothing
@@ -127,20 +127,20 @@ Public Class cDataProcess
 		Dim Reader As OleDbDataReader = Cm.ExecuteReader(CommandBehavior.SchemaOnly)
 		Dim DataTable As System.Data.DataTable = Reader.GetSchemaTable
 		Dim UBound As Integer = DataTable.Rows.Count - 1
-		ReDim ListFieldsInTable(UBound)
+		Dim Result(UBound) As cOleDbField : ListFieldsInTable = Result
 		Dim i As Integer
 		Dim DataRow As System.Data.DataRow
 		For i = 0 To UBound
-			ListFieldsInTable(i) = New cOleDbField
+			Result(i) = New cOleDbField
 			DataRow = DataTable.Rows(i)
-			ListFieldsInTable(i).Name = CStr(DataRow("ColumnName"))
-			ListFieldsInTable(i).Size = CShort(DataRow("ColumnSize"))
-			ListFieldsInTable(i).OleDbType = CType(CInt(DataRow("ProviderType")), OleDbType)
-			ListFieldsInTable(i).AllowDbNull = CBool(DataRow("AllowDbNull"))
-			ListFieldsInTable(i).IsReadOnly = CBool(DataRow("IsReadOnly"))
-			ListFieldsInTable(i).IsUnique = CBool(DataRow("IsUnique"))
-			ListFieldsInTable(i).IsKey = CBool(DataRow("IsKey"))
-			ListFieldsInTable(i).IsAutoIncrement = CBool(DataRow("IsAutoIncrement"))
+			Result(i).Name = CStr(DataRow("ColumnName"))
+			Result(i).Size = CShort(DataRow("ColumnSize"))
+			Result(i).OleDbType = CType(CInt(DataRow("ProviderType")), OleDbType)
+			Result(i).AllowDbNull = CBool(DataRow("AllowDbNull"))
+			Result(i).IsReadOnly = CBool(DataRow("IsReadOnly"))
+			Result(i).IsUnique = CBool(DataRow("IsUnique"))
+			Result(i).IsKey = CBool(DataRow("IsKey"))
+			Result(i).IsAutoIncrement = CBool(DataRow("IsAutoIncrement"))
 		Next i
 		SQL = Nothing
 		Cm = Nothing

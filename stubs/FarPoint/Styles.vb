@@ -24,6 +24,11 @@ Namespace FarPoint.Win
         Public Sub New(Visible As Boolean)
             Me.Visible = Visible
         End Sub
+
+        ''' <summary>A custom dashed side: the compound array (parallel lines) is not drawn, the dash pattern is.</summary>
+        Public Sub New(Color As Color, Width As Integer, DashStyle As DashStyle, CompoundArray As Single(), CustomDashPattern As Single())
+            Me.New(Color, Width, DashStyle, 0, CustomDashPattern)
+        End Sub
     End Class
 
     Public Class ComplexBorder
