@@ -62,9 +62,8 @@ Public Class cChonCuocDB
 
         ' TenBieuCuocDB must be set before the form loads, and the table needs a Ma column.
         str = "SELECT  *  FROM " & TenBieuCuocDB & " ORDER BY Ma"
-        ' PathDb is overwritten here, so a value the caller assigns is not used for the
-        ' connection.
-        PathDb = HT.PathDBCuocDbo
+        ' The file the caller names in PathDb is the one opened, and HT keeps it for the module.
+        HT.PathDBCuocDbo = PathDb
         If cData.Connect(PathDb) AndAlso cData.OpenDataset(dsCuocDB, str) Then
             ShCdb.DataSource = dsCuocDB.Tables(0)
             ' Pads the grid to at least 30 rows. For example, 12 records give 30 rows with 18

@@ -7,7 +7,7 @@ Imports System.Data.OleDb
 ''' Wraps one OleDbConnection to a Jet database file. Most failures are reported through Errors and
 ''' a False result rather than thrown.
 ''' </summary>
-Friend Class cDataProvider
+Public Class cDataProvider
     Private Provider As String
     Friend Conn As OleDbConnection
     ''' <summary>

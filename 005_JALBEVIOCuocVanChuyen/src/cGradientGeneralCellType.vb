@@ -6,7 +6,7 @@ Imports System.Drawing.Drawing2D
 ''' Header cell type that fills the cell with a vertical gradient from TopColor to BottomColor and
 ''' draws string values centred.
 ''' </summary>
-Friend Class cGradientGeneralCellType
+Public Class cGradientGeneralCellType
     Inherits GeneralCellType
 
     Dim TopColorValue As Color = SystemColors.ControlLightLight

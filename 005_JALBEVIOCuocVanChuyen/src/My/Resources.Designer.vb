@@ -1,0 +1,69 @@
+Option Strict On
+Option Explicit On
+
+Namespace My.Resources
+
+    'The part's resources. Its images are blank placeholders: a name with no entry in Resources.resx gives Nothing.
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module Resources
+
+        Private resourceMan As Global.System.Resources.ResourceManager
+
+        Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+            Get
+                If Object.ReferenceEquals(resourceMan, Nothing) Then
+                    resourceMan = New Global.System.Resources.ResourceManager("JALBEVIO.CuocVanChuyen.Resources", GetType(Resources).Assembly)
+                End If
+                Return resourceMan
+            End Get
+        End Property
+
+        Friend ReadOnly Property An() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("An"), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property Hien() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("Hien"), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property add() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("add"), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property add_() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("add_"), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property dead() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("dead"), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property del() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("del"), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property edit() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("edit"), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property Refresh() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("Refresh"), System.Drawing.Bitmap)
+            End Get
+        End Property
+    End Module
+End Namespace
