@@ -25,6 +25,8 @@ Partial Class frmHienHM
         Me.cmdHuyBo = New System.Windows.Forms.Button
         Me.cmdBoCa = New System.Windows.Forms.Button
         Me.cmdChonCa = New System.Windows.Forms.Button
+        Me.cmdLen = New System.Windows.Forms.Button
+        Me.cmdXuong = New System.Windows.Forms.Button
         Me.SuspendLayout()
         '
         'clbHangMuc
@@ -118,6 +120,26 @@ Partial Class frmHienHM
         Me.cmdChonCa.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.cmdChonCa.UseVisualStyleBackColor = True
         '
+        'cmdLen
+        '
+        Me.cmdLen.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdLen.Location = New System.Drawing.Point(435, 34)
+        Me.cmdLen.Name = "cmdLen"
+        Me.cmdLen.Size = New System.Drawing.Size(60, 24)
+        Me.cmdLen.TabIndex = 5
+        Me.cmdLen.Text = "&Lên"
+        Me.cmdLen.Visible = False
+        '
+        'cmdXuong
+        '
+        Me.cmdXuong.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdXuong.Location = New System.Drawing.Point(435, 64)
+        Me.cmdXuong.Name = "cmdXuong"
+        Me.cmdXuong.Size = New System.Drawing.Size(60, 24)
+        Me.cmdXuong.TabIndex = 6
+        Me.cmdXuong.Text = "&Xuống"
+        Me.cmdXuong.Visible = False
+        '
         'frmHienHM
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -132,6 +154,8 @@ Partial Class frmHienHM
         Me.Controls.Add(Me.clbHangMuc)
         Me.Controls.Add(Me.cmdHuyBo)
         Me.Controls.Add(Me.cmdChapNhan)
+        Me.Controls.Add(Me.cmdLen)
+        Me.Controls.Add(Me.cmdXuong)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.MinimizeBox = False
         Me.Name = "frmHienHM"
@@ -147,4 +171,6 @@ Partial Class frmHienHM
     Friend WithEvents lblHangMuc As System.Windows.Forms.Label
     Friend WithEvents cmdBoCa As System.Windows.Forms.Button
     Friend WithEvents cmdChonCa As System.Windows.Forms.Button
+    Friend WithEvents cmdLen As System.Windows.Forms.Button
+    Friend WithEvents cmdXuong As System.Windows.Forms.Button
 End Class

@@ -8,11 +8,14 @@ Public Class frmHienHM
   Public CongTrinh As cCongTrinh
   Public HienHet As Boolean    ' biến nói tất cả các hạng mục dều hiện
   Public TongChon As Short ' Tong so hang muc dang hien
-  Private MinWidth As Integer
-  Private ChenhBeRong As Integer
-  Private DuocAn As Boolean
+  Protected MinWidth As Integer
+  Protected ChenhRong As Integer
+  Protected DuocAn As Boolean
+  Protected KQ As Integer
+  Protected KiemTraChon As Boolean = True
+  Protected CanXacNhan As Boolean
 
-  Private Const MaxWith As Integer = 1500
+  Protected Const MaxWith As Integer = 1500
 
 #End Region
 
@@ -25,10 +28,10 @@ Public Class frmHienHM
     DuocAn = True
     MinWidth = clbHangMuc.Width
     ' Width the form has beyond the list, kept when resizing; at designer size 501 - 488 = 13.
-    ChenhBeRong = Me.Width - clbHangMuc.Width
+    ChenhRong = Me.Width - clbHangMuc.Width
   End Sub
 
-  Public Sub Destructor()
+  Public Overridable Sub Destructor()
     CongTrinh = Nothing
   End Sub
 
@@ -46,7 +49,7 @@ Public Class frmHienHM
     Next cCha
     ' The loop leaves cCha at TongSo + 1 only when nothing is checked, which includes an empty
     ' list.
-    If cCha > TongSo Then
+    If cCha > TongSo AndAlso KiemTraChon Then
       ' Cleared while the message box is up, because it takes focus and the Deactivate handler
       ' would otherwise hide this form.
       DuocAn = False
@@ -65,14 +68,14 @@ Public Class frmHienHM
     Me.Hide()
   End Sub
   'Chọn hay bỏ chọn toàn bộ
-  Private Sub cmdChonCa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBoCa.Click, cmdChonCa.Click
+  Protected Sub cmdChonCa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBoCa.Click, cmdChonCa.Click
     Dim TrangThai As Boolean
     TrangThai = (sender Is cmdChonCa)
     For Chay As Short = 0 To clbHangMuc.Items.Count - 1
       clbHangMuc.SetItemChecked(Chay, TrangThai)
     Next Chay
   End Sub
-  Public Sub HienThi(ByRef tsHienHM As ToolStripButton)
+  Public Overridable Sub HienThi(ByRef tsHienHM As ToolStripItem)
     Dim HangMuc As cHangMuc
     Dim Chay As Short
 
@@ -108,7 +111,7 @@ Public Class frmHienHM
   End Sub
 
   ' đặt chế độ phóng của double box theo tên trên buttonTS
-  Private Sub DatCheDoPhang(ByRef tsHienHM As ToolStripButton)
+  Protected Sub DatCheDoPhang(ByRef tsHienHM As ToolStripItem)
     Dim ChiuSang As Point, MaxLenght As Integer
     Dim cTS As ToolStrip = tsHienHM.Owner
     ChiuSang = tsHienHM.Bounds.Location
@@ -124,11 +127,11 @@ Public Class frmHienHM
       .Top = ChiuSang.Y + tsHienHM.Height
     End With
 
-    MaxLenght = CheckedListBoxWidth(clbHangMuc, MinWidth)
+    MaxLenght = cUtilities.CheckedListBoxWidth(clbHangMuc, MinWidth)
 
     If MaxLenght > MaxWith Then MaxLenght = MaxWith
 
-    Me.Width = MaxLenght + ChenhBeRong
+    Me.Width = MaxLenght + ChenhRong
     ChiuSang = Nothing
     cTS = Nothing
   End Sub

@@ -45,6 +45,16 @@ Public Class frmNoiSuyLapDatXa
         shTL = Nothing
     End Sub
 
+    ' Kết quả nội suy ghi vào ô hao phí nhân công và ô ghi chú của dòng đang chọn trên shTL
+    Sub HienThi()
+        If ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
+        Dim Dong As Integer = shTL.ActiveRowIndex
+        shTL.Cells(Dong, CotHaoPhiNC).Value = SoCong
+        shTL.Cells(Dong, CotGhiChu).Value = CongThucNoiSuy
+        ThayDoi = True
+        RaiseEvent ThayDoiDinhMuc(Dong, SoCong, CongThucNoiSuy)
+    End Sub
+
     Private Sub frmNoiSuyLapDatXa_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         With txtTrongLuong
             KQ = .Focus()
