@@ -8,6 +8,7 @@ Module Host
             Return 1
         End If
         Dim Rest As String() = args.Skip(1).ToArray()
+        HopThoaiMono.CaiDat()
         Select Case args(0)
             Case "ErrHandler" : VelvaDorJobs.ErrHandler(Rest)
             Case "TaiFile" : G8BaseJobs.TaiFile(Rest)
@@ -19,6 +20,11 @@ Module Host
             Case "ThongKeLenCao" : G8LenCaoJobs.ThongKeLenCao(Rest)
             Case "VatLieuNgang" : G8LenCaoJobs.VatLieuNgang(Rest)
             Case "ThongKeThep" : BrivaLiaJobs.ThongKeThep(Rest)
+            Case "VatLieu" : DuToanEx60Jobs.VatLieu(Rest)
+            Case "NhanCong" : DuToanEx60Jobs.NhanCong(Rest)
+            Case "May" : DuToanEx60Jobs.May(Rest)
+            Case "DinhMuc" : DuToanEx60Jobs.DinhMuc(Rest)
+            Case "DonGia" : DuToanEx60Jobs.DonGia(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1

@@ -10,7 +10,7 @@ CREATE TABLE Tinh (
   ID INTEGER PRIMARY KEY
 );
 INSERT INTO Tinh VALUES (1, 1, 'DG_HaNoi_2023', 'DM_1776', 'VL_HaNoi_2023', 'NC_HaNoi_2023', 'LuongCB_2023',
-  'NhomNC_2023', 'M_HaNoi_2023', 'PLV_1776', 'TDVT', 'TDN_1776', 1, '', 'HaNoi', 'Hà Nội', 'D,D,D,D,D,D',
+  'NhomNC_2023', 'M_HaNoi_2023', 'PLV_1776', 'TDVT', 'TDN_1776', 1, '', 'HaNoi', 'Hà Nội', 'C,D,D,C,C,D',
   1, 1, 1800000, 4680000, 1, 1, '', 1);
 INSERT INTO Tinh VALUES (2, 1, 'DG_DaNang_2023', 'DM_1776', 'VL_DaNang_2023', 'NC_DaNang_2023', 'LuongCB_2023',
   'NhomNC_2023', 'M_DaNang_2023', 'PLV_1776', 'TDVT', 'TDN_1776', 1, '', 'DaNang', 'Đà Nẵng', 'D,D,D,D,D,D',

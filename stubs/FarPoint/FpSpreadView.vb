@@ -437,6 +437,14 @@ Namespace FarPoint.Win.Spread
             Return MyBase.IsInputKey(keyData)
         End Function
 
+        Private CtrlShortcut As Boolean
+
+        Protected Overrides Sub OnPreviewKeyDown(e As PreviewKeyDownEventArgs)
+            ' Set before the parts' handlers run: a dialog they open dispatches the key's character meanwhile.
+            CtrlShortcut = e.Control AndAlso Not e.Alt
+            MyBase.OnPreviewKeyDown(e)
+        End Sub
+
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
             ' The parts' KeyDown handlers run first; keys move and edit whatever they set (012 suppresses every key press only to keep typing out).
             MyBase.OnKeyDown(e)
@@ -486,6 +494,8 @@ Namespace FarPoint.Win.Spread
         Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
             MyBase.OnKeyPress(e)
             If e.Handled OrElse Sheet Is Nothing OrElse Char.IsControl(e.KeyChar) Then Return
+            ' A letter typed with Ctrl (Ctrl+F …) is a shortcut, not text (Ctrl+Alt gives the AltGr characters).
+            If CtrlShortcut Then Return
             ' A key that reaches the control while a cell is edited goes into the editor.
             If Editor.Visible Then Editor.SelectedText = e.KeyChar : e.Handled = True : Return
             If e.KeyChar = " "c AndAlso TypeOf Sheet.GetCellType(Sheet.ActiveRowIndex, Sheet.ActiveColumnIndex) Is CheckBoxCellType Then Return

@@ -220,6 +220,8 @@ Namespace FarPoint.Win.Spread
 
         Private Sub ShiftSelection(From As Integer, Count As Integer, IsRow As Boolean)
             If IsRow AndAlso ActiveRowIndex >= From Then ActiveRowIndex = Math.Max(From, ActiveRowIndex + Count)
+            ' Removing the last rows moves the active row up to the new last row.
+            If IsRow AndAlso ActiveRowIndex >= RowCount AndAlso RowCount > 0 Then ActiveRowIndex = RowCount - 1
         End Sub
 #End Region
 

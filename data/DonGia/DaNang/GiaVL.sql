@@ -1,0 +1,7 @@
+-- DonGia/DaNang/GiaVL.mdb: Đà Nẵng's material prices (Tinh.TenGiaVL).
+CREATE TABLE VL_DaNang_2023 (
+  MSVT TEXT(20) COLLATE NOCASE, TenVT TEXT(255) COLLATE NOCASE, DvTinh TEXT(20) COLLATE NOCASE, DGG DOUBLE,
+  MaChuan TEXT(50) COLLATE NOCASE
+);
+INSERT INTO VL_DaNang_2023 VALUES ('V00001', 'Xi măng PC30', 'kg', 1400, '');
+INSERT INTO VL_DaNang_2023 VALUES ('V00002', 'Cát vàng', 'm3', 330000, '');
