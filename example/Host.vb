@@ -19,6 +19,12 @@ Module Host
             Case "ThongKeLenCao" : G8LenCaoJobs.ThongKeLenCao(Rest)
             Case "VatLieuNgang" : G8LenCaoJobs.VatLieuNgang(Rest)
             Case "ThongKeThep" : BrivaLiaJobs.ThongKeThep(Rest)
+            Case "CuocVanChuyen" : CuocVanChuyenJobs.CuocVanChuyen(Rest)
+            Case "CuocDacBiet" : CuocVanChuyenJobs.CuocDacBiet(Rest)
+            Case "ChonCuocDB" : CuocVanChuyenJobs.ChonCuocDB(Rest)
+            Case "CauKien" : CauKienJobs.CauKien(Rest)
+            Case "ListCauKien" : CauKienJobs.ListCauKien(Rest)
+            Case "ThemCauKien" : CauKienJobs.ThemCauKien(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1

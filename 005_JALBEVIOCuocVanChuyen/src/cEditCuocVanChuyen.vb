@@ -30,8 +30,8 @@ Public Class cEditCuocVanChuyen
     Private _FileDBTemblates As String = String.Empty
     Private _DDDenDonGiaCacTinh As String = String.Empty
     ''' <summary>
-    ''' LoadSheet, ThemBieuCuocMoi and ThemThamChieu use this name. LoadDataComboTinh and
-    ''' LoadBieuCuocByTinh build their paths with a literal file name.
+    ''' LoadBieuCuocByTinh, LoadSheet, ThemBieuCuocMoi and ThemThamChieu use this name.
+    ''' LoadDataComboTinh builds its path with a literal file name.
     ''' </summary>
     Private _TenFileCuocvc As String = "Cuocvc.mdb"
 
@@ -173,7 +173,7 @@ Public Class cEditCuocVanChuyen
 
         ' oDpCvc stays connected to this file, and every later query through oDpCvc runs against
         ' it until the province changes.
-        Dim DdCvxTiNhHienThoi As String = _DDDenDonGiaCacTinh & "\" & TenThuMuc & "\CuocVc.mdb"
+        Dim DdCvxTiNhHienThoi As String = _DDDenDonGiaCacTinh & "\" & TenThuMuc & "\" & _TenFileCuocvc
         If oDpCvc.Connect(DdCvxTiNhHienThoi) = True Then
 
             Dim dt As New DataTable()
