@@ -32,6 +32,7 @@ Namespace FarPoint.Win.Spread
     End Enum
 
     Partial Public Class SheetView
+        Implements ISupportInitialize
         Friend Owner As FpSpread
         Friend RowList As New List(Of AxisData), ColList As New List(Of AxisData)
         Friend HeaderRowList As New List(Of AxisData), HeaderColList As New List(Of AxisData)
@@ -670,5 +671,12 @@ Namespace FarPoint.Win.Spread
         Public Overrides Function ToString() As String
             Return SheetName
         End Function
+
+        ' The designer brackets its settings with these; the sheet needs nothing done there.
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
     End Class
 End Namespace
