@@ -25,6 +25,7 @@ Module Host
             Case "CauKien" : CauKienJobs.CauKien(Rest)
             Case "ListCauKien" : CauKienJobs.ListCauKien(Rest)
             Case "ThemCauKien" : CauKienJobs.ThemCauKien(Rest)
+            Case "BaoGia" : BaoGiaJobs.BaoGia(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1
