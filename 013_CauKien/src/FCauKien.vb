@@ -187,7 +187,7 @@ Public Class FCauKien
     ''' </summary>
     Private Sub LoadCauKien(ByVal FileNameAnh As String, ByVal Ten As String, ByVal DienGiaiHienTai As String, ByVal DienGiaiCu As String, ByVal Thamso As String, Optional ByVal GiaTri As String = "")
         Try
-            Dim MyImage As Image = Image.FromFile(DDThuMucChuaAnh & "\" & FileNameAnh)
+            Dim MyImage As Image = Image.FromFile(Replace(DDThuMucChuaAnh & "\" & FileNameAnh, "\", "/"))
             PicAnh.Image = MyImage
         Catch
             PicAnh.Image = Nothing
@@ -389,7 +389,7 @@ Public Class FCauKien
     ''' Rebuilds the explanation text from the template lines. Each line is split at its last colon:
     ''' the part up to and including the colon is kept as written, and only the part after it gets
     ''' parameter values. A line without a colon is substituted whole. Result lines are joined with
-    ''' Cr. Example: "Dài: a*b" with a=2, b=3 gives "Dài: 2*3".
+    ''' Lf, the separator Chấp nhận splits on. Example: "Dài: a*b" with a=2, b=3 gives "Dài: 2*3".
     ''' </summary>
     Private Function ThayDienGiai(ByRef MangDG() As String, ByRef ThamSo As String, ByRef HoanChinh As Boolean) As String
         Dim i As Int16
@@ -435,7 +435,7 @@ Public Class FCauKien
             If i = 0 Then
                 C = GiaTriDG(i) & ThayThamSoVaoCongThuc(ChuDG(i), MangThamSo, MangGiaTriThamSo, HoanChinh)
             Else
-                C = C & ControlChars.Cr & GiaTriDG(i) & ThayThamSoVaoCongThuc(ChuDG(i), MangThamSo, MangGiaTriThamSo, HoanChinh)
+                C = C & ControlChars.Lf & GiaTriDG(i) & ThayThamSoVaoCongThuc(ChuDG(i), MangThamSo, MangGiaTriThamSo, HoanChinh)
             End If
         Next
         ChuDG = Nothing

@@ -93,7 +93,7 @@ Public Class FListCauKien
                     ' A missing or unreadable picture leaves the cell empty instead of stopping
                     ' the load.
                     Try
-                        Anh = Image.FromFile(DDThuMucChuaAnh & "\" & Dong(0).ToString)
+                        Anh = Image.FromFile(Replace(DDThuMucChuaAnh & "\" & Dong(0).ToString, "\", "/"))
                     ShCauKien.Cells(I, 0).Value = Anh
                     Catch ex As System.Exception
                     ShCauKien.Cells(I, 0).Value = Nothing
@@ -273,7 +273,7 @@ Public Class FListCauKien
         ' Preload the picture only when the file exists; otherwise the edit form opens without
         ' one.
         If System.IO.File.Exists(DDThuMucChuaAnh & "\" & ThemCauKien.Anh) Then
-            Anh = Image.FromFile(DDThuMucChuaAnh & "\" & ThemCauKien.Anh)
+            Anh = Image.FromFile(Replace(DDThuMucChuaAnh & "\" & ThemCauKien.Anh, "\", "/"))
             ThemCauKien.PicAnh.Image = Anh
             Anh = Nothing
         End If

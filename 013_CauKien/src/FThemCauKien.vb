@@ -50,7 +50,7 @@ Public Class FThemCauKien
             ' picture box is only updated on success.
             If CopyAnh(OFDChon.FileName, DDThuMucChuaAnh, PathFileImage) = True Then
                 ' Image.FromFile keeps the copied file locked for as long as the image is shown.
-                ImgAnh = Image.FromFile(PathFileImage)
+                ImgAnh = Image.FromFile(Replace(PathFileImage, "\", "/"))
                 PicAnh.Image = ImgAnh
             End If
         End If
