@@ -29,3 +29,9 @@ CREATE TABLE TyLePhuCap (
 INSERT INTO TyLePhuCap VALUES (1, 'HaNoi', 'Phụ cấp lưu động', 20, 'C', 1, 1);
 INSERT INTO TyLePhuCap VALUES (2, 'HaNoi', 'Phụ cấp khu vực', 10, 'C', 1, 2);
 INSERT INTO TyLePhuCap VALUES (3, 'HaNoi', 'Phụ cấp không ổn định sản xuất', 10, 'CB', 1, 3);
+
+-- Links: web addresses the parts open; 009's price picker takes the two after STT 1 (fuel, then electricity).
+CREATE TABLE Links (STT INT, Website TEXT(255));
+INSERT INTO Links VALUES (1, 'http://127.0.0.1:18016/');
+INSERT INTO Links VALUES (2, 'http://127.0.0.1:18016/xang-dau');
+INSERT INTO Links VALUES (3, 'http://127.0.0.1:18016/gia-dien');
