@@ -20,6 +20,8 @@ Module Host
             Case "VatLieuNgang" : G8LenCaoJobs.VatLieuNgang(Rest)
             Case "ThongKeThep" : BrivaLiaJobs.ThongKeThep(Rest)
             Case "BaoGia" : BaoGiaJobs.BaoGia(Rest)
+            Case "GiaNL" : CuocVCJobs.GiaNL(Rest)
+            Case "MoIE" : CuocVCJobs.MoIE(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1

@@ -7,7 +7,7 @@ Public Class G8DataTests
     <Fact>
     Sub G8Data_ListsTinhAndChangesARow()
         Dim File As String = JetFiles.App() & "\Templates\Tinh.mdb"
-        Assert.Equal({"MucLuong", "Tinh", "TyLePhuCap"}, cDataProcess.ListTablesInAccessFile(File))
+        Assert.Equal({"Links", "MucLuong", "Tinh", "TyLePhuCap"}, cDataProcess.ListTablesInAccessFile(File))
         Dim Adapter As OleDbDataAdapter = Nothing, Cn As OleDbConnection = Nothing
         Dim Tinh As DataTable = cDataProcess.CreateEditableTable("Tinh", File, Adapter, Cn, "ID", "Where ThuMuc = 'danang'")
         Tinh.Rows(0)("LuongVung") = 5000000.0
