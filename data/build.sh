@@ -15,3 +15,9 @@ find . -name '*.sql' | sort | while read -r f; do
   sqlite3 -bail "$out" < "$f"
   echo "$dst/${f#./}" | sed "s/\.sql$/.mdb/"
 done
+# Workbooks (e.g. CauHinh/BDS.xlsx) are copied as they are.
+find . -name '*.xlsx' | sort | while read -r f; do
+  mkdir -p "$dst/$(dirname "$f")"
+  cp "$f" "$dst/$f"
+  echo "$dst/${f#./}"
+done

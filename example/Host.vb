@@ -19,6 +19,7 @@ Module Host
             Case "ThongKeLenCao" : G8LenCaoJobs.ThongKeLenCao(Rest)
             Case "VatLieuNgang" : G8LenCaoJobs.VatLieuNgang(Rest)
             Case "ThongKeThep" : BrivaLiaJobs.ThongKeThep(Rest)
+            Case "BDS" : DauTuJobs.BDS(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1
