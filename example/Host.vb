@@ -20,6 +20,7 @@ Module Host
             Case "VatLieuNgang" : G8LenCaoJobs.VatLieuNgang(Rest)
             Case "ThongKeThep" : BrivaLiaJobs.ThongKeThep(Rest)
             Case "BDS" : DauTuJobs.BDS(Rest)
+            Case "BaoGia" : BaoGiaJobs.BaoGia(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1
