@@ -19,6 +19,7 @@ Module Host
             Case "ThongKeLenCao" : G8LenCaoJobs.ThongKeLenCao(Rest)
             Case "VatLieuNgang" : G8LenCaoJobs.VatLieuNgang(Rest)
             Case "ThongKeThep" : BrivaLiaJobs.ThongKeThep(Rest)
+            Case "BDS" : DauTuJobs.BDS(Rest)
             Case "BaoGia" : BaoGiaJobs.BaoGia(Rest)
             Case "GiaNL" : CuocVCJobs.GiaNL(Rest)
             Case "MoIE" : CuocVCJobs.MoIE(Rest)
