@@ -184,9 +184,6 @@ Namespace FarPoint.Win.Spread
         Public Event LeftChange As EventHandler(Of LeftChangeEventArgs)
         Public Event SheetTabClick As EventHandler(Of SheetTabClickEventArgs)
 #End Region
-
-        Public Sub SetActiveViewport(SheetIndex As Integer, RowViewportIndex As Integer, ColumnViewportIndex As Integer)
-        End Sub
     End Class
 
     ''' <summary>The sheets of a control; a sheet added gets the control as its owner.</summary>
