@@ -66,7 +66,7 @@ Public Class G8DataTests
         cDataProcess.DeleteTableInAccessFile(Cn, "MucLuong")
         cDataProcess.CloseConnection(Cn)
         cDataProcess.DeleteTableInAccessFile(File, "TyLePhuCap")
-        Assert.Equal({"Tinh"}, cDataProcess.ListTablesInAccessFile(File))
+        Assert.Equal({"Links", "Tinh"}, cDataProcess.ListTablesInAccessFile(File))
     End Sub
 
     ''' <summary>The four CreateEditableTable forms: rows added, changed and deleted reach the file through Update.</summary>
