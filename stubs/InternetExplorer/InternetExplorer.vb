@@ -4,7 +4,7 @@
 ' members 009's cIE sets and reads: Top, Left, MenuBar, Resizable, Visible and Hwnd.
 <Runtime.InteropServices.ComVisible(True), Runtime.InteropServices.ProgId("InternetExplorer.Application")>
 Public Class InternetExplorer
-    Private ReadOnly CuaSo As New Form With {.Text = "about:blank - Internet Explorer", .StartPosition = FormStartPosition.Manual}
+    Private ReadOnly CuaSo As New Form With {.Text = "about:blank - Internet Explorer", .StartPosition = FormStartPosition.Manual, .Size = New Drawing.Size(800, 600)}
     Private ReadOnly ThanhMenu As New MenuStrip With {.Visible = False}
     Private CoMenu As Boolean
 
