@@ -19,6 +19,12 @@ Module Host
             Case "ThongKeLenCao" : G8LenCaoJobs.ThongKeLenCao(Rest)
             Case "VatLieuNgang" : G8LenCaoJobs.VatLieuNgang(Rest)
             Case "ThongKeThep" : BrivaLiaJobs.ThongKeThep(Rest)
+            Case "BuGiaNhienLieu" : NhienLieuJobs.BuGiaNhienLieu(Rest)
+            Case "HienAnCot" : NhienLieuJobs.HienAnCot(Rest)
+            Case "TuyChonKhac" : NhienLieuJobs.TuyChonKhac(Rest)
+            Case "GiaNhienLieu" : NhienLieuJobs.GiaNhienLieu(Rest)
+            Case "PhuCap" : NhienLieuJobs.PhuCap(Rest)
+            Case "LuongCongBo" : NhienLieuJobs.LuongCongBo(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1

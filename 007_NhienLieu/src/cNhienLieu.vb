@@ -931,7 +931,7 @@ Private Function TinhBuGiaNhienLieuLuong1HangMuc(ByRef HM As cHangMuc, ByRef Don
 			WordCongThuc = String.Empty
 			For Rng = 0 To MayThiCong.TongNhienLieu
 				NhienLieu = MayThiCong.NhienLieus(Rng)
-				Dong += Rng
+				If Rng > 0 Then Dong += 1
 				DongBoCuoiNC = Dong
 				cUtilities.ThemDong(shPTVT, Dong)
 				' Fuel codes 1 to TongNL + 1 map to positions 0 to TongNL. Any other code gets red

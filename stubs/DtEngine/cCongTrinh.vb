@@ -78,7 +78,7 @@ Public Class cHangMuc
             Return VatTu(LoaiVatTu.VatLieu)(Index)
         End Get
     End Property
-    ''' <summary>Distinct machines of the tasks' norms.</summary>
+    ''' <summary>Distinct machines of the tasks' norms; "other machines" (a percentage) is no machine.</summary>
     Public ReadOnly Property TongMay() As Integer
         Get
             Return VatTu(LoaiVatTu.Mtc).Count - 1
@@ -94,6 +94,7 @@ Public Class cHangMuc
         For Each CongTac As cCongTac In mCongTacs
             For i As Integer = 0 To CongTac.TongHaoPhiVatTu(Loai)
                 Dim HaoPhi As cHaoPhiDinhMuc = CongTac.HaoPhiVatTu(Loai, i)
+                If Loai = LoaiVatTu.Mtc AndAlso HaoPhi.LaVatTuKhac Then Continue For
                 If Not Ds.Exists(Function(x) x.CungMaTenDonVi(HaoPhi)) Then Ds.Add(HaoPhi)
             Next
         Next

@@ -43,9 +43,18 @@ Public Class cHaoPhiDinhMuc
             AndAlso String.Equals(If(TenVatTu, "").Trim, If(Khac.TenVatTu, "").Trim, StringComparison.OrdinalIgnoreCase) _
             AndAlso String.Equals(If(DonVi, "").Trim, If(Khac.DonVi, "").Trim, StringComparison.OrdinalIgnoreCase)
     End Function
-    ''' <summary>The machine's fuel use (the host fills May); its MaChuan is this norm's.</summary>
+    ''' <summary>The machine's fuel use (the host fills May, with each fuel's norm); its MaChuan is this norm's.</summary>
     Public Function MayThiCong(ByVal HangMuc As cHangMuc, ByVal TenBangNhienLieu As String) As cMayThiCong
         If May.MaChuan Is Nothing Then May.MaChuan = MaChuan
+        ' The fuels take the category's prices of the same code.
+        For i As Integer = 0 To May.TongNhienLieu
+            For j As Integer = 0 To HangMuc.TongNhienLieu
+                If HangMuc.NhienLieus(j).MaSo = May.NhienLieus(i).MaSo Then
+                    May.NhienLieus(i).DonGiaGoc = HangMuc.NhienLieus(j).DonGiaGoc
+                    May.NhienLieus(i).DonGiaHT = HangMuc.NhienLieus(j).DonGiaHT
+                End If
+            Next
+        Next
         Return May
     End Function
 End Class
