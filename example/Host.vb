@@ -25,6 +25,7 @@ Module Host
             Case "GiaNhienLieu" : NhienLieuJobs.GiaNhienLieu(Rest)
             Case "PhuCap" : NhienLieuJobs.PhuCap(Rest)
             Case "LuongCongBo" : NhienLieuJobs.LuongCongBo(Rest)
+            Case "BaoGia" : BaoGiaJobs.BaoGia(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1
