@@ -133,12 +133,12 @@ Public Class frmGiaNL
             ' inclusive.
             SoDong = shGiaNL.GetLastNonEmptyRow(FarPoint.Win.Spread.NonEmptyItemFlag.Data)
 
-            ' Rows are matched by position, not by MaSo, so the table must hold at least as many
-            ' rows as the grid, in the same order.
+            ' Rows are matched by MaSo, so each fuel of the grid must already be in the table.
             For SttDong = 0 To SoDong
-                O_Thu.Rows(SttDong).Item("Ten") = shGiaNL.Cells(SttDong, 1).Text
-                O_Thu.Rows(SttDong).Item("DonVi") = shGiaNL.Cells(SttDong, 2).Text
-                O_Thu.Rows(SttDong).Item("DonGia") = shGiaNL.Cells(SttDong, MoRongCot).Value
+                Dim Hang As DataRow = O_Thu.Select("MaSo = " & CInt(shGiaNL.Cells(SttDong, 0).Value))(0)
+                Hang.Item("Ten") = shGiaNL.Cells(SttDong, 1).Text
+                Hang.Item("DonVi") = shGiaNL.Cells(SttDong, 2).Text
+                Hang.Item("DonGia") = shGiaNL.Cells(SttDong, MoRongCot).Value
             Next SttDong
 
             KQ = Da.Update(O_Thu)
