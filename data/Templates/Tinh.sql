@@ -31,6 +31,6 @@ INSERT INTO TyLePhuCap VALUES (2, 'HaNoi', 'Phụ cấp khu vực', 10, 'C', 1, 
 INSERT INTO TyLePhuCap VALUES (3, 'HaNoi', 'Phụ cấp không ổn định sản xuất', 10, 'CB', 1, 3);
 
 -- The 2020 price table of Hà Nội: its wage levels are the base wages (LuongChungGoc, LuongVungGoc) of 007's sheet.
-INSERT INTO Tinh VALUES (4, 1, 'DG_HaNoi_2020', 'DM_1776', 'VL_HaNoi_2020', 'NC_HaNoi_2020', 'LuongCB_2020',
+INSERT INTO Tinh VALUES (0, 1, 'DG_HaNoi_2020', 'DM_1776', 'VL_HaNoi_2020', 'NC_HaNoi_2020', 'LuongCB_2020',
   'NhomNC_2020', 'M_HaNoi_2020', 'PLV_1776', 'TDVT', 'TDN_1776', 1, '', 'HaNoi', 'Hà Nội', 'D,D,D,D,D,D',
   0, 1, 1490000, 3980000, 1, 1, '', 4);
