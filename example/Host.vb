@@ -27,6 +27,8 @@ Module Host
             Case "LuongCongBo" : NhienLieuJobs.LuongCongBo(Rest)
             Case "BDS" : DauTuJobs.BDS(Rest)
             Case "BaoGia" : BaoGiaJobs.BaoGia(Rest)
+            Case "GiaNL" : CuocVCJobs.GiaNL(Rest)
+            Case "MoIE" : CuocVCJobs.MoIE(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1
