@@ -15,5 +15,11 @@ find . -name '*.sql' | sort | while read -r f; do
   sqlite3 -bail "$out" < "$f"
   echo "$dst/${f#./}" | sed "s/\.sql$/.mdb/"
 done
-# Other files (pictures) are copied as they are.
-find . -type f ! -name '*.sql' ! -name build.sh | while read -r f; do mkdir -p "$dst/$(dirname "$f")"; cp "$f" "$dst/$f"; done
+# Pictures (e.g. CauKien/Img) are copied as they are.
+find . -name '*.png' | while read -r f; do mkdir -p "$dst/$(dirname "$f")"; cp "$f" "$dst/$f"; done
+# Workbooks (e.g. CauHinh/BDS.xlsx) are copied as they are.
+find . -name '*.xlsx' | sort | while read -r f; do
+  mkdir -p "$dst/$(dirname "$f")"
+  cp "$f" "$dst/$f"
+  echo "$dst/${f#./}"
+done
