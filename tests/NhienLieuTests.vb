@@ -69,6 +69,13 @@ Public Class NhienLieuTests
     End Sub
 
     <Fact>
+    Sub PercentageMode_WageDifferenceIsTheHeaderRateTimesTheBaseWage()
+        NL.chkBuPhanTramLuong.Checked = True
+        NL.TinhBuGiaNhienLieuLuongTho()
+        Assert.Equal({0.44, 390346.0, Nothing, 171752.2}, {O(10, 20), O(11, 18), O(11, 19), O(11, 20)})
+    End Sub
+
+    <Fact>
     Sub RulePairMissingInNLMay_ShowsTheMessageAndWritesNothing()
         NL.cbTinhMayTheo.SelectedIndex = 0
         PressWhenShown("Thong bao!", "OK", Sub() NL.TinhBuGiaNhienLieuLuongTho())
@@ -104,6 +111,21 @@ Public Class NhienLieuTests
     End Sub
 
     <Fact>
+    Sub NhapTuyChonKhac_AsksForTheRegionOfAPublishedTable_CancelLeavesTheHostAsItWas()
+        NL.TinhBuGiaNhienLieuLuongTho()
+        Dim DaTinhLai As Boolean = True
+        KhiMo("frmTuyChon", Sub(F)
+                                CType(Ctl(F, "cbLuongHT"), ComboBox).SelectedIndex = 6
+                                CType(Ctl(F, "cbVungHT"), ComboBox).SelectedIndex = -1
+                                CType(Ctl(F, "cmdChapNhan"), Button).PerformClick()
+                                Assert.True(F.Visible)
+                                CType(Ctl(F, "cmdHuyBo"), Button).PerformClick()
+                            End Sub, Sub() NL.NhapTuyChonKhac(DaTinhLai))
+        Assert.False(DaTinhLai)
+        Assert.Equal({"Thông tư 05/2016/TT-BXD", 459000.0}, {NL.cbLuongHT.Text, O(14, 19)})
+    End Sub
+
+    <Fact>
     Sub NhapGiaNhienLieu_SavesEachPriceUnderItsFuelAndUpdatesAllCategories()
         NL.TinhBuGiaNhienLieuLuongTho()
         Dim DaSua As Boolean
@@ -113,6 +135,7 @@ Public Class NhienLieuTests
                               CType(Ctl(F, "cmdChapNhan"), Button).PerformClick()
                           End Sub, Sub() cNhienLieu.NhapGiaNhienLieu(App & NhienLieuJobs.TepGiaNL, NL.CongTrinh, NL.GiaiDoanTinh, 0, DaSua))
         Assert.True(DaSua)
+        Assert.Equal(9999, cNhienLieu.NhapGiaNhienLieu(App & "\x.mdb", NL.CongTrinh, NL.GiaiDoanTinh, 0, DaSua))
         Assert.Equal({21500.0, 21500.0}, {NL.CongTrinh.HangMucs(0).NhienLieus(1).DonGiaHT, NL.CongTrinh.HangMucs(1).NhienLieus(1).DonGiaHT})
         Dim T As DataTable = G8Data.cDataProcess.CreateMoveAbleTable(App & NhienLieuJobs.TepGiaNL, "Select GiaGoc.MaSo, GiaGoc.Ten, GiaGoc.DonGia, GiaHienTai.DonGia From GiaGoc, GiaHienTai Where GiaGoc.MaSo = GiaHienTai.MaSo Order By GiaGoc.MaSo")
         Assert.Equal({"1 Xăng 20000 22500", "2 Diesel 18000 21500", "3 Điện 1800 2100"}, T.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)))
