@@ -17,8 +17,8 @@ find . -name '*.sql' | sort | while read -r f; do
 done
 # Pictures (e.g. CauKien/Img) are copied as they are.
 find . -name '*.png' | while read -r f; do mkdir -p "$dst/$(dirname "$f")"; cp "$f" "$dst/$f"; done
-# Workbooks (e.g. CauHinh/BDS.xlsx) are copied as they are.
-find . -name '*.xlsx' | sort | while read -r f; do
+# Workbooks (e.g. CauHinh/BDS.xlsx, CauHinh/TinhNcMay1134_2015.xls) are copied as they are.
+find . -name '*.xlsx' -o -name '*.xls' | sort | while read -r f; do
   mkdir -p "$dst/$(dirname "$f")"
   cp "$f" "$dst/$f"
   echo "$dst/${f#./}"

@@ -1,0 +1,192 @@
+Imports DuToanEx60
+Imports FarPoint.Win.Spread
+Imports G8Data
+
+Public Class DuToanEx60Tests
+    ''' <summary>Opens the editor on Hà Nội's table Bang as the host does (select mode when Chon); once its form FormName
+    ''' is up, runs Steps on it, then presses Đóng if it is still shown. Message boxes get the button named after their
+    ''' caption in Nut ("caption|button").</summary>
+    Private Shared Sub Mo(ByVal TrinhSua As clsVatLieu, ByVal Bang As String, ByVal App As String, ByVal Chon As Boolean,
+                          ByVal FormName As String, ByVal Steps As Action(Of Form), ParamArray Nut As String())
+        TrinhSua.pErrFileName = App & "\TepTinLoi.text"
+        TrinhSua.pTinhHT = "Hà Nội"
+        TrinhSua.ThuMuc = "HaNoi"
+        TrinhSua.pBangVTHT = Bang
+        TrinhSua.pAppPath = App
+        If Chon Then TrinhSua.HienThiNutChon()
+        Chay(Sub() Assert.Equal(0, TrinhSua.NhapSua()), FormName, Steps, Nut)
+    End Sub
+
+    ''' <summary>Runs Job; runs Steps once on the form FormName when it is shown (a message box it opens is still
+    ''' answered), then presses its Đóng.</summary>
+    Private Shared Sub Chay(ByVal Job As Action, ByVal FormName As String, ByVal Steps As Action(Of Form), ByVal Nut As String())
+        HopThoaiMono.CaiDat()
+        Dim Loi As Exception = Nothing, DaChay As Boolean
+        Dim Poll As New Timer With {.Interval = 100}
+        AddHandler Poll.Tick,
+            Sub()
+                For Each F As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                    If Not F.Visible Then Continue For
+                    For Each Cap As String In Nut
+                        If F.Text = Cap.Split("|"c)(0) Then Dialogs.FindButton(F, Cap.Split("|"c)(1)).PerformClick()
+                    Next
+                    If F.Name = FormName AndAlso Not DaChay AndAlso F.Enabled Then
+                        DaChay = True
+                        F.BeginInvoke(Sub()
+                                          Try
+                                              Steps(F)
+                                          Catch ex As Exception
+                                              Loi = ex
+                                          End Try
+                                          If F.Visible Then NutTrenForm(F, "CmdDong").PerformClick()
+                                      End Sub)
+                    End If
+                Next
+            End Sub
+        Poll.Start()
+        Try
+            Job()
+        Finally
+            Poll.Dispose()
+        End Try
+        If Loi IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(Loi).Throw()
+        Assert.True(DaChay)
+    End Sub
+
+    Private Shared Function NutTrenForm(ByVal F As Form, ByVal Ten As String) As Object
+        Return F.Controls.Find(Ten, True)(0)
+    End Function
+
+    Private Shared Sub Go(ByVal F As Form, ByVal Ten As String, ByVal Chu As String)
+        NutTrenForm(F, Ten).Text = Chu
+    End Sub
+
+    Private Shared Function Luoi(ByVal F As Form, Optional ByVal Ten As String = "grdVT") As SheetView
+        Return CType(NutTrenForm(F, Ten), FpSpread).Sheets(0)
+    End Function
+
+    Private Shared Function Doc(ByVal File As String, ByVal Sql As String) As DataTable
+        Return cDataProcess.CreateMoveAbleTable(File, Sql)
+    End Function
+
+    ''' <summary>The material editor adds a row (code upper-cased, runs of spaces made one), edits it and deletes it;
+    ''' each change is in GiaVL.mdb at once.</summary>
+    <Fact>
+    Sub VatLieu_ThemSuaXoaDong()
+        Dim App As String = JetFiles.App(), Tep As String = App & "\DonGia\HaNoi\GiaVL.mdb"
+        Dim Dong As Func(Of DataRow) = Function() Doc(Tep, "Select TenVT, DGG From VL_HaNoi_2023 Where MSVT = 'V00008'").Rows.Cast(Of DataRow).FirstOrDefault()
+        Mo(New clsVatLieu, "VL_HaNoi_2023", App, False, "frmVL",
+           Sub(F)
+               Assert.Equal(7, Luoi(F).RowCount)
+               Go(F, "txtMS", "v00008") : Go(F, "txtTen", "Thép  tròn D10") : Go(F, "txtDV", "kg") : Go(F, "txtDG", "15000")
+               NutTrenForm(F, "cmdThem").PerformClick()
+               Assert.Equal({"Thép tròn D10", 15000.0}, Dong().ItemArray)
+               Go(F, "txtDG", "16000")
+               NutTrenForm(F, "cmdSua").PerformClick()
+               Assert.Equal(16000.0, Dong()("DGG"))
+               NutTrenForm(F, "cmdXoa").PerformClick()
+           End Sub, "Xác nhận ?|Yes")
+        Assert.Null(Dong())
+        Assert.Equal(7L, Doc(Tep, "Select Count(*) From VL_HaNoi_2023").Rows(0)(0))
+    End Sub
+
+    ''' <summary>Select mode returns the ticked rows (price after VAT ×1.1); shown again with ShowOnly and nothing ticked,
+    ''' it returns the active row.</summary>
+    <Fact>
+    Sub VatLieu_ChonCacDongDanhDau()
+        Dim VL As New clsVatLieu
+        Mo(VL, "VL_HaNoi_2023", JetFiles.App(), True, "frmVL",
+           Sub(F)
+               Luoi(F).Cells(1, 5).Value = True
+               Luoi(F).Cells(5, 5).Value = True
+               NutTrenForm(F, "cmdChon").PerformClick()
+           End Sub)
+        Assert.Equal(1, VL.TongVatTuChon)
+        Assert.Equal({"V00002", "Cát vàng", "m3"}, {VL.VatTuChon(0).MaSo, VL.VatTuChon(0).TenVatTu, VL.VatTuChon(0).DonVi})
+        Assert.Equal(350000.0, VL.VatTuChon(0).DgGoc)
+        Assert.Equal(385000.0, VL.VatTuChon(0).DgSauVAT, 6)
+        Assert.Equal("V00006", VL.VatTuChon(1).MaSo)
+        Chay(Sub() VL.ShowOnly(), "frmVL",
+             Sub(F)
+                 Luoi(F).Cells(1, 5).Value = False
+                 Luoi(F).Cells(5, 5).Value = False
+                 Luoi(F).ActiveRowIndex = 3
+                 NutTrenForm(F, "cmdChon").PerformClick()
+             End Sub, {})
+        Assert.Equal(0, VL.TongVatTuChon)
+        Assert.Equal("V00004", VL.VatTuChon(0).MaSo)
+        VL.Destructor()
+    End Sub
+
+    ''' <summary>The filter box keeps the rows whose active column holds any comma-separated term, or all of them with
+    ''' "Tìm từ trong từ".</summary>
+    <Fact>
+    Sub VatLieu_LocTheoCot()
+        Mo(New clsVatLieu, "VL_HaNoi_2023", JetFiles.App(), False, "frmVL",
+           Sub(F)
+               Luoi(F).ActiveColumnIndex = 1
+               Dim TuTrongTu As CheckBox = NutTrenForm(F, "chkTuTrongTu")
+               TuTrongTu.Checked = True
+               Go(F, "txtLocTheoCot", "xi, 1x2")
+               TuTrongTu.Checked = False
+               Assert.Equal(2, Luoi(F).RowCount)
+               Assert.Equal({"V00001", "V00004"}, {Luoi(F).Cells(0, 0).Text, Luoi(F).Cells(1, 0).Text})
+               TuTrongTu.Checked = True
+               Assert.Equal(0, Luoi(F).RowCount)
+               Go(F, "txtLocTheoCot", "xi, pc30")
+               TuTrongTu.Checked = False : TuTrongTu.Checked = True
+               Assert.Equal(1, Luoi(F).RowCount)
+           End Sub)
+    End Sub
+
+    ''' <summary>The labour editor adds a rate to the province's own GiaNC.mdb (sPath part 4 "C").</summary>
+    <Fact>
+    Sub NhanCong_ThemDong()
+        Dim App As String = JetFiles.App()
+        Mo(New clsNhanCong, "NC_HaNoi_2023", App, False, "frmNC",
+           Sub(F)
+               Assert.Equal(2, Luoi(F).RowCount)
+               Go(F, "txtMS", "N1407") : Go(F, "txtTen", "Nhân công bậc 4,0/7") : Go(F, "txtDV", "công")
+               Go(F, "txtDG", "270000") : Go(F, "txtMaChuan", "")
+               NutTrenForm(F, "cmdThem").PerformClick()
+           End Sub)
+        Assert.Equal(270000.0, Doc(App & "\DonGia\HaNoi\GiaNC.mdb", "Select DGG From NC_HaNoi_2023 Where MSVT = 'N1407'").Rows(0)(0))
+    End Sub
+
+    ''' <summary>"Cập nhật từ giá ca máy tính toán" takes the wage (column 13) and the shift price (column 17, a formula)
+    ''' of the workbook's third sheet by standard code; a machine without a standard code gets 0.</summary>
+    <Fact>
+    Sub May_CapNhatTuBangTinh()
+        Dim App As String = JetFiles.App()
+        Mo(New clsMay, "M_HaNoi_2023", App, False, "frmMay",
+           Sub(F) NutTrenForm(F, "cmdCapNhatTuGiaCaMayTinh").PerformClick(), "Xác nhận ?|Yes", "Thông báo !|OK")
+        Dim Bang As DataTable = Doc(App & "\DonGia\HaNoi\GiaM.mdb", "Select MSVT, LuongTho, DGG From M_HaNoi_2023 Order By MSVT")
+        Assert.Equal({"M0101", 280000.0, 420000.0}, Bang.Rows(0).ItemArray)
+        Assert.Equal({"M0201", 250000.0, 320000.0}, Bang.Rows(1).ItemArray)
+        Assert.Equal({"M0301", 0.0, 0.0}, Bang.Rows(2).ItemArray)
+    End Sub
+
+    ''' <summary>sPath gives one letter a kind ("D" shared); materials and unit prices are always the province's own, and
+    ''' shared labour and machine prices have folders of their own.</summary>
+    <Fact>
+    Sub DungChung_XacDinhTenTep()
+        Assert.True(clsVatLieu.DungChung("C, D ,C", clsVatLieu.eLoaiCSDL.PLVua))
+        Assert.False(clsVatLieu.DungChung("C,D,C", clsVatLieu.eLoaiCSDL.TDVT))
+        Assert.False(clsVatLieu.DungChung("D,D,D,D,D,D,D,D", clsVatLieu.eLoaiCSDL.VatLieu))
+        Dim VL As New clsVatLieu With {.DuongDan = "C:\App", .ThuMuc = "HaNoi"}
+        Assert.Equal("C:\App\DinhMuc\GiaNC\GiaNC.mdb", VL.XacDinhTenTep(True, clsVatLieu.eLoaiCSDL.NhanCong))
+        Assert.Equal("C:\App\DonGia\HaNoi\GiaNC.mdb", VL.XacDinhTenTep(False, clsVatLieu.eLoaiCSDL.NhanCong))
+        Assert.Equal("C:\App\DinhMuc\DinhMuc\DinhMuc.mdb", VL.XacDinhTenTep(True, clsVatLieu.eLoaiCSDL.DinhMuc))
+        Assert.Equal("C:\App\DonGia\HaNoi\GiaVL.mdb", VL.XacDinhTenTep(True, clsVatLieu.eLoaiCSDL.VatLieu))
+    End Sub
+
+    ''' <summary>A code gets a dot after its two-letter prefix (three for MT and TN), unless it has one already.</summary>
+    <Fact>
+    Sub ThemDauChamVaoMaSo()
+        For Each Ma As String() In {({"AB1234", "AB.1234"}), ({"mta123", "mta.123"}), ({"AF.111", "AF.111"}), ({"TN1", "TN1"}), ({"AB", "AB"})}
+            Dim MaSo As String = Ma(0)
+            clsDonGia.ThemDauChamVaoMaSo(MaSo)
+            Assert.Equal(Ma(1), MaSo)
+        Next
+    End Sub
+End Class
