@@ -21,6 +21,8 @@ Module Host
             Case "ThongKeThep" : BrivaLiaJobs.ThongKeThep(Rest)
             Case "BDS" : DauTuJobs.BDS(Rest)
             Case "BaoGia" : BaoGiaJobs.BaoGia(Rest)
+            Case "InTrang", "ThietLapTrang", "TieuDe", "HopThoaiIn" : FarPointExJobs.InAn(args(0), Rest)
+            Case "MayIn" : FarPointExJobs.MayIn(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1

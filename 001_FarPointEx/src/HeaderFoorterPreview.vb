@@ -1,3 +1,4 @@
+Namespace Print
 Public Class HeaderFoorterPreview
     Inherits Panel
     Private StrLeft As String = String.Empty
@@ -141,3 +142,4 @@ Public Class HeaderFoorterPreview
         MyBase.Dispose(disposing)
     End Sub
 End Class
+End Namespace

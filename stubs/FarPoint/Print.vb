@@ -119,17 +119,17 @@ Namespace FarPoint.Win.Spread
         End Function
 
         Private Sub Layout()
-            Dim LastRow = Sheet.RowCount - 1, LastCol = Sheet.ColumnCount - 1
+            Dim FirstRow = 0, FirstCol = 0, LastRow = Sheet.RowCount - 1, LastCol = Sheet.ColumnCount - 1
+            If Info.PrintType = PrintType.CellRange Then
+                If Info.RowStart >= 0 Then FirstRow = Info.RowStart
+                If Info.RowEnd >= 0 Then LastRow = Math.Min(Info.RowEnd, LastRow)
+                If Info.ColStart >= 0 Then FirstCol = Info.ColStart
+                If Info.ColEnd >= 0 Then LastCol = Math.Min(Info.ColEnd, LastCol)
+            End If
+            ' UseMax: no further than the last row and column holding data.
             If Info.UseMax Then
                 LastRow = Math.Min(LastRow, Sheet.GetLastNonEmptyRow(NonEmptyItemFlag.Data))
                 LastCol = Math.Min(LastCol, Sheet.GetLastNonEmptyColumn(NonEmptyItemFlag.Data))
-            End If
-            Dim FirstRow = 0, FirstCol = 0
-            If Info.PrintType = PrintType.CellRange Then
-                If Info.RowStart >= 0 Then FirstRow = Info.RowStart
-                If Info.RowEnd >= 0 Then LastRow = Math.Min(Info.RowEnd, Sheet.RowCount - 1)
-                If Info.ColStart >= 0 Then FirstCol = Info.ColStart
-                If Info.ColEnd >= 0 Then LastCol = Math.Min(Info.ColEnd, Sheet.ColumnCount - 1)
             End If
             Dim Rows = Visible(True, FirstRow, LastRow), Cols = Visible(False, FirstCol, LastCol)
             Dim RepRows = If(Info.RepeatRowStart >= 0 AndAlso Info.RepeatRowEnd >= Info.RepeatRowStart, Visible(True, Info.RepeatRowStart, Math.Min(Info.RepeatRowEnd, Sheet.RowCount - 1)), New List(Of Integer))

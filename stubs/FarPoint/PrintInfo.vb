@@ -37,10 +37,10 @@ Namespace FarPoint.Win.Spread
         Public Property PrintType As PrintType
         Public Property PageOrder As PrintPageOrder
         Public Property Centering As Centering
-        Public Property RowStart As Integer
-        Public Property RowEnd As Integer
-        Public Property ColStart As Integer
-        Public Property ColEnd As Integer
+        Public Property RowStart As Integer = -1
+        Public Property RowEnd As Integer = -1
+        Public Property ColStart As Integer = -1
+        Public Property ColEnd As Integer = -1
         Public Property RepeatRowStart As Integer = -1
         Public Property RepeatRowEnd As Integer = -1
         Public Property RepeatColStart As Integer = -1

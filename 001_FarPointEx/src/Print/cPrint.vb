@@ -76,9 +76,9 @@ Friend Class cCommon
     Public Shared Function StringVung(ByVal Row As Integer, ByVal RowCount As Integer, ByVal Column As Integer, ByVal ColumCount As Integer, ByVal Fp As FpSpread) As String
         Dim StrVung As String = String.Empty
         If Row = -1 And Column = -1 Then
-            StrVung = "$A$1:$" & Fp.ActiveSheet.Columns(Fp.ActiveSheet.ColumnCount - 1).Label & "$" & Fp.ActiveSheet.ColumnCount
+            StrVung = "$A$1:$" & Fp.ActiveSheet.Columns(Fp.ActiveSheet.ColumnCount - 1).Label & "$" & Fp.ActiveSheet.RowCount
         ElseIf Row = -1 Then
-            StrVung = "$" & Fp.ActiveSheet.Columns(Column).Label & "$1:$" & Fp.ActiveSheet.Columns(Column + ColumCount - 1).Label & "$" & Fp.ActiveSheet.ColumnCount
+            StrVung = "$" & Fp.ActiveSheet.Columns(Column).Label & "$1:$" & Fp.ActiveSheet.Columns(Column + ColumCount - 1).Label & "$" & Fp.ActiveSheet.RowCount
         ElseIf Column = -1 Then
             StrVung = "$A$" & Row + 1 & ":$" & Fp.ActiveSheet.Columns(Fp.ActiveSheet.ColumnCount - 1).Label & "$" & Row + RowCount
         Else

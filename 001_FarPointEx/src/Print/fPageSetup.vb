@@ -167,6 +167,7 @@ Public Class fPageSetup
             .BestFitCols = ChkLamVuaDongCot.Checked
             ' One check box drives both best-fit flags. Int reads back only BestFitCols.
             .BestFitRows = ChkLamVuaDongCot.Checked
+            .UseSmartPrint = Not RdoChiemTyLe.Checked
             If RdoChiemTyLe.Checked Then
                 ' The percent becomes a factor; for example, 150 gives 1.5. In this branch
                 ' SmartPrintPagesWide/Tall keep their old values.
@@ -182,6 +183,7 @@ Public Class fPageSetup
             .RowEnd = Vung.RowEnd
             .ColStart = Vung.ColumnStart
             .ColEnd = Vung.ColumnEnd
+            .PrintType = PrintType.CellRange
             ' Only the row fields of the parsed range are used for repeat rows, and only the
             ' column fields for repeat columns.
             Vung = cCommon.PhanTichString(TxtRRows.Text, Fp)
@@ -227,6 +229,7 @@ Public Class fPageSetup
             If .ZoomFactor >= 0.1 Then NumTyle.Value = CDec(.ZoomFactor * 100) Else NumTyle.Value = 100
             ' NumLamVua, NumMoRong and NumSoTrangDT have a minimum of 1. A value outside their
             ' range makes the setter throw.
+            If .UseSmartPrint Then RadioButton4.Checked = True
             NumLamVua.Value = .SmartPrintPagesWide
             NumMoRong.Value = .SmartPrintPagesTall
             NumSoTrangDT.Value = .FirstPageNumber
