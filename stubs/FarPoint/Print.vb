@@ -138,8 +138,12 @@ Namespace FarPoint.Win.Spread
             Dim RoomW = Body.Width * 96 / 100, RoomH = Body.Height * 96 / 100
             Zoom = If(Info.ZoomFactor > 0, Info.ZoomFactor, 1)
             If Info.UseSmartPrint Then
-                Dim w = RowHeaderWidth() + Size(False, Cols), h = ColumnHeaderHeight() + Size(True, Rows)
-                Zoom = Math.Min(1, Math.Min(RoomW * Math.Max(1, Info.SmartPrintPagesWide) / Math.Max(1, w), RoomH * Math.Max(1, Info.SmartPrintPagesTall) / Math.Max(1, h)))
+                Dim Wide = Math.Max(1, Info.SmartPrintPagesWide), Tall = Math.Max(1, Info.SmartPrintPagesTall)
+                ' Each page but the first, and the first too when the area starts after them, repeats the rows (columns).
+                Dim w = (RowHeaderWidth() + Size(False, RepCols)) * Wide + Size(False, Cols), h = (ColumnHeaderHeight() + Size(True, RepRows)) * Tall + Size(True, Rows)
+                If Cols.Count > 0 AndAlso RepCols.Count > 0 AndAlso Cols(0) <= RepCols.Max Then w -= Size(False, RepCols)
+                If Rows.Count > 0 AndAlso RepRows.Count > 0 AndAlso Rows(0) <= RepRows.Max Then h -= Size(True, RepRows)
+                Zoom = 0.999F * Math.Min(1, Math.Min(RoomW * Wide / Math.Max(1, w), RoomH * Tall / Math.Max(1, h)))
             End If
             Dim RowBands = Bands(True, Rows, RepRows, RoomH / Zoom - ColumnHeaderHeight())
             Dim ColBands = Bands(False, Cols, RepCols, RoomW / Zoom - RowHeaderWidth())
