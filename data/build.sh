@@ -15,3 +15,5 @@ find . -name '*.sql' | sort | while read -r f; do
   sqlite3 -bail "$out" < "$f"
   echo "$dst/${f#./}" | sed "s/\.sql$/.mdb/"
 done
+# Other files (pictures) are copied as they are.
+find . -type f ! -name '*.sql' ! -name build.sh | while read -r f; do mkdir -p "$dst/$(dirname "$f")"; cp "$f" "$dst/$f"; done

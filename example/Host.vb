@@ -19,6 +19,18 @@ Module Host
             Case "ThongKeLenCao" : G8LenCaoJobs.ThongKeLenCao(Rest)
             Case "VatLieuNgang" : G8LenCaoJobs.VatLieuNgang(Rest)
             Case "ThongKeThep" : BrivaLiaJobs.ThongKeThep(Rest)
+            Case "ChietTinh" : MoRongJobs.ChietTinh(Rest)
+            Case "NoiSuyXa" : MoRongJobs.NoiSuyXa(Rest)
+            Case "HienHM" : MoRongJobs.HienHM(Rest)
+            Case "XoaHangMuc" : MoRongJobs.XoaHangMuc(Rest)
+            Case "DiChuyenHM" : MoRongJobs.DiChuyenHM(Rest)
+            Case "ThemHangMuc" : MoRongJobs.ThemHangMuc(Rest)
+            Case "DoiXiCatDat" : MoRongJobs.DoiXiCatDat(Rest)
+            Case "CapNhatDinhMuc" : MoRongJobs.CapNhatDinhMuc(Rest)
+            Case "TachVT" : MoRongJobs.TachVT(Rest)
+            Case "MatKhau" : MoRongJobs.MatKhau(Rest)
+            Case "MatKhauMoi" : MoRongJobs.MatKhauMoi(Rest)
+            Case "AutoUpdate" : MoRongJobs.AutoUpdate(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1

@@ -24,7 +24,7 @@ Public Class frmNoiSuyLapDatXa
     ' Công lao động
     Private SoCong As Double
     ' Nhóm nhân công lao động
-    Private Nhom As Char
+    Private Nhom As String
 
     ' Chuỗi mô tả công thức nội suy
     Private CongThucNoiSuy As String
