@@ -49,6 +49,8 @@ Module Host
             Case "MayIn" : FarPointExJobs.MayIn(Rest)
             Case "GiaNL" : CuocVCJobs.GiaNL(Rest)
             Case "MoIE" : CuocVCJobs.MoIE(Rest)
+            Case "LinkExcel" : LinkExcelJobs.LinkExcel(Rest)
+            Case "NhanCongThuc" : LinkExcelJobs.NhanCongThuc(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1

@@ -69,6 +69,8 @@ Namespace FarPoint.Win.Spread
                         Else
                             Sheet.Cells(R, Item.ColumnIndex).Value = CellValue(Item, If(Item.CellType = XCellType.Formula, Item.CachedFormulaResultType, Item.CellType))
                         End If
+                        ' Text that wraps in the workbook wraps in the grid.
+                        If Not DataOnly AndAlso Item.CellStyle IsNot Nothing AndAlso Item.CellStyle.WrapText Then Sheet.Cells(R, Item.ColumnIndex).CellType = New CellType.GeneralCellType With {.WordWrap = True}
                     Next
                 Next
                 If DataOnly Then Continue For
