@@ -148,7 +148,7 @@ Namespace FarPoint.Win.Spread
                             Cell.SetCellValue(Value.ToString())
                         End If
                         If DataOnly OrElse Source.Font Is Nothing Then Continue For
-                        Dim Key = Source.Font.Name & "|" & Source.Font.SizeInPoints & "|" & CInt(Source.Font.Style)
+                        Dim Key = Source.Font.Name & "|" & Source.Font.SizeInPoints & "|" & CInt(Source.Font.Style) & "|" & CInt(Source.HorizontalAlignment)
                         Dim Style As ICellStyle = Nothing
                         If Not Styles.TryGetValue(Key, Style) Then
                             Dim Font = Book.CreateFont()
@@ -161,6 +161,7 @@ Namespace FarPoint.Win.Spread
                             Style = Book.CreateCellStyle()
                             Style.SetFont(Font)
                             Style.WrapText = True
+                            Style.Alignment = CType({0, 1, 2, 3, 5, 7}(CInt(Source.HorizontalAlignment)), HorizontalAlignment)
                             Styles(Key) = Style
                         End If
                         Cell.CellStyle = Style
@@ -170,6 +171,12 @@ Namespace FarPoint.Win.Spread
                 If DataOnly Then Continue For
                 For C = 0 To Math.Min(Sheet.ColumnCount, 255) - 1
                     Target.SetColumnWidth(C, CInt(Math.Min(255, Sheet.Columns(C).Width / 7.0) * 256))
+                    If Not Sheet.Columns(C).Visible Then Target.SetColumnHidden(C, True)
+                Next
+                For R = 0 To LastRow
+                    Dim Row = If(Target.GetRow(R), Target.CreateRow(R))
+                    Row.HeightInPoints = Sheet.Rows(R).Height * 0.75F
+                    If Not Sheet.Rows(R).Visible Then Row.ZeroHeight = True
                 Next
             Next
             Try
