@@ -251,17 +251,19 @@ Namespace FarPoint.Win.Spread
         ''' <summary>Draws a header (top edge at Y) or a footer (bottom edge at Y).</summary>
         Private Sub DrawHeaderFooter(g As Graphics, Text As String, Y As Single, IsFooter As Boolean, Page As Integer)
             Dim Secs = Sections(Text, Info.FirstPageNumber + Page, Pages.Count)
+            Dim Fmt = CType(StringFormat.GenericTypographic.Clone(), StringFormat)
+            Fmt.FormatFlags = Fmt.FormatFlags Or StringFormatFlags.MeasureTrailingSpaces
             For s = 0 To 2
                 Dim ls = Lines(Secs(s)), Total As Single = 0
                 For Each l In ls : Total += LineHeight(l) : Next
                 Dim Top = If(IsFooter, Y - Total, Y)
                 For Each l In ls
                     Dim w As Single = 0
-                    For Each r In l : w += g.MeasureString(r.Text, r.Font, PointF.Empty, StringFormat.GenericTypographic).Width : Next
+                    For Each r In l : w += g.MeasureString(r.Text, r.Font, PointF.Empty, Fmt).Width : Next
                     Dim x = If(s = 0, Body.Left, If(s = 1, (PaperW - w) / 2, Body.Right - w))
                     For Each r In l
-                        g.DrawString(r.Text, r.Font, Brushes.Black, x, Top, StringFormat.GenericTypographic)
-                        x += g.MeasureString(r.Text, r.Font, PointF.Empty, StringFormat.GenericTypographic).Width
+                        g.DrawString(r.Text, r.Font, Brushes.Black, x, Top, Fmt)
+                        x += g.MeasureString(r.Text, r.Font, PointF.Empty, Fmt).Width
                     Next
                     Top += LineHeight(l)
                 Next
