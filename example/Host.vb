@@ -45,6 +45,8 @@ Module Host
             Case "LuongCongBo" : NhienLieuJobs.LuongCongBo(Rest)
             Case "BDS" : DauTuJobs.BDS(Rest)
             Case "BaoGia" : BaoGiaJobs.BaoGia(Rest)
+            Case "InTrang", "ThietLapTrang", "TieuDe", "HopThoaiIn" : FarPointExJobs.InAn(args(0), Rest)
+            Case "MayIn" : FarPointExJobs.MayIn(Rest)
             Case "GiaNL" : CuocVCJobs.GiaNL(Rest)
             Case "MoIE" : CuocVCJobs.MoIE(Rest)
             Case Else
