@@ -40,6 +40,7 @@ Public Class TdsServer
             Loop
         Catch Ex As SocketException
         Catch Ex As ObjectDisposedException
+        Catch Ex As InvalidOperationException
         End Try
     End Sub
 
