@@ -15,9 +15,13 @@ find . -name '*.sql' | sort | while read -r f; do
   sqlite3 -bail "$out" < "$f"
   echo "$dst/${f#./}" | sed "s/\.sql$/.mdb/"
 done
+# Pictures (e.g. CauKien/Img) are copied as they are.
+find . -name '*.png' | while read -r f; do mkdir -p "$dst/$(dirname "$f")"; cp "$f" "$dst/$f"; done
 # Workbooks (e.g. CauHinh/BDS.xlsx) are copied as they are.
 find . -name '*.xlsx' | sort | while read -r f; do
   mkdir -p "$dst/$(dirname "$f")"
   cp "$f" "$dst/$f"
   echo "$dst/${f#./}"
 done
+# Text files (e.g. CauHinh/AutoUpdate.txt) are copied as they are.
+find . -name '*.txt' | while read -r f; do mkdir -p "$dst/$(dirname "$f")"; cp "$f" "$dst/$f"; done
