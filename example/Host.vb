@@ -47,6 +47,9 @@ Module Host
             Case "BaoGia" : BaoGiaJobs.BaoGia(Rest)
             Case "GiaNL" : CuocVCJobs.GiaNL(Rest)
             Case "MoIE" : CuocVCJobs.MoIE(Rest)
+            Case "DichBo" : CuocVCJobs.DichBo(Rest)
+            Case "TaiLen" : CuocVCJobs.TaiLen(Rest)
+            Case "KiemTraTaiCuocVC" : CuocVCJobs.KiemTraTaiCuocVC(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1

@@ -196,8 +196,12 @@ Public Class Window
         CuaSo().Size = New Drawing.Size(width, height)
     End Sub
 
+    ''' <summary>Fills the screen's available area: chromium's own maximize needs a window manager, which Xvfb lacks.</summary>
     Public Sub Maximize()
-        CuaSo().Maximize()
+        Dim Cs = CuaSo()
+        Dim Man = CType(Trinh.Driver.ExecuteScript("return [screen.availLeft, screen.availTop, screen.availWidth, screen.availHeight];"), IList(Of Object))
+        Cs.Position = New Drawing.Point(CInt(Man(0)), CInt(Man(1)))
+        Cs.Size = New Drawing.Size(CInt(Man(2)), CInt(Man(3)))
     End Sub
 
     Public ReadOnly Property Title As String
