@@ -2,7 +2,9 @@
 ' on 127.0.0.1 (port 18016 by default) answers, by the request's host name, with a plain page for each site
 ' (translate.google.com: Translate.html; muasamcong.mpi.gov.vn: the bidding form Bidding.html). The browser reaches it
 ' through the Selenium stand-in's HostResolverRules; the sites' https is served with a self-signed certificate made at
-' start (the browser runs with --ignore-certificate-errors), plain http on the same port.
+' start (the browser runs with --ignore-certificate-errors), plain http on the same port. Asked by any other name (the
+' vendor's server, DiaChi = http://127.0.0.1:18016) it serves the driver downloads Setup/ChromeDriver_Win32.zip and
+' Setup/ChromeDriver.zip, made from this machine's chromium-driver.
 ' Usage: WebSites.exe [PORT]
 Imports System.Net
 Imports System.Net.Sockets
@@ -11,6 +13,8 @@ Imports System.Security.Cryptography.X509Certificates
 
 Public Module WebSites
     Public Const CongMacDinh As Integer = 18016
+    ''' <summary>The driver the vendor's zips carry.</summary>
+    Public TrinhDieuKhien As String = "/usr/bin/chromedriver"
     Private ChungChi As X509Certificate2
 
     Function Main(ByVal args As String()) As Integer
@@ -70,6 +74,18 @@ Public Module WebSites
         End Try
     End Sub
 
+    ''' <summary>The vendor's driver download: a zip holding this machine's chromium-driver under the name given.</summary>
+    Private Function NenTrinhDieuKhien(ByVal TenMuc As String) As Byte()
+        Using Chep As New IO.MemoryStream
+            Using Nen As New IO.Compression.ZipArchive(Chep, IO.Compression.ZipArchiveMode.Create)
+                Using Vao = Nen.CreateEntry(TenMuc).Open(), Nguon = IO.File.OpenRead(TrinhDieuKhien)
+                    Nguon.CopyTo(Vao)
+                End Using
+            End Using
+            Return Chep.ToArray()
+        End Using
+    End Function
+
     Private Sub TraLoi(ByVal Luong As IO.Stream)
         Dim Doc As New IO.StreamReader(Luong, Text.Encoding.ASCII)
         Dim Dong As String = Doc.ReadLine()
@@ -87,12 +103,16 @@ Public Module WebSites
         End Select
         Dim Than As Byte() = Text.Encoding.UTF8.GetBytes("Not found")
         Dim TrangThai As String = "404 Not Found", Kieu As String = "text/plain"
+        Dim DuongDan As String = If(Dong.Split(" "c).Length > 1, Dong.Split(" "c)(1), "")
         If Trang IsNot Nothing AndAlso Dong.StartsWith("GET ") AndAlso Not Dong.Contains("favicon") Then
             Using Nguon = GetType(WebSites).Assembly.GetManifestResourceStream(Trang), Chep As New IO.MemoryStream
                 Nguon.CopyTo(Chep)
                 Than = Chep.ToArray()
             End Using
             TrangThai = "200 OK" : Kieu = "text/html; charset=utf-8"
+        ElseIf Trang Is Nothing AndAlso (DuongDan = "/Setup/ChromeDriver_Win32.zip" OrElse DuongDan = "/Setup/ChromeDriver.zip") Then
+            Than = NenTrinhDieuKhien(If(DuongDan.Contains("_Win32"), "chromedriver-win32/", "") & "ChromeDriver.exe")
+            TrangThai = "200 OK" : Kieu = "application/zip"
         End If
         Dim Dau As Byte() = Text.Encoding.ASCII.GetBytes("HTTP/1.1 " & TrangThai & vbCrLf & "Content-Type: " & Kieu & vbCrLf &
                                                         "Content-Length: " & Than.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
