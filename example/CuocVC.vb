@@ -104,4 +104,17 @@ Module CuocVCJobs
         Dim Driver As String = IO.Path.Combine(args(0), "ChromeDriver.exe")
         If IO.File.Exists(Driver) Then Console.WriteLine("ChromeDriver.exe: " & New IO.FileInfo(Driver).Length & " bytes")
     End Sub
+
+    ''' <summary>
+    ''' Host TaiExcel FILE — the browser on the bidding page, then frmTaiExcel over the workbook FILE (MoTepExcel); the
+    ''' quantity and price columns and the rows are chosen on the form; prints the page's amounts and total.
+    ''' </summary>
+    Sub TaiExcel(ByVal args As String())
+        Dim Oto As New cCuocOto
+        Dim PhuongTien As Object = Nothing
+        Console.WriteLine("ThuDichChuyen: " & Oto.ThuDichChuyen(PhuongTien) & " " & Oto.NoiDungVC)
+        Oto.VanChuyenOtoExcel(IO.Path.GetDirectoryName(args(0)), args(0))
+        Console.WriteLine("Trang web: " & String.Join(", ", DocTrangDauThau(PhuongTien)))
+        CType(PhuongTien, Selenium.WebDriver).Quit()
+    End Sub
 End Module

@@ -49,6 +49,7 @@ Module Host
             Case "MoIE" : CuocVCJobs.MoIE(Rest)
             Case "DichBo" : CuocVCJobs.DichBo(Rest)
             Case "TaiLen" : CuocVCJobs.TaiLen(Rest)
+            Case "TaiExcel" : CuocVCJobs.TaiExcel(Rest)
             Case "KiemTraTaiCuocVC" : CuocVCJobs.KiemTraTaiCuocVC(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))

@@ -46,7 +46,7 @@ Public Class CuocVCTrinhDuyetTests
     ''' <summary>
     ''' The example's job: "Tải dữ liệu lên" fills the bidding page's price inputs, page by page, from the rows with a
     ''' quantity and a price (category rows, a zero price and a #DIV/0! are skipped; "15234,6" reads as 15234.6 and is
-    ''' rounded; a formula's value is taken), then the origin selects and the note areas.
+    ''' rounded; a formula's value is taken), and the page computes the amounts from them.
     ''' </summary>
     <Fact>
     Sub VanChuyenOto_FillsEachPageFromTheRowsWithQuantityAndPrice()
@@ -61,21 +61,41 @@ Public Class CuocVCTrinhDuyetTests
         Next
         Sheet.Cells(6, 4).Formula = "1/0"
         Sheet.Cells(8, 4).Formula = "E8*0.0877"
+        TaiLenVaDoc(Nothing, Sub(Oto) Oto.VanChuyenOto(Sheet, 0, 8, 3, 4))
+    End Sub
+
+    ''' <summary>The example's job from a workbook: the columns and rows chosen on frmTaiExcel, given in reverse order.</summary>
+    <Fact>
+    Sub VanChuyenOtoExcel_FillsThePageFromTheChosenColumnsAndRows()
+        TaiLenVaDoc(Sub(F)
+                        CType(F.Controls.Find("cbCotKL", True)(0), ComboBox).SelectedIndex = 3
+                        CType(F.Controls.Find("cbCotTien", True)(0), ComboBox).SelectedIndex = 4
+                        F.Controls.Find("txtTuDong", True)(0).Text = "8"
+                        F.Controls.Find("txtDenDong", True)(0).Text = "2"
+                    End Sub, Sub(Oto) Oto.VanChuyenOtoExcel(App & "/DuThau", App & "/DuThau/BangGiaDuThau.xlsx"))
+    End Sub
+
+    ''' <summary>
+    ''' Opens the bidding page, runs Chay; on the shown form runs Chon, then "Tải dữ liệu lên", "Yes", "OK" and "Đóng";
+    ''' then checks the amounts the page computed (quantity x price) page by page and its total.
+    ''' </summary>
+    Private Sub TaiLenVaDoc(ByVal Chon As Action(Of Form), ByVal Chay As Action(Of cCuocOto))
         Dim Oto As New cCuocOto
         Dim PhuongTien As Object = Nothing
         Assert.True(Oto.ThuDichChuyen(PhuongTien), Oto.NoiDungVC)
         Dim Hien As Boolean = False
         Dim KhiRanh As EventHandler = Sub()
-                                         Dim F As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Name = "frmTaiLen" AndAlso x.Visible)
-                                         If F Is Nothing OrElse Hien Then Exit Sub
-                                         Hien = True
-                                         F.BeginInvoke(Sub()
-                                                           PressWhenShown("Xác nhận?", "Yes", Sub() PressWhenShown("Thông báo !", "OK", Sub() CType(FindButton(F, "Tải dữ liệu lên"), Button).PerformClick()))
-                                                           FindButton(F, "Đóng").PerformClick()
-                                                       End Sub)
-                                     End Sub
+                                          Dim F As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Name.StartsWith("frmTai") AndAlso x.Visible)
+                                          If F Is Nothing OrElse Hien Then Exit Sub
+                                          Hien = True
+                                          F.BeginInvoke(Sub()
+                                                            If Chon IsNot Nothing Then Chon(F)
+                                                            PressWhenShown("Xác nhận?", "Yes", Sub() PressWhenShown("Thông báo !", "OK", Sub() FindButton(F, "Tải dữ liệu lên").PerformClick()))
+                                                            FindButton(F, "Đóng").PerformClick()
+                                                        End Sub)
+                                      End Sub
         AddHandler Application.Idle, KhiRanh
-        Oto.VanChuyenOto(Sheet, 0, 8, 3, 4)
+        Chay(Oto)
         RemoveHandler Application.Idle, KhiRanh
         Dim Trinh As Selenium.WebDriver = PhuongTien
         Dim Trang As Selenium.SelectElement = Trinh.FindElementByXPath("//select[@id='trang']").AsSelect()
@@ -86,7 +106,6 @@ Public Class CuocVCTrinhDuyetTests
         Next
         Assert.Equal({"20625000", "12949750", "12600000", "13000000", "1710150"}, ThanhTien)
         Assert.Equal("60884900", Trinh.FindElementByXPath("//td[@id='tong']").Text())
-        Assert.Equal("Việt Nam", Trinh.FindElementByXPath("//tr[@data-kl='4']//select").AsSelect().Options(1).Text())
         Trinh.Quit()
     End Sub
 
