@@ -45,12 +45,16 @@ Module Host
             Case "LuongCongBo" : NhienLieuJobs.LuongCongBo(Rest)
             Case "BDS" : DauTuJobs.BDS(Rest)
             Case "BaoGia" : BaoGiaJobs.BaoGia(Rest)
+            Case "InTrang", "ThietLapTrang", "TieuDe", "HopThoaiIn" : FarPointExJobs.InAn(args(0), Rest)
+            Case "MayIn" : FarPointExJobs.MayIn(Rest)
             Case "GiaNL" : CuocVCJobs.GiaNL(Rest)
             Case "MoIE" : CuocVCJobs.MoIE(Rest)
             Case "DichBo" : CuocVCJobs.DichBo(Rest)
             Case "TaiLen" : CuocVCJobs.TaiLen(Rest)
             Case "TaiExcel" : CuocVCJobs.TaiExcel(Rest)
             Case "KiemTraTaiCuocVC" : CuocVCJobs.KiemTraTaiCuocVC(Rest)
+            Case "LinkExcel" : LinkExcelJobs.LinkExcel(Rest)
+            Case "NhanCongThuc" : LinkExcelJobs.NhanCongThuc(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1
