@@ -49,6 +49,10 @@ Module Host
             Case "MayIn" : FarPointExJobs.MayIn(Rest)
             Case "GiaNL" : CuocVCJobs.GiaNL(Rest)
             Case "MoIE" : CuocVCJobs.MoIE(Rest)
+            Case "DichBo" : CuocVCJobs.DichBo(Rest)
+            Case "TaiLen" : CuocVCJobs.TaiLen(Rest)
+            Case "TaiExcel" : CuocVCJobs.TaiExcel(Rest)
+            Case "KiemTraTaiCuocVC" : CuocVCJobs.KiemTraTaiCuocVC(Rest)
             Case "LinkExcel" : LinkExcelJobs.LinkExcel(Rest)
             Case "NhanCongThuc" : LinkExcelJobs.NhanCongThuc(Rest)
             Case Else
