@@ -23,3 +23,5 @@ find . -name '*.xlsx' -o -name '*.xls' | sort | while read -r f; do
   cp "$f" "$dst/$f"
   echo "$dst/${f#./}"
 done
+# Text files (e.g. CauHinh/AutoUpdate.txt) are copied as they are.
+find . -name '*.txt' | while read -r f; do mkdir -p "$dst/$(dirname "$f")"; cp "$f" "$dst/$f"; done
