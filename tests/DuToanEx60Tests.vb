@@ -4,8 +4,8 @@ Imports G8Data
 
 Public Class DuToanEx60Tests
     ''' <summary>Opens the editor on Hà Nội's table Bang as the host does (select mode when Chon); once its form FormName
-    ''' is up, runs Steps on it, then presses Đóng if it is still shown. Message boxes get the button named after their
-    ''' caption in Nut ("caption|button").</summary>
+    ''' is up, runs Steps on it, then presses Đóng if it is still shown, and ends it (not in select mode: the caller reads
+    ''' the choice first). Message boxes get the button named after their caption in Nut ("caption|button").</summary>
     Private Shared Sub Mo(ByVal TrinhSua As clsVatLieu, ByVal Bang As String, ByVal App As String, ByVal Chon As Boolean,
                           ByVal FormName As String, ByVal Steps As Action(Of Form), ParamArray Nut As String())
         TrinhSua.pErrFileName = App & "\TepTinLoi.text"
@@ -15,6 +15,7 @@ Public Class DuToanEx60Tests
         TrinhSua.pAppPath = App
         If Chon Then TrinhSua.HienThiNutChon()
         Chay(Sub() Assert.Equal(0, TrinhSua.NhapSua()), FormName, Steps, Nut)
+        If Not Chon Then TrinhSua.Destructor()
     End Sub
 
     ''' <summary>Runs Job; runs Steps once on the form FormName when it is shown (a message box it opens is still
