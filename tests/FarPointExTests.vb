@@ -9,10 +9,18 @@ Public Class FarPointExTests
         Dim Cu As String() = If(IO.Directory.Exists(ThuMuc), IO.Directory.GetFiles(ThuMuc), {})
         Job()
         For i As Integer = 1 To 100
-            If IO.Directory.Exists(ThuMuc) AndAlso IO.Directory.GetFiles(ThuMuc).Except(Cu).Any() Then Threading.Thread.Sleep(500) : Exit For
+            If IO.Directory.Exists(ThuMuc) AndAlso IO.Directory.GetFiles(ThuMuc).Except(Cu).Any() AndAlso HangDoiTrong() Then Threading.Thread.Sleep(500) : Exit For
             Threading.Thread.Sleep(200)
         Next
         Return If(IO.Directory.Exists(ThuMuc), IO.Directory.GetFiles(ThuMuc).Except(Cu).ToArray(), {})
+    End Function
+
+    ''' <summary>True when CUPS holds no unfinished job, so the queue reads idle again.</summary>
+    Private Shared Function HangDoiTrong() As Boolean
+        Dim P As Process = Process.Start(New ProcessStartInfo("lpstat", "-o") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim Ra As String = P.StandardOutput.ReadToEnd()
+        P.WaitForExit()
+        Return Ra.Trim() = ""
     End Function
 
     Private Shared Function O(ByVal F As Form, ByVal Ten As String) As Object
