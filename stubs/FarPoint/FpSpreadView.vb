@@ -437,6 +437,11 @@ Namespace FarPoint.Win.Spread
             Return MyBase.IsInputKey(keyData)
         End Function
 
+        ''' <summary>Characters typed on the grid go to its cells: a button's mnemonic needs Alt.</summary>
+        Protected Overrides Function IsInputChar(charCode As Char) As Boolean
+            Return True
+        End Function
+
         Private CtrlShortcut As Boolean
 
         Protected Overrides Sub OnPreviewKeyDown(e As PreviewKeyDownEventArgs)
