@@ -1324,7 +1324,7 @@ ErrorHandler:
         Dim ChuoiTop As String
         Dim TenTinh As String = cbTinh.Text.Trim
         NapCacBangCSDL()
-        KQ = MessageBox.Show("Bạn có chắc chắn tính toán lại toàn bộ đơn giá hiện tại ( " & TenBangDonGia & _
+        KQ = MessageBox.Show("Bạn có chắc chắn tính toán lại toàn bộ đơn giá hiện tại ( " & TenBangVT & _
          " ) của tỉnh " & TenTinh & " dựa trên : " & vbCrLf & _
          "Định mức : " & TenBangDinhMuc & vbCrLf & _
          "Bảng giá VL : " & TenBangVatLieu & vbCrLf & _
@@ -1356,12 +1356,12 @@ ErrorHandler:
                 If TuMa <> String.Empty AndAlso DenMa <> String.Empty Then
                     GhiCSDL = True
                     ChiGanDM = True
-                    Sql = "Select * From [" & TenBangDonGia & _
+                    Sql = "Select * From [" & TenBangVT & _
                     "] Where MSCV = '" & Replace(TuMa, "'", "''") & "'"
                     KQ = cDataProcess.CreateReadOnlyTable(TenTepVT, Rd, CnVT, Sql, False)
                     If Rd.HasRows Then
                         cDataProcess.CloseTable(Rd, True)
-                        Sql = "Select * From [" & TenBangDonGia & _
+                        Sql = "Select * From [" & TenBangVT & _
                         "] Where MSCV = '" & Replace(DenMa, "'", "''") & "'"
                         KQ = cDataProcess.CreateReadOnlyTable(TenTepVT, Rd, CnVT, Sql, False)
                         If Not Rd.HasRows Then
@@ -1551,7 +1551,7 @@ ErrorHandler:
     ''' nothing is saved here.
     ''' </summary>
     Private Function LayCongTacTuDinhMuc(ByRef Cn As OleDbConnection) As Integer
-        Dim GanDM As String = "Select Distinct MSDM Into DG From [" & TenBangDonGia & _
+        Dim GanDM As String = "Select Distinct MSDM Into DG From [" & TenBangVT & _
         "] In '" & TenTepVT & "'"
         Dim CmdGhi As OleDbCommand = New OleDbCommand(GanDM, Cn)
         KQ = CmdGhi.ExecuteNonQuery()
