@@ -5,43 +5,56 @@ Imports G8Data
 Public Class DuToanEx60Tests
     ''' <summary>Opens the editor on Hà Nội's table Bang as the host does (select mode when Chon); once its form FormName
     ''' is up, runs Steps on it, then presses Đóng if it is still shown, and ends it (not in select mode: the caller reads
-    ''' the choice first). Message boxes get the button named after their caption in Nut ("caption|button").</summary>
+    ''' the choice first). Khac answers the other forms: "caption|button" presses that button of a message box, a
+    ''' Tuple (form name, steps) runs the steps on that form.</summary>
     Private Shared Sub Mo(ByVal TrinhSua As clsVatLieu, ByVal Bang As String, ByVal App As String, ByVal Chon As Boolean,
-                          ByVal FormName As String, ByVal Steps As Action(Of Form), ParamArray Nut As String())
+                          ByVal FormName As String, ByVal Steps As Action(Of Form), ParamArray Khac As Object())
         TrinhSua.pErrFileName = App & "\TepTinLoi.text"
         TrinhSua.pTinhHT = "Hà Nội"
         TrinhSua.ThuMuc = "HaNoi"
         TrinhSua.pBangVTHT = Bang
         TrinhSua.pAppPath = App
         If Chon Then TrinhSua.HienThiNutChon()
-        Chay(Sub() Assert.Equal(0, TrinhSua.NhapSua()), FormName, Steps, Nut)
+        Chay(Sub() Assert.Equal(0, TrinhSua.NhapSua()), FormName, Steps, Khac)
         If Not Chon Then TrinhSua.Destructor()
     End Sub
 
-    ''' <summary>Runs Job; runs Steps once on the form FormName when it is shown (a message box it opens is still
-    ''' answered), then presses its Đóng.</summary>
-    Private Shared Sub Chay(ByVal Job As Action, ByVal FormName As String, ByVal Steps As Action(Of Form), ByVal Nut As String())
+    ''' <summary>Runs Job; runs Steps on the form FormName when it is shown, then presses its Đóng; answers the forms of
+    ''' Khac (see Mo) each time they are shown, also while Steps waits on them.</summary>
+    Private Shared Sub Chay(ByVal Job As Action, ByVal FormName As String, ByVal Steps As Action(Of Form), ByVal Khac As Object())
         HopThoaiMono.CaiDat()
-        Dim Loi As Exception = Nothing, DaChay As Boolean
+        Dim Buoc As New Dictionary(Of String, Action(Of Form))
+        Dim DaChay As Boolean
+        Buoc(FormName) = Sub(F)
+                             DaChay = True
+                             Steps(F)
+                             If F.Visible Then NutTrenForm(F, "CmdDong").PerformClick()
+                         End Sub
+        For Each K As Object In Khac
+            If TypeOf K Is String Then
+                Dim Nut As String() = K.Split("|"c)
+                Buoc(Nut(0)) = Sub(F) Dialogs.FindButton(F, Nut(1)).PerformClick()
+            Else
+                Buoc(K.Item1) = K.Item2
+            End If
+        Next
+        Dim Loi As Exception = Nothing, DangChay As New HashSet(Of Form)
         Dim Poll As New Timer With {.Interval = 100}
         AddHandler Poll.Tick,
             Sub()
+                DangChay.RemoveWhere(Function(F) Not F.Visible)
                 For Each F As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                    If Not F.Visible Then Continue For
-                    For Each Cap As String In Nut
-                        If F.Text = Cap.Split("|"c)(0) Then Dialogs.FindButton(F, Cap.Split("|"c)(1)).PerformClick()
-                    Next
-                    If F.Name = FormName AndAlso Not DaChay AndAlso F.Enabled Then
-                        DaChay = True
-                        F.BeginInvoke(Sub()
-                                          Try
-                                              Steps(F)
-                                          Catch ex As Exception
-                                              Loi = ex
-                                          End Try
-                                          If F.Visible Then NutTrenForm(F, "CmdDong").PerformClick()
-                                      End Sub)
-                    End If
+                    Dim B As Action(Of Form) = Nothing
+                    If Not F.Visible OrElse Not F.Enabled OrElse DangChay.Contains(F) Then Continue For
+                    If Not Buoc.TryGetValue(F.Name, B) AndAlso Not Buoc.TryGetValue(F.Text, B) Then Continue For
+                    DangChay.Add(F)
+                    F.BeginInvoke(Sub()
+                                      Try
+                                          B(F)
+                                      Catch ex As Exception
+                                          If Loi Is Nothing Then Loi = ex
+                                      End Try
+                                  End Sub)
                 Next
             End Sub
         Poll.Start()
@@ -113,7 +126,7 @@ Public Class DuToanEx60Tests
                  Luoi(F).Cells(5, 5).Value = False
                  Luoi(F).ActiveRowIndex = 3
                  NutTrenForm(F, "cmdChon").PerformClick()
-             End Sub, {})
+             End Sub, New Object() {})
         Assert.Equal(0, VL.TongVatTuChon)
         Assert.Equal("V00004", VL.VatTuChon(0).MaSo)
         VL.Destructor()
