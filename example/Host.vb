@@ -19,6 +19,12 @@ Module Host
             Case "ThongKeLenCao" : G8LenCaoJobs.ThongKeLenCao(Rest)
             Case "VatLieuNgang" : G8LenCaoJobs.VatLieuNgang(Rest)
             Case "ThongKeThep" : BrivaLiaJobs.ThongKeThep(Rest)
+            Case "TuDienNhom" : DuToanTuDienJobs.TuDienNhom(Rest)
+            Case "ThamChieu" : DuToanTuDienJobs.ThamChieu(Rest)
+            Case "PhuLucVua" : DuToanTuDienJobs.PhuLucVua(Rest)
+            Case "TuDienVatTu" : DuToanTuDienJobs.TuDienVatTu(Rest)
+            Case "ChonMaChuan" : DuToanTuDienJobs.ChonMaChuan(Rest)
+            Case "MucLuc" : DuToanTuDienJobs.MucLuc(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1

@@ -1,0 +1,22 @@
+-- DinhMuc/DinhMuc/NLMay.mdb: the wage rules (LuatTinhLuong) and machine rules (LuatTinhMay), each naming its list of
+-- standard labour codes (MaNC, TenNC) or machine codes (MaChuan, TenMay).
+CREATE TABLE LuatTinhLuong (STT INT, Luat TEXT(100) COLLATE NOCASE, TenBangDanhSachNC TEXT(50) COLLATE NOCASE);
+INSERT INTO LuatTinhLuong VALUES (1, 'Nghị định 205/2004/NĐ-CP', 'DsNC_205_2004');
+INSERT INTO LuatTinhLuong VALUES (3, 'Thông tư 05/2016/TT-BXD', 'DsNC_05_2016');
+CREATE TABLE DsNC_205_2004 (MaNC TEXT(20) COLLATE NOCASE, TenNC TEXT(255) COLLATE NOCASE);
+INSERT INTO DsNC_205_2004 VALUES ('N1.3507', 'Nhân công bậc 3,5/7 - Nhóm I');
+INSERT INTO DsNC_205_2004 VALUES ('N1.4007', 'Nhân công bậc 4,0/7 - Nhóm I');
+INSERT INTO DsNC_205_2004 VALUES ('B4.0', 'Thợ lặn bậc 4,0/4');
+CREATE TABLE DsNC_05_2016 (MaNC TEXT(20) COLLATE NOCASE, TenNC TEXT(255) COLLATE NOCASE);
+INSERT INTO DsNC_05_2016 VALUES ('N3.3507', 'Nhân công bậc 3,5/7 - Nhóm 3');
+INSERT INTO DsNC_05_2016 VALUES ('N3.4007', 'Nhân công bậc 4,0/7 - Nhóm 3');
+INSERT INTO DsNC_05_2016 VALUES ('B2.0', 'Thợ lặn bậc 2,0/4');
+CREATE TABLE LuatTinhMay (STT INT, Luat TEXT(100) COLLATE NOCASE, TenBangDanhSachMay TEXT(50) COLLATE NOCASE);
+INSERT INTO LuatTinhMay VALUES (1, 'Thông tư 06/2010/TT-BXD', 'DsMay_06_2010');
+INSERT INTO LuatTinhMay VALUES (2, 'Định mức 1134/QĐ-BXD', 'DsMay_1134_2015');
+CREATE TABLE DsMay_06_2010 (MaChuan TEXT(20) COLLATE NOCASE, TenMay TEXT(255) COLLATE NOCASE);
+INSERT INTO DsMay_06_2010 VALUES ('M101.0101', 'Máy đào một gầu bánh xích 0,4 m3');
+INSERT INTO DsMay_06_2010 VALUES ('M103.0201', 'Máy trộn bê tông 250 lít');
+CREATE TABLE DsMay_1134_2015 (MaChuan TEXT(20) COLLATE NOCASE, TenMay TEXT(255) COLLATE NOCASE);
+INSERT INTO DsMay_1134_2015 VALUES ('M101.0102', 'Máy đào một gầu bánh xích 0,8 m3');
+INSERT INTO DsMay_1134_2015 VALUES ('M104.0101', 'Máy đầm dùi 1,5 kW');
