@@ -25,6 +25,8 @@ Module Host
             Case "TuDienVatTu" : DuToanTuDienJobs.TuDienVatTu(Rest)
             Case "ChonMaChuan" : DuToanTuDienJobs.ChonMaChuan(Rest)
             Case "MucLuc" : DuToanTuDienJobs.MucLuc(Rest)
+            Case "BDS" : DauTuJobs.BDS(Rest)
+            Case "BaoGia" : BaoGiaJobs.BaoGia(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1
