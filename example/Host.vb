@@ -8,6 +8,7 @@ Module Host
             Return 1
         End If
         Dim Rest As String() = args.Skip(1).ToArray()
+        MonoDialogs.Install()
         Select Case args(0)
             Case "ErrHandler" : VelvaDorJobs.ErrHandler(Rest)
             Case "TaiFile" : G8BaseJobs.TaiFile(Rest)

@@ -315,7 +315,7 @@ Public Class cChonMaChuan
         '
     End Sub
 
-    Private Sub cbLuat_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbLuat.TextChanged
+    Private Sub cbLuat_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbLuat.SelectedIndexChanged
         HienVatTu()
     End Sub
 

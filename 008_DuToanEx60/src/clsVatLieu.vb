@@ -932,7 +932,7 @@ ErrorHandler:
             ' After a successful edit, the next row can be loaded at once and the price box
             ' focused for quick successive entry.
             If ChkTiep IsNot Nothing AndAlso ChkTiep.Checked Then CmdNext_Click(Nothing, Nothing)
-            If txtDG IsNot Nothing AndAlso txtDG.Enabled And txtDG.Visible Then KQ = txtDG.Focus()
+            If txtDG IsNot Nothing AndAlso txtDG.Enabled AndAlso txtDG.Visible Then KQ = txtDG.Focus()
         End If
 
 ErrorHandler:

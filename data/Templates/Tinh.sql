@@ -1,7 +1,7 @@
 -- Templates/Tinh.mdb: the provinces' reference table (Tinh), the current wage levels (MucLuong) and the allowance
 -- rates (TyLePhuCap). Text is compared without regard to case, as Jet compares it.
 CREATE TABLE Tinh (
-  STT INT, Loai INT, TenDG TEXT(50) COLLATE NOCASE, TenDM TEXT(50) COLLATE NOCASE,
+  STT INT, Loai TEXT(10) COLLATE NOCASE, TenDG TEXT(50) COLLATE NOCASE, TenDM TEXT(50) COLLATE NOCASE,
   TenGiaVL TEXT(50) COLLATE NOCASE, TenGiaNC TEXT(50) COLLATE NOCASE, TenLuongCB TEXT(50) COLLATE NOCASE,
   TenNhomNC TEXT(50) COLLATE NOCASE, TenGiaM TEXT(50) COLLATE NOCASE, TenPLV TEXT(50) COLLATE NOCASE,
   TenTDVT TEXT(50) COLLATE NOCASE, TdNhom TEXT(50) COLLATE NOCASE, LoaiDinhMuc INT, So_BH TEXT(50) COLLATE NOCASE,
@@ -19,7 +19,7 @@ INSERT INTO Tinh VALUES (3, 1, 'DG_HoChiMinh_2023', 'DM_1776', 'VL_HoChiMinh_202
   'NhomNC_2023', 'M_HoChiMinh_2023', 'PLV_1776', 'TDVT', 'TDN_1776', 1, '', 'HoChiMinh', 'Hồ Chí Minh', 'D,D,D,D,D,D',
   0, 1, 1800000, 4680000, 1, 1, '', 3);
 INSERT INTO Tinh VALUES (2, 1, 'DG_HaNoi_2023', 'DM_1776', 'VL_HaNoi_2023', 'NC_HaNoi_2023', 'LuongCB_2023',
-  'NhomNC_2023', 'M_HaNoi_2023', 'PLV_1776', 'TDVT', 'TDN_HaNoi', 1, '', 'HaNoi', 'Hà Nội', 'D,D,D,D,D,T',
+  'NhomNC_2023', 'M_HaNoi_2023', 'PLV_1776', 'TDVT', 'TDN_HaNoi', 1, '', 'HaNoi', 'Hà Nội', 'C,D,D,C,C,T',
   1, 1, 1800000, 4680000, 1, 1, '', 4);
 
 CREATE TABLE MucLuong (LuongChung DOUBLE, LuongVung DOUBLE, SoNgay INT);
