@@ -26,8 +26,16 @@ Module Host
             Case "TuDienVatTu" : DuToanTuDienJobs.TuDienVatTu(Rest)
             Case "ChonMaChuan" : DuToanTuDienJobs.ChonMaChuan(Rest)
             Case "MucLuc" : DuToanTuDienJobs.MucLuc(Rest)
+            Case "BuGiaNhienLieu" : NhienLieuJobs.BuGiaNhienLieu(Rest)
+            Case "HienAnCot" : NhienLieuJobs.HienAnCot(Rest)
+            Case "TuyChonKhac" : NhienLieuJobs.TuyChonKhac(Rest)
+            Case "GiaNhienLieu" : NhienLieuJobs.GiaNhienLieu(Rest)
+            Case "PhuCap" : NhienLieuJobs.PhuCap(Rest)
+            Case "LuongCongBo" : NhienLieuJobs.LuongCongBo(Rest)
             Case "BDS" : DauTuJobs.BDS(Rest)
             Case "BaoGia" : BaoGiaJobs.BaoGia(Rest)
+            Case "GiaNL" : CuocVCJobs.GiaNL(Rest)
+            Case "MoIE" : CuocVCJobs.MoIE(Rest)
             Case Else
                 Console.WriteLine("Unknown job: " & args(0))
                 Return 1
