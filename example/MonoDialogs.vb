@@ -17,7 +17,7 @@ Module MonoDialogs
         AddHandler Application.Idle, AddressOf EnableForms
     End Sub
 
-    Private Sub EnableForms(ByVal sender As Object, ByVal e As EventArgs)
+    Sub EnableForms(ByVal sender As Object, ByVal e As EventArgs)
         Dim Held As New ArrayList
         For Each F As Form In Application.OpenForms
             Dim List As ArrayList = TryCast(DisabledBy.GetValue(F), ArrayList)

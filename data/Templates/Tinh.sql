@@ -20,7 +20,7 @@ INSERT INTO Tinh VALUES (3, 1, 'DG_HoChiMinh_2023', 'DM_1776', 'VL_HoChiMinh_202
   0, 1, 1800000, 4680000, 1, 1, '', 3);
 INSERT INTO Tinh VALUES (2, 1, 'DG_HaNoi_2023', 'DM_1776', 'VL_HaNoi_2023', 'NC_HaNoi_2023', 'LuongCB_2023',
   'NhomNC_2023', 'M_HaNoi_2023', 'PLV_1776', 'TDVT', 'TDN_HaNoi', 1, '', 'HaNoi', 'Hà Nội', 'C,D,D,C,C,T',
-  1, 1, 1800000, 4680000, 1, 1, '', 4);
+  1, 1, 1800000, 4680000, 1, 1, '', 5);
 
 CREATE TABLE MucLuong (LuongChung DOUBLE, LuongVung DOUBLE, SoNgay INT);
 INSERT INTO MucLuong VALUES (1800000, 4680000, 26);
