@@ -121,4 +121,36 @@ Public Class DuToanTuDienTests
         Assert.Equal("AK", Doc(Tep, "Select MaChuong From TDN_1776 Where Ma = 'AK' And Loai = 1").Rows(0)(0))
         Assert.Equal(0, Doc(Tep, "Select * From TDN_Moi").Rows.Count)
     End Sub
+    ''' <summary>A section is added under the current chapter; deleting a chapter takes its sections and groups with it.</summary>
+    <Fact>
+    Sub TuDienNhom_SectionUnderChapter_ChapterDeleteTakesItsRows()
+        Khi("frmTDN", Sub(F)
+                          O(Of ComboBox)(F, "cbChuong").SelectedIndex = 1
+                          Bam(F, "CmdThemMuc")
+                          Bam(F, "cmdThemChuong")
+                          Assert.Equal(2, O(Of ComboBox)(F, "cbChuong").Items.Count)
+                          Bam(F, "cmdDong")
+                      End Sub)
+        Khi("frmCM", Sub(F)
+                         Assert.Equal(2, O(Of FpSpread)(F, "grdCM").ActiveSheet.RowCount)
+                         O(Of TextBox)(F, "txtMa").Text = "AB.3"
+                         O(Of TextBox)(F, "txtTen").Text = "Đào đá"
+                         Bam(F, "cmdThem")
+                         Bam(F, "cmdDong")
+                     End Sub)
+        Khi("frmCM", Sub(F)
+                         O(Of FpSpread)(F, "grdCM").ActiveSheet.ActiveRowIndex = 1
+                         Bam(F, "cmdXoa")
+                         Bam(F, "cmdDong")
+                     End Sub)
+        Khi("Xác nhận ?", Sub(F) Tra(F, "Yes"))
+        Chay(Sub()
+                 Dim TDN As New clsTuDienNhom
+                 TDN.DsFonts = New ComboBox().Items
+                 TDN.pAppPath = App
+                 TDN.NhapSuaTuDienNhom()
+                 TDN.Destructor()
+             End Sub)
+        Assert.Equal(0, Doc("\DinhMuc\DinhMuc\TdNhom.mdb", "Select Ma From TDN_1776 Where MaChuong = 'AB'").Rows.Count)
+    End Sub
 End Class

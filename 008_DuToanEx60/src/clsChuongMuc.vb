@@ -574,12 +574,11 @@ ErrorHandler:
         '---Cap nhat CSDL
         If Loai = clsTuDienNhom.eChungLoai.Chuong Then
             ' Chapter rows keep their code in MaChuong and section rows keep theirs in MaMuc (see
-            ' ThemSuaChuongMuc), so the match uses that column plus Loai.
+            ' ThemSuaChuongMuc), so matching that column also takes the rows filed under them.
             sSQL = "Delete * From " & TenBangTDN & " Where MaChuong = ?"
         ElseIf Loai = clsTuDienNhom.eChungLoai.Muc Then
             sSQL = "Delete * From " & TenBangTDN & " Where MaMuc = ?"
         End If
-        sSQL = sSQL & " And Loai = " & CType(Loai, Byte)
         command1 = New OleDb.OleDbCommand(sSQL, CnTDN)
         command1.Parameters.AddWithValue("@Ma", If(MaCX, String.Empty))
         Loi = command1.ExecuteNonQuery
