@@ -153,4 +153,45 @@ Public Class DuToanTuDienTests
              End Sub)
         Assert.Equal(0, Doc("\DinhMuc\DinhMuc\TdNhom.mdb", "Select Ma From TDN_1776 Where MaChuong = 'AB'").Rows.Count)
     End Sub
+    Private Shared Sub Phim(ByVal Luoi As Control, ByVal Key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Luoi, {New KeyEventArgs(Key)})
+    End Sub
+
+    ''' <summary>The reference table: a row's sPath parts in its check boxes and back; a new province with a table picked from a file.</summary>
+    <Fact>
+    Sub ThamChieu_EditsRowAndAddsProvince()
+        Khi("frmTinh", Sub(F)
+                           Dim Luoi = O(Of FpSpread)(F, "grdVT")
+                           Assert.Equal(3, Luoi.ActiveSheet.RowCount)
+                           Phim(Luoi, Keys.Down) : Phim(Luoi, Keys.Down)
+                           Assert.Equal({False, True, True, False, False, False}, {"chkDM", "chkPLV", "chkTDVT", "chkNC", "chkMay", "chkTDNhom"}.Select(Function(C) O(Of CheckBox)(F, C).Checked))
+                           O(Of TextBox)(F, "txtLuongVung").Text = "4800000"
+                           Bam(F, "cmdSua")
+                           Bam(F, "cmdThemTinh")
+                           Bam(F, "cmdTdNhom")
+                           Assert.Equal("TDN_1776", O(Of TextBox)(F, "TxtTdNhom").Text)
+                           Bam(F, "cmdThem")
+                           Bam(F, "CmdDong")
+                       End Sub)
+        Khi("frmThemTinh", Sub(F)
+                               O(Of TextBox)(F, "TxtTinh").Text = "Hải Phòng"
+                               O(Of TextBox)(F, "TxtThuMuc").Text = "HaiPhong"
+                               Bam(F, "CmdCN")
+                           End Sub)
+        Khi("Tên tệp Từ điển nhóm cần mở ?", Sub(F)
+                                                  F.Controls.OfType(Of ComboBox).First(Function(C) C.DropDownStyle = ComboBoxStyle.DropDown).Text = App & "/DinhMuc/DinhMuc/TdNhom.mdb"
+                                                  Tra(F, "Open")
+                                              End Sub)
+        Khi("frmChon", Sub(F) Bam(F, "cmdCN"))
+        Chay(Sub()
+                 Dim TC As New clsReferences
+                 TC.pTinhHT = "Hà Nội"
+                 TC.pAppPath = App
+                 TC.NhapSua()
+                 TC.Destructor()
+             End Sub)
+        Dim Tinh As DataTable = Doc("\Templates\Tinh.mdb", "Select ThuMuc, Ten_Tinh, TdNhom, sPath, LuongVung, STT From Tinh Where ID = 5 Or ThuMuc = 'HaiPhong' Order By ID")
+        Assert.Equal({"HaNoi", "Hà Nội", "TDN_HaNoi", "T,D,D,T,T,T", "4800000"}, Tinh.Rows(0).ItemArray.Take(5).Select(Function(V) V.ToString))
+        Assert.Equal({"HaiPhong", "Hải Phòng", "TDN_1776", "T,T,T,T,T,T", "0", "1"}, Tinh.Rows(1).ItemArray.Select(Function(V) V.ToString))
+    End Sub
 End Class
