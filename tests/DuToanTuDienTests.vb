@@ -194,4 +194,153 @@ Public Class DuToanTuDienTests
         Assert.Equal({"HaNoi", "Hà Nội", "TDN_HaNoi", "T,D,D,T,T,T", "4800000"}, Tinh.Rows(0).ItemArray.Take(5).Select(Function(V) V.ToString))
         Assert.Equal({"HaiPhong", "Hải Phòng", "TDN_1776", "T,T,T,T,T,T", "0", "1"}, Tinh.Rows(1).ItemArray.Select(Function(V) V.ToString))
     End Sub
+    Private Function PLV(ByVal Ma As String, ByVal Chon As Boolean) As clsPLV
+        PLV = New clsPLV
+        PLV.pBangVTHT = "PLV_1776"
+        PLV.pTinhHT = "Hà Nội"
+        PLV.MaPLVHienTai = Ma
+        PLV.pAppPath = App
+        If Chon Then PLV.HienThiNutChon()
+        PLV.NhapSua()
+    End Function
+
+    ''' <summary>The mortar appendix: a quantity changed in the code's materials is saved; as a picker it returns the chosen code.</summary>
+    <Fact>
+    Sub PhuLucVua_SavesMaterialsAndPicksCode()
+        Khi("frmPLV", Sub(F)
+                          Dim HP As SheetView = O(Of FpSpread)(F, "grdHP").ActiveSheet
+                          Assert.Equal({"V00001", "Xi măng PC30", "kg", "V00002", "Cát vàng"}, {HP.Cells(0, 0).Text, HP.Cells(0, 1).Text, HP.Cells(0, 2).Text, HP.Cells(1, 0).Text, HP.Cells(1, 1).Text})
+                          HP.Cells(0, 3).Value = 400
+                          Bam(F, "cmdSua")
+                          Bam(F, "CmdDong")
+                      End Sub)
+        Khi("frmPLV", Sub(F)
+                          Phim(O(Of FpSpread)(F, "grdVT"), Keys.Up)
+                          Bam(F, "cmdChon")
+                      End Sub)
+        Dim Chon As clsPLV = Nothing
+        Chay(Sub()
+                 PLV("C1234", False).Destructor()
+                 Chon = PLV("C1234", True)
+             End Sub)
+        Assert.Equal({"0", "B1213", "Vữa xi măng cát mịn ML>2, mác 75", "m3"}, {Chon.TongVatTuChon.ToString, Chon.VatTuChon(0).MaSo, Chon.VatTuChon(0).TenVatTu, Chon.VatTuChon(0).DonVi})
+        Chon.Destructor()
+        Dim Bang As DataTable = Doc("\DinhMuc\DinhMuc\PLVua.mdb", "Select MaVT, HP, STT From PLV_1776 Where MSPLV = 'C1234' Order By STT")
+        Assert.Equal({"V00001", "V00002", "V00004", "V00003"}, Bang.Rows.Cast(Of DataRow).Select(Function(R) R("MaVT").ToString))
+        Assert.Equal(400.0, Bang.Rows(0)("HP"))
+    End Sub
+
+    ''' <summary>Opened with no code to go back to, the first code's materials are shown, and Sửa keeps them.</summary>
+    <Fact>
+    Sub PhuLucVua_OpenedWithoutCode_SuaKeepsMaterials()
+        Khi("frmPLV", Sub(F)
+                          Assert.Equal("V00001", O(Of FpSpread)(F, "grdHP").ActiveSheet.Cells(0, 0).Text)
+                          Bam(F, "cmdSua")
+                          Bam(F, "CmdDong")
+                      End Sub)
+        Chay(Sub() PLV(Nothing, False).Destructor())
+        Assert.Equal(3, Doc("\DinhMuc\DinhMuc\PLVua.mdb", "Select MaVT From PLV_1776 Where MSPLV = 'B1213'").Rows.Count)
+    End Sub
+
+    ''' <summary>The material dictionary: a row changed and a row added, with their numbers.</summary>
+    <Fact>
+    Sub TuDienVatTu_EditsAndAddsMaterial()
+        Khi("frmTDVT", Sub(F)
+                           Assert.Equal({"V00001", "Xi măng PC30", "XM"}, {O(Of TextBox)(F, "txtMS").Text, O(Of TextBox)(F, "txtTen").Text, O(Of TextBox)(F, "txtNhom").Text})
+                           O(Of TextBox)(F, "txtNhom").Text = "XMPC"
+                           Bam(F, "cmdSua")
+                           For Each Ten_GiaTri In {"txtMS|V00009", "txtTen|Thép tròn D10", "txtDV|kg", "txtTyTrong|8", "txtBacHang|2", "txtNhom|THEP"}
+                               O(Of TextBox)(F, Ten_GiaTri.Split("|"c)(0)).Text = Ten_GiaTri.Split("|"c)(1)
+                           Next
+                           Bam(F, "cmdThem")
+                           Bam(F, "CmdDong")
+                       End Sub)
+        Chay(Sub()
+                 Dim TDVT As New clsTDVT
+                 TDVT.pBangVTHT = "TDVT"
+                 TDVT.pTinhHT = "Hà Nội"
+                 TDVT.pAppPath = App
+                 TDVT.NhapSua()
+                 TDVT.Destructor()
+             End Sub)
+        Dim Bang As DataTable = Doc("\DinhMuc\DinhMuc\TDVT.mdb", "Select * From TDVT Where MSVT In ('V00001', 'V00009') Order By MSVT")
+        Assert.Equal("XMPC", Bang.Rows(0)("Nhom"))
+        Assert.Equal({"V00009", "Thép tròn D10", "kg", "8", "2", "THEP"}, Bang.Rows(1).ItemArray.Select(Function(V) V.ToString))
+    End Sub
+
+    ''' <summary>The standard-code picker: labour codes of rule 1 without the B codes, the given code active, chosen with Thay tên;
+    ''' machines with an unknown rule take the last rule.</summary>
+    <Fact>
+    Sub ChonMaChuan_PicksCodeOfRule()
+        Khi("frmMaChuan", Sub(F)
+                              Dim Sh As SheetView = O(Of FpSpread)(F, "grdVT").ActiveSheet
+                              Assert.Equal({"N1.3507", "N1.4007"}, Enumerable.Range(0, Sh.RowCount).Select(Function(R) Sh.Cells(R, 0).Text).OrderBy(Function(M) M))
+                              Assert.Equal("N1.4007", Sh.Cells(Sh.ActiveRowIndex, 0).Text)
+                              O(Of CheckBox)(F, "chkThayTen").Checked = True
+                              Bam(F, "cmdChon")
+                          End Sub)
+        Khi("frmMaChuan", Sub(F)
+                              Assert.Equal("Định mức 1134/2015/QĐ-BXD", O(Of ComboBox)(F, "cbLuat").Text)
+                              Assert.Equal(3, O(Of FpSpread)(F, "grdVT").ActiveSheet.RowCount)
+                              Bam(F, "cmdDong")
+                          End Sub)
+        Dim NC As New cChonMaChuan With {.DuongDan = App, .LoaiVT = clsDinhMuc.eLoaiVT.NhanCong, .MaChuan = "n1.4007", .Luat = 1}
+        Dim May As New cChonMaChuan With {.DuongDan = App, .LoaiVT = clsDinhMuc.eLoaiVT.May}
+        Chay(Sub()
+                 NC.ChonMaChuan()
+                 May.ChonMaChuan()
+             End Sub)
+        Assert.Equal({"True", "N1.4007", "Nhân công bậc 4,0/7 - Nhóm I", "True"}, {NC.Chon.ToString, NC.MaChuan, NC.TenVT, NC.ThayTen.ToString})
+        Assert.False(May.Chon)
+        Assert.Equal(2, May.Luat)
+        NC.Destructor() : May.Destructor()
+    End Sub
+
+    ''' <summary>The group tree: chapters, then sections and groups filed straight under a chapter, then the sections' groups;
+    ''' the chosen group's code without its trailing zeros.</summary>
+    <Fact>
+    Sub MucLuc_TreeAndChosenCode()
+        Dim ML As New frmMucLuc
+        Khi("frmMucLuc", Sub(F)
+                             Dim Cay = O(Of TreeView)(F, "tvTdNhom")
+                             Assert.Equal({"AA: Công tác chuẩn bị mặt bằng xây dựng", "AB: Công tác đào, đắp đất, đá, cát", "AF: Công tác bê tông tại chỗ"}, Cay.Nodes.Cast(Of TreeNode).Select(Function(N) N.Text))
+                             Assert.Equal({"AA.1100 - Phát rừng tạo mặt bằng"}, Cay.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(N) N.Text))
+                             Dim Muc As TreeNode = Cay.Nodes(1).Nodes(0)
+                             Assert.Equal({"AB.1 - Đào đất", "AB.2 - Đắp đất"}, Cay.Nodes(1).Nodes.Cast(Of TreeNode).Select(Function(N) N.Text))
+                             Assert.Equal({"AB.1100 - Đào san đất tạo mặt bằng", "AB.1200 - Đào móng công trình"}, Muc.Nodes.Cast(Of TreeNode).Select(Function(N) N.Text))
+                             Cay.SelectedNode = Muc.Nodes(1)
+                             Bam(F, "CmdChapNhan")
+                         End Sub)
+        Chay(Sub()
+                 ML.Constructor()
+                 ML.TenTepTdNhom = App & "\DinhMuc\DinhMuc\TdNhom.mdb"
+                 ML.TenBangTdNhom = "TDN_1776"
+                 ML.pAppPath = App
+                 Assert.Equal(0, ML.HienThi())
+             End Sub)
+        Assert.Equal("AB.1200", ML.MaSo)
+        ML.XoaSo0CuoiMaSo()
+        Assert.Equal("AB.12", ML.MaSo)
+        ML.Destructor()
+    End Sub
+
+    ''' <summary>ChuyenDoiDoSutVua: a concrete mix to another aggregate size or slump, a mortar to another sand, the newer table
+    ''' from norm type 2; a code with no equivalent is left as it is.</summary>
+    <Fact>
+    Sub ChuyenDoiDoSutVua_MapsCodeAndRewritesName()
+        Dim Cn As OleDbConnection = Nothing
+        cDataProcess.CreateConnection(Cn, App & "\DinhMuc\DinhMuc\ChuyenDoiVua.mdb")
+        Dim DoiVua = Function(LoaiDM As Byte, Ma As String, Ten As String, DoSut As Byte, KtHat As Byte, LaBT As Boolean) As String
+                         Dim Doi As Boolean = clsPLV.ChuyenDoiDoSutVua(Cn, LoaiDM, Ma, Ten, DoSut, KtHat, LaBT)
+                         Return Doi & " " & Ma & " " & Ten
+                     End Function
+        Assert.Equal("True C1244 Bê tông đá 2 x 4, mác 200", DoiVua(1, "C1234", "Bê tông đá 1x2, mác 200", 0, 3, True))
+        Assert.Equal("True C1334 Bê tông đá 1x2, mác 200", DoiVua(1, "C1234", "Bê tông đá 1x2, mác 200", 3, 0, True))
+        Assert.Equal("True B1223 Vữa XM cát mịn 1,5 - 2,0, mác 75", DoiVua(1, "B1213", "Vữa XM cát mịn ML>2, mác 75", 0, 2, False))
+        Assert.Equal("True B2223 Vữa tam hợp 1,5 - 2,0", DoiVua(1, "B2213", "Vữa tam hợp ML > 2", 0, 2, False))
+        Assert.Equal("True C3130 Bê tông đá 2 x 4", DoiVua(2, "C3120", "Bê tông đá 1 x 2", 0, 3, True))
+        Assert.Equal("False C3120 Bê tông", DoiVua(1, "C3120", "Bê tông", 0, 3, True))
+        Assert.Equal("False C2234 Bê tông", DoiVua(1, "C2234", "Bê tông", 0, 3, True))
+        cDataProcess.CloseConnection(Cn)
+    End Sub
 End Class

@@ -158,6 +158,9 @@ Thoat:
             Dim ArgsTam As New FarPoint.Win.Spread.LeaveCellEventArgs(Nothing, shVT.ActiveRowIndex, shVT.ActiveColumnIndex, shVT.ActiveRowIndex, shVT.ActiveColumnIndex)
             grdVT_LeaveCell(Nothing, ArgsTam)
             ArgsTam = Nothing
+        Else
+            ' The first load ran before the material connection existed, so its rows are shown now.
+            TraDinhMuc()
         End If
 
         'Hiện form nhập sửa
