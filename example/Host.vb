@@ -8,7 +8,7 @@ Module Host
             Return 1
         End If
         Dim Rest As String() = args.Skip(1).ToArray()
-        MonoDialogs.Install()
+        HopThoaiMono.CaiDat()
         Select Case args(0)
             Case "ErrHandler" : VelvaDorJobs.ErrHandler(Rest)
             Case "TaiFile" : G8BaseJobs.TaiFile(Rest)
@@ -26,6 +26,11 @@ Module Host
             Case "TuDienVatTu" : DuToanTuDienJobs.TuDienVatTu(Rest)
             Case "ChonMaChuan" : DuToanTuDienJobs.ChonMaChuan(Rest)
             Case "MucLuc" : DuToanTuDienJobs.MucLuc(Rest)
+            Case "VatLieu" : DuToanEx60Jobs.VatLieu(Rest)
+            Case "NhanCong" : DuToanEx60Jobs.NhanCong(Rest)
+            Case "May" : DuToanEx60Jobs.May(Rest)
+            Case "DinhMuc" : DuToanEx60Jobs.DinhMuc(Rest)
+            Case "DonGia" : DuToanEx60Jobs.DonGia(Rest)
             Case "ChietTinh" : MoRongJobs.ChietTinh(Rest)
             Case "NoiSuyXa" : MoRongJobs.NoiSuyXa(Rest)
             Case "HienHM" : MoRongJobs.HienHM(Rest)
@@ -56,6 +61,10 @@ Module Host
             Case "MayIn" : FarPointExJobs.MayIn(Rest)
             Case "GiaNL" : CuocVCJobs.GiaNL(Rest)
             Case "MoIE" : CuocVCJobs.MoIE(Rest)
+            Case "DichBo" : CuocVCJobs.DichBo(Rest)
+            Case "TaiLen" : CuocVCJobs.TaiLen(Rest)
+            Case "TaiExcel" : CuocVCJobs.TaiExcel(Rest)
+            Case "KiemTraTaiCuocVC" : CuocVCJobs.KiemTraTaiCuocVC(Rest)
             Case "LinkExcel" : LinkExcelJobs.LinkExcel(Rest)
             Case "NhanCongThuc" : LinkExcelJobs.NhanCongThuc(Rest)
             Case Else

@@ -15,7 +15,7 @@ Public Class DuToanTuDienTests
 
     ''' <summary>Runs Job while the queued steps run on the forms it shows; rethrows what a step threw; all steps must run.</summary>
     Private Sub Chay(ByVal Job As Action)
-        MonoDialogs.Install()
+        HopThoaiMono.CaiDat()
         Dim Loi As Exception = Nothing
         Dim Poll As New Timer With {.Interval = 100}
         AddHandler Poll.Tick, Sub()
@@ -50,9 +50,9 @@ Public Class DuToanTuDienTests
         Return CType(F.Controls.Find(Ten, True)(0), T)
     End Function
 
-    ''' <summary>Clicks the button; first enables the forms that a dialog ended by Hide left disabled, as the host does when idle.</summary>
+    ''' <summary>Clicks the button; a form left disabled by a dialog ended with Hide is enabled first, as HopThoaiMono does when idle.</summary>
     Private Shared Sub Bam(ByVal F As Form, ByVal Ten As String)
-        MonoDialogs.EnableForms(Nothing, Nothing)
+        F.Enabled = True
         O(Of Button)(F, Ten).PerformClick()
     End Sub
 

@@ -8,3 +8,5 @@ INSERT INTO VL_HaNoi_2023 VALUES ('V00002', 'Cát vàng', 'm3', 350000, '');
 INSERT INTO VL_HaNoi_2023 VALUES ('V00003', 'Nước', 'lít', 10, '');
 INSERT INTO VL_HaNoi_2023 VALUES ('V00004', 'Đá 1x2', 'm3', 420000, '');
 INSERT INTO VL_HaNoi_2023 VALUES ('V00005', 'Cát mịn ML 1,5-2,0', 'm3', 250000, '');
+INSERT INTO VL_HaNoi_2023 VALUES ('V00006', 'Gạch chỉ 6,5x10,5x22', 'viên', 1200, '');
+INSERT INTO VL_HaNoi_2023 VALUES ('V00007', 'Đinh', 'kg', 20000, '');
