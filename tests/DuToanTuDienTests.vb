@@ -343,4 +343,32 @@ Public Class DuToanTuDienTests
         Assert.Equal("False C2234 Bê tông", DoiVua(1, "C2234", "Bê tông", 0, 3, True))
         cDataProcess.CloseConnection(Cn)
     End Sub
+    ''' <summary>"Gộp định mức..." of the norm editor: two work items, the second weighted 2, give their materials, labour and
+    ''' machines summed by code under the three headings.</summary>
+    <Fact>
+    Sub GopDinhMuc_SumsTwoNorms()
+        Khi("frmDM", Sub(F)
+                         Bam(F, "cmdGopDM")
+                         Dim HP As SheetView = O(Of FpSpread)(F, "grdHP").ActiveSheet
+                         Assert.Equal({"|1.) Vật liệu", "V00006|550", "V10002|0.29", "V10001|2.05", "Z999|2", "|2.) Nhân công", "N1357|1.97", "N1307|2.84",
+                                       "|3.) Máy thi công", "M0101|0.226", "M0201|0.178", "M999|4"},
+                                      Enumerable.Range(0, 12).Select(Function(R) HP.Cells(R, 0).Text & "|" & If(HP.Cells(R, 0).Text = "", HP.Cells(R, 1).Text, CStr(Math.Round(CDbl(HP.Cells(R, 3).Value), 6)))))
+                         Bam(F, "CmdDong")
+                     End Sub)
+        Khi("frmGopDM", Sub(F)
+                            Dim Goc = O(Of FpSpread)(F, "grdDmGoc")
+                            Phim(Goc, Keys.Down) : Bam(F, "cmdChon")
+                            Phim(Goc, Keys.Down) : Bam(F, "cmdChon")
+                            O(Of FpSpread)(F, "grdGop").ActiveSheet.Cells(1, 3).Value = 2
+                            Bam(F, "cmdChapNhan")
+                        End Sub)
+        Chay(Sub()
+                 Dim DM As New clsDinhMuc
+                 DM.pTinhHT = "Hà Nội"
+                 DM.pBangVTHT = "DM_1776"
+                 DM.pAppPath = App
+                 DM.NhapSua()
+                 DM.Destructor()
+             End Sub)
+    End Sub
 End Class
