@@ -13,16 +13,18 @@ Public Class DuToanTuDienTests
         Buoc.Enqueue(New KeyValuePair(Of String, Action(Of Form))(Ten, Steps))
     End Sub
 
-    ''' <summary>Runs Job while the queued steps run on the forms it shows; rethrows what a step threw; all steps must run.</summary>
+    ''' <summary>Runs Job while the queued steps run on the forms it shows, then disposes them; rethrows what a step threw;
+    ''' all steps must run.</summary>
     Private Sub Chay(ByVal Job As Action)
         HopThoaiMono.CaiDat()
-        Dim Loi As Exception = Nothing
+        Dim Loi As Exception = Nothing, DaHien As New List(Of Form)
         Dim Poll As New Timer With {.Interval = 100}
         AddHandler Poll.Tick, Sub()
                                   If Buoc.Count = 0 Then Return
                                   For Each F As Form In Application.OpenForms.Cast(Of Form).ToArray()
                                       If F.Visible AndAlso F.Enabled AndAlso (F.Name = Buoc.Peek.Key OrElse F.Text = Buoc.Peek.Key) Then
                                           Dim B = Buoc.Dequeue
+                                          DaHien.Add(F)
                                           F.BeginInvoke(Sub()
                                                             Try
                                                                 B.Value.Invoke(F)
@@ -41,6 +43,10 @@ Public Class DuToanTuDienTests
         Finally
             Poll.Stop()
             Poll.Dispose()
+            ' The parts' Destructors close hidden dialogs, which Mono leaves undisposed; disposed here, not by the finalizer.
+            For Each F As Form In DaHien
+                F.Dispose()
+            Next
         End Try
         If Loi IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(Loi).Throw()
         Assert.Empty(Buoc)
