@@ -36,3 +36,24 @@ INSERT INTO NhienLieu_1134 VALUES ('M201', 3, 10.8);
 INSERT INTO NhienLieu_1134 VALUES ('M301', 2, 45);
 INSERT INTO NhienLieu_1134 VALUES ('M301', 1, 5);
 INSERT INTO NhienLieu_1134 VALUES ('M301', 3, 12);
+
+-- The wage rules (LuatTinhLuong) and the lists of standard labour codes (MaNC, TenNC) they name, and the lists of
+-- standard machine codes (MaChuan, TenMay) that LuatTinhMay names: the standard-code picker's lists.
+CREATE TABLE LuatTinhLuong (STT INT, Luat TEXT(100) COLLATE NOCASE, TenBangDanhSachNC TEXT(50) COLLATE NOCASE);
+INSERT INTO LuatTinhLuong VALUES (1, 'Nghị định 205/2004/NĐ-CP', 'DsNC_205_2004');
+INSERT INTO LuatTinhLuong VALUES (3, 'Thông tư 05/2016/TT-BXD', 'DsNC_05_2016');
+CREATE TABLE DsNC_205_2004 (MaNC TEXT(20) COLLATE NOCASE, TenNC TEXT(255) COLLATE NOCASE);
+INSERT INTO DsNC_205_2004 VALUES ('N1.3507', 'Nhân công bậc 3,5/7 - Nhóm I');
+INSERT INTO DsNC_205_2004 VALUES ('N1.4007', 'Nhân công bậc 4,0/7 - Nhóm I');
+INSERT INTO DsNC_205_2004 VALUES ('B4.0', 'Thợ lặn bậc 4,0/4');
+CREATE TABLE DsNC_05_2016 (MaNC TEXT(20) COLLATE NOCASE, TenNC TEXT(255) COLLATE NOCASE);
+INSERT INTO DsNC_05_2016 VALUES ('N3.3507', 'Nhân công bậc 3,5/7 - Nhóm 3');
+INSERT INTO DsNC_05_2016 VALUES ('N3.4007', 'Nhân công bậc 4,0/7 - Nhóm 3');
+INSERT INTO DsNC_05_2016 VALUES ('B2.0', 'Thợ lặn bậc 2,0/4');
+CREATE TABLE DanhSachMay_0610 (MaChuan TEXT(20) COLLATE NOCASE, TenMay TEXT(255) COLLATE NOCASE);
+INSERT INTO DanhSachMay_0610 VALUES ('M101', 'Máy đào một gầu bánh xích 0,4 m3');
+INSERT INTO DanhSachMay_0610 VALUES ('M201', 'Máy trộn bê tông 250 lít');
+CREATE TABLE DanhSachMay_1134 (MaChuan TEXT(20) COLLATE NOCASE, TenMay TEXT(255) COLLATE NOCASE);
+INSERT INTO DanhSachMay_1134 VALUES ('M101', 'Máy đào một gầu bánh xích 0,8 m3');
+INSERT INTO DanhSachMay_1134 VALUES ('M201', 'Máy trộn bê tông 250 lít');
+INSERT INTO DanhSachMay_1134 VALUES ('M301', 'Ô tô tự đổ 7 tấn');
