@@ -38,7 +38,7 @@ Public Class DuToanEx60Tests
                 Buoc(K.Item1) = K.Item2
             End If
         Next
-        Dim Loi As Exception = Nothing, DangChay As New HashSet(Of Form)
+        Dim Loi As Exception = Nothing, DangChay As New HashSet(Of Form), DaHien As New HashSet(Of Form)
         Dim Poll As New Timer With {.Interval = 100}
         AddHandler Poll.Tick,
             Sub()
@@ -48,6 +48,7 @@ Public Class DuToanEx60Tests
                     If Not F.Visible OrElse Not F.Enabled OrElse DangChay.Contains(F) Then Continue For
                     If Not Buoc.TryGetValue(F.Name, B) AndAlso Not Buoc.TryGetValue(F.Text, B) Then Continue For
                     DangChay.Add(F)
+                    If F.Name <> FormName Then DaHien.Add(F)
                     F.BeginInvoke(Sub()
                                       Try
                                           B(F)
@@ -62,6 +63,10 @@ Public Class DuToanEx60Tests
             Job()
         Finally
             Poll.Dispose()
+            ' Mono leaves the dialogs that hid themselves to the finalizer: they are disposed here.
+            For Each F As Form In DaHien
+                F.Dispose()
+            Next
         End Try
         If Loi IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(Loi).Throw()
         Assert.True(DaChay)
@@ -202,5 +207,79 @@ Public Class DuToanEx60Tests
             clsDonGia.ThemDauChamVaoMaSo(MaSo)
             Assert.Equal(Ma(1), MaSo)
         Next
+    End Sub
+
+    ''' <summary>The norm editor adds a work item with its consumption rows: a material picked through "Vật tư..." (a
+    ''' price editor in select mode; nothing ticked gives its active row) goes in at the active row, and Chính unticked
+    ''' is stored as "P"; the heading rows are not stored.</summary>
+    <Fact>
+    Sub DinhMuc_ThemCongTacVaHaoPhi()
+        Dim App As String = JetFiles.App()
+        Mo(New clsDinhMuc, "DM_1776", App, False, "frmDM",
+           Sub(F)
+               Dim HP As SheetView = Luoi(F, "grdHP")
+               HP.ActiveRowIndex = 3
+               CType(F.GetType().GetProperty("tsTraVL", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(F), ToolStripMenuItem).PerformClick()
+               Assert.Equal({"V00001", "Xi măng PC30", "kg"}, {HP.Cells(3, 0).Text, HP.Cells(3, 1).Text, HP.Cells(3, 2).Text})
+               HP.Cells(3, 3).Value = 200
+               HP.Cells(3, 4).Value = False
+               Go(F, "txtMS", "ak.99 999") : Go(F, "txtTen", "Công tác thử") : Go(F, "txtDV", "m2")
+               NutTrenForm(F, "cmdThem").PerformClick()
+           End Sub, "Nhập sửa giá Vật liệu|   &Chọn")
+        Assert.Equal({"AK.99999", "Công tác thử", "m2"}, Doc(App & "\DonGia\HaNoi\CVDM.mdb", "Select * From CVDM_1776 Where MSCV = 'AK.99999'").Rows(0).ItemArray)
+        Dim HaoPhi As DataTable = Doc(App & "\DonGia\HaNoi\DinhMuc.mdb", "Select STT, MSVT, KL, LVL From DM_1776 Where MSCV = 'AK.99999' Order By STT")
+        Assert.Equal(2, HaoPhi.Rows.Count)
+        Assert.Equal({1, "N1307", 0.48, "C"}, HaoPhi.Rows(0).ItemArray)
+        Assert.Equal({2, "V00001", 200.0, "P"}, HaoPhi.Rows(1).ItemArray)
+    End Sub
+
+    Private Shared Function DonGiaLuu(ByVal App As String) As Dictionary(Of String, Object())
+        Return Doc(App & "\DonGia\HaNoi\DonGia.mdb", "Select MSCV, DgVL, DgVLP, DgNC, DgMXD From DG_HaNoi_2023").Rows.Cast(Of DataRow).ToDictionary(Function(r) CStr(r(0)), Function(r) r.ItemArray.Skip(1).ToArray())
+    End Function
+
+    ''' <summary>"Tính lại toàn bộ ĐG" with "Lấy cả mã Định mức" writes norms × prices into every row: the mortar appendix
+    ''' line × the mortar volume on materials, Z999 % of the materials, M999 % of the machines, "P" lines on auxiliary
+    ''' materials; the norm item with no unit price is appended.</summary>
+    <Fact>
+    Sub DonGia_TinhLaiToanBo()
+        Dim App As String = JetFiles.App()
+        Mo(New clsDonGia, "DG_HaNoi_2023", App, False, "frmDG",
+           Sub(F) NutTrenForm(F, "cmdTinhLaiToanBoDG").PerformClick(), "Xác nhận ?|Yes", "Thông báo !|OK",
+           Tuple.Create("frmMaDG", CType(Sub(F)
+                                             CType(NutTrenForm(F, "chkLayDM"), CheckBox).Checked = True
+                                             NutTrenForm(F, "cmdCN").PerformClick()
+                                         End Sub, Action(Of Form))))
+        Dim Gia = DonGiaLuu(App)
+        Assert.Equal({1092551.0, 0.0, 326600.0, 47226.0}, Gia("AF.11111"))
+        Assert.Equal({843643.0, 0.0, 492500.0, 10800.0}, Gia("AE.22111"))
+        Assert.Equal({10765.0, 200.0, 65000.0, 0.0}, Gia("AK.21224"))
+        Assert.Equal({0.0, 0.0, 138000.0, 0.0}, Gia("AB.21111"))
+    End Sub
+
+    ''' <summary>A code range (given in either order) recalculates only its rows; "Kiểm tra đơn giá" then marks the rows
+    ''' still wrong, with a note of the computed value, and "Chỉ hiện sai ĐG" shows only them.</summary>
+    <Fact>
+    Sub DonGia_KhoangMa_KiemTra()
+        Dim App As String = JetFiles.App()
+        Mo(New clsDonGia, "DG_HaNoi_2023", App, False, "frmDG",
+           Sub(F)
+               NutTrenForm(F, "cmdTinhLaiToanBoDG").PerformClick()
+               NutTrenForm(F, "cmdKiemTra").PerformClick()
+               Dim DG As SheetView = Luoi(F)
+               Assert.Equal(Drawing.Color.Red, DG.Cells(1, 3).ForeColor)
+               Assert.Equal("843643. Tăng 43643", DG.Cells(1, 5).Note)
+               Assert.Equal("492500. Tăng 12500", DG.Cells(1, 7).Note)
+               Assert.Null(DG.Cells(1, 8).Note)
+               CType(NutTrenForm(F, "chkHienCongTacSai"), CheckBox).Checked = True
+               Assert.Equal({False, True, False, False}, Enumerable.Range(0, 4).Select(Function(i) DG.Rows(i).Visible))
+           End Sub, "Xác nhận ?|Yes", "Xác nhận|Yes", "Thông báo !|OK", "Cảnh báo !|OK",
+           Tuple.Create("frmMaDG", CType(Sub(F)
+                                             NutTrenForm(F, "txtTuMa").Text = "ak.21224"
+                                             NutTrenForm(F, "txtDenMa").Text = "AF.11111"
+                                             NutTrenForm(F, "cmdCN").PerformClick()
+                                         End Sub, Action(Of Form))))
+        Dim Gia = DonGiaLuu(App)
+        Assert.Equal({1092551.0, 0.0, 326600.0, 47226.0}, Gia("AF.11111"))
+        Assert.Equal({800000.0, 0.0, 480000.0, 10800.0}, Gia("AE.22111"))
     End Sub
 End Class
