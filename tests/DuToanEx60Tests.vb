@@ -253,7 +253,7 @@ Public Class DuToanEx60Tests
         Assert.Equal({1092551.0, 0.0, 326600.0, 47226.0}, Gia("AF.11111"))
         Assert.Equal({843643.0, 0.0, 492500.0, 10800.0}, Gia("AE.22111"))
         Assert.Equal({10765.0, 200.0, 65000.0, 0.0}, Gia("AK.21224"))
-        Assert.Equal({0.0, 0.0, 138000.0, 0.0}, Gia("AB.21111"))
+        Assert.Equal({0.0, 0.0, 138000.0, 0.0}, Gia("AM.11111"))
     End Sub
 
     ''' <summary>A code range (given in either order) recalculates only its rows; "Kiểm tra đơn giá" then marks the rows
