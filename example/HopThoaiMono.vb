@@ -4,7 +4,7 @@ Imports System.Reflection
 ''' Stand-in for a Windows Forms behaviour that Mono lacks: a dialog shown with ShowDialog and ended by Hide() (the parts'
 ''' dialogs hide themselves so the caller can read their fields) leaves the forms that ShowDialog disabled disabled under
 ''' Mono, which enables them again only when the dialog is closed. When the application is idle, an open form that is
-''' disabled though no visible modal dialog disabled it is enabled again, as Windows does.
+''' shown but disabled though no visible modal dialog disabled it is enabled again, as Windows does.
 ''' </summary>
 Module HopThoaiMono
     Private ReadOnly DanhSachKhoa As FieldInfo = GetType(Form).GetField("disabled_by_showdialog", BindingFlags.Instance Or BindingFlags.NonPublic)
@@ -23,7 +23,7 @@ Module HopThoaiMono
             If F.Visible AndAlso F.Modal Then DangKhoa.AddRange(DanhSachKhoa.GetValue(F))
         Next
         For Each F As Form In CacForm
-            If Not F.Enabled AndAlso Not DangKhoa.Contains(F) Then F.Enabled = True
+            If F.Visible AndAlso Not F.IsDisposed AndAlso Not F.Enabled AndAlso Not DangKhoa.Contains(F) Then F.Enabled = True
         Next
     End Sub
 End Module

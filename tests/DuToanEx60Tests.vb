@@ -27,8 +27,11 @@ Public Class DuToanEx60Tests
         Dim DaChay As Boolean
         Buoc(FormName) = Sub(F)
                              DaChay = True
-                             Steps(F)
-                             If F.Visible Then NutTrenForm(F, "CmdDong").PerformClick()
+                             Try
+                                 Steps(F)
+                             Finally
+                                 If F.Visible Then NutTrenForm(F, "CmdDong").PerformClick()
+                             End Try
                          End Sub
         For Each K As Object In Khac
             If TypeOf K Is String Then
@@ -271,7 +274,7 @@ Public Class DuToanEx60Tests
                Assert.Equal("492500. Tăng 12500", DG.Cells(1, 7).Note)
                Assert.Null(DG.Cells(1, 8).Note)
                CType(NutTrenForm(F, "chkHienCongTacSai"), CheckBox).Checked = True
-               Assert.Equal({False, True, False, False}, Enumerable.Range(0, 4).Select(Function(i) DG.Rows(i).Visible))
+               Assert.Equal({False, True, False, False, False}, Enumerable.Range(0, 5).Select(Function(i) DG.Rows(i).Visible))
            End Sub, "Xác nhận ?|Yes", "Xác nhận|Yes", "Thông báo !|OK", "Cảnh báo !|OK",
            Tuple.Create("frmMaDG", CType(Sub(F)
                                              NutTrenForm(F, "txtTuMa").Text = "ak.21224"
@@ -281,5 +284,23 @@ Public Class DuToanEx60Tests
         Dim Gia = DonGiaLuu(App)
         Assert.Equal({1092551.0, 0.0, 326600.0, 47226.0}, Gia("AF.11111"))
         Assert.Equal({800000.0, 0.0, 480000.0, 10800.0}, Gia("AE.22111"))
+    End Sub
+
+    ''' <summary>"Đổi vữa" to 2 x 4 stone moves a concrete mix to the mix of the same grade and slump (clsPLV's conversion
+    ''' table) when the mortar appendix has it, and renames the work and its unaccented name.</summary>
+    <Fact>
+    Sub DonGia_DoiVua()
+        Dim App As String = JetFiles.App()
+        Mo(New clsDonGia, "DG_HaNoi_2023", App, False, "frmDG",
+           Sub(F) NutTrenForm(F, "cmdDoiVua").PerformClick(), "Thông báo !|OK",
+           Tuple.Create("frmChuyenDoiDoSut", CType(Sub(F)
+                                                       CType(NutTrenForm(F, "chkChuyenDoSut"), CheckBox).Checked = False
+                                                       CType(NutTrenForm(F, "chkChuyenCat"), CheckBox).Checked = False
+                                                       CType(NutTrenForm(F, "cbKtDa"), ComboBox).SelectedIndex = 2
+                                                       NutTrenForm(F, "cmdChapNhan").PerformClick()
+                                                   End Sub, Action(Of Form))))
+        Dim Dong As DataRow = Doc(App & "\DonGia\HaNoi\DonGia.mdb", "Select PLV, TenCV, TenCV_KD From DG_HaNoi_2023 Where MSCV = 'AF.11111'").Rows(0)
+        Assert.Equal({"C1244", "Bê tông lót móng, đá 2 x 4, mác 200", "Be tong lot mong, da 2 x 4, mac 200"}, Dong.ItemArray)
+        Assert.Equal("B1213", Doc(App & "\DonGia\HaNoi\DonGia.mdb", "Select PLV From DG_HaNoi_2023 Where MSCV = 'AE.22111'").Rows(0)(0))
     End Sub
 End Class

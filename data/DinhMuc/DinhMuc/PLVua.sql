@@ -11,3 +11,4 @@ INSERT INTO PLV_1776 VALUES ('C1234', 'Vữa bê tông đá 1x2, mác 200', 'm3'
 INSERT INTO PLV_1776 VALUES ('C1234', 'Vữa bê tông đá 1x2, mác 200', 'm3', 'V00002', 0.48, 52, 'Chung');
 INSERT INTO PLV_1776 VALUES ('C1234', 'Vữa bê tông đá 1x2, mác 200', 'm3', 'V00004', 0.9, 53, 'Chung');
 INSERT INTO PLV_1776 VALUES ('C1234', 'Vữa bê tông đá 1x2, mác 200', 'm3', 'V00003', 185, 54, 'Chung');
+INSERT INTO PLV_1776 VALUES ('C1244', 'Vữa bê tông đá 2x4, mác 200', 'm3', 'V00001', 330, 51, 'Chung');

@@ -13,3 +13,5 @@ INSERT INTO DG_HaNoi_2023 VALUES ('AF.11111', 'AF.11111', 'C1234', 'Bê tông l�
   1000000, 0, 326600, 46300, 'Be tong lot mong, da 1x2, mac 200');
 INSERT INTO DG_HaNoi_2023 VALUES ('AK.21224', 'AK.21224', 'B1213', 'Trát tường ngoài dày 1,5cm, vữa XM mác 75', 'm2',
   10765, 200, 65000, 0, 'Trat tuong ngoai day 1,5cm, vua XM mac 75');
+INSERT INTO DG_HaNoi_2023 VALUES ('AK.21225', 'AK.21224', 'B2213', 'Trát tường ngoài dày 1,5cm, vữa XM mác 75, PC40',
+  'm2', 0, 200, 65000, 0, 'Trat tuong ngoai day 1,5cm, vua XM mac 75, PC40');
