@@ -74,7 +74,7 @@ Public Class DuToanTuDienTests
         Return cDataProcess.CreateMoveAbleTable(App & Tep, Sql)
     End Function
 
-    ''' <summary>The group dictionary: a group added, renamed and another deleted; a chapter through frmCM; a new empty table.</summary>
+    ''' <summary>The group dictionary: a group added, renamed and another deleted; a chapter through frmCM; a new empty table, then dropped.</summary>
     <Fact>
     Sub TuDienNhom_GroupsChapterAndNewTable()
         Khi("frmTDN", Sub(F)
@@ -87,6 +87,8 @@ Public Class DuToanTuDienTests
                           O(Of TextBox)(F, "txtMa").Text = "ab.1300"
                           O(Of TextBox)(F, "txtTen").Text = "Đào kênh mương"
                           O(Of RichTextBox)(F, "txtTPCV").Text = "Đào kênh"
+                          O(Of RichTextBox)(F, "txtTPCV").SelectAll()
+                          Bam(F, "cmdBold")
                           Bam(F, "cmdThem")
                           O(Of TextBox)(F, "txtTen").Text = "Đào kênh, mương"
                           Bam(F, "cmdSua")
@@ -95,6 +97,9 @@ Public Class DuToanTuDienTests
                           Bam(F, "cmdThemChuong")
                           Bam(F, "cmdNew")
                           Assert.Equal("TDN_Moi", O(Of ComboBox)(F, "cbTDN").Text)
+                          Assert.Equal(0, Doc("\DinhMuc\DinhMuc\TdNhom.mdb", "Select * From TDN_Moi").Rows.Count)
+                          Bam(F, "cmdXoaBang")
+                          Assert.Equal({"TDN_1776", "TDN_HaNoi"}, O(Of ComboBox)(F, "cbTDN").Items.Cast(Of String))
                           Bam(F, "cmdDong")
                       End Sub)
         Khi("Xác nhận ?", Sub(F) Tra(F, "Yes"))
@@ -109,6 +114,7 @@ Public Class DuToanTuDienTests
                           O(Of RadioButton)(F, "OptBang").Checked = True
                           Bam(F, "CmdCN")
                       End Sub)
+        Khi("Xác nhận ?", Sub(F) Tra(F, "Yes"))
         Chay(Sub()
                  Dim TDN As New clsTuDienNhom
                  TDN.DsFonts = New ComboBox().Items
@@ -122,10 +128,10 @@ Public Class DuToanTuDienTests
         Dim Tep As String = "\DinhMuc\DinhMuc\TdNhom.mdb"
         Dim Moi As DataRow = Doc(Tep, "Select * From TDN_1776 Where Ma = 'AB.1300'").Rows(0)
         Assert.Equal({"Đào kênh, mương", "3", "AB", "AB.1"}, {Moi("Ten"), Moi("Loai").ToString, Moi("MaChuong"), Moi("MaMuc")})
-        Assert.StartsWith("{\rtf", Moi("NoiDung").ToString)
+        Assert.Contains("\b", Moi("NoiDung").ToString)
         Assert.Equal(0, Doc(Tep, "Select Ma From TDN_1776 Where Ma = 'AB.1100'").Rows.Count)
         Assert.Equal("AK", Doc(Tep, "Select MaChuong From TDN_1776 Where Ma = 'AK' And Loai = 1").Rows(0)(0))
-        Assert.Equal(0, Doc(Tep, "Select * From TDN_Moi").Rows.Count)
+        Assert.Equal({"TDN_1776"}, cDataProcess.ListTablesInAccessFile(App & Tep))
     End Sub
     ''' <summary>A section is added under the current chapter; deleting a chapter takes its sections and groups with it.</summary>
     <Fact>
