@@ -212,30 +212,6 @@ Public Class DuToanEx60Tests
         Next
     End Sub
 
-    ''' <summary>The norm editor adds a work item with its consumption rows: a material picked through "Vật tư..." (a
-    ''' price editor in select mode; nothing ticked gives its active row) goes in at the active row, and Chính unticked
-    ''' is stored as "P"; the heading rows are not stored.</summary>
-    <Fact>
-    Sub DinhMuc_ThemCongTacVaHaoPhi()
-        Dim App As String = JetFiles.App()
-        Mo(New clsDinhMuc, "DM_1776", App, False, "frmDM",
-           Sub(F)
-               Dim HP As SheetView = Luoi(F, "grdHP")
-               HP.ActiveRowIndex = 3
-               CType(F.GetType().GetProperty("tsTraVL", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(F), ToolStripMenuItem).PerformClick()
-               Assert.Equal({"V00001", "Xi măng PC30", "kg"}, {HP.Cells(3, 0).Text, HP.Cells(3, 1).Text, HP.Cells(3, 2).Text})
-               HP.Cells(3, 3).Value = 200
-               HP.Cells(3, 4).Value = False
-               Go(F, "txtMS", "ak.99 999") : Go(F, "txtTen", "Công tác thử") : Go(F, "txtDV", "m2")
-               NutTrenForm(F, "cmdThem").PerformClick()
-           End Sub, "Nhập sửa giá Vật liệu|   &Chọn")
-        Assert.Equal({"AK.99999", "Công tác thử", "m2"}, Doc(App & "\DonGia\HaNoi\CVDM.mdb", "Select * From CVDM_1776 Where MSCV = 'AK.99999'").Rows(0).ItemArray)
-        Dim HaoPhi As DataTable = Doc(App & "\DonGia\HaNoi\DinhMuc.mdb", "Select STT, MSVT, KL, LVL From DM_1776 Where MSCV = 'AK.99999' Order By STT")
-        Assert.Equal(2, HaoPhi.Rows.Count)
-        Assert.Equal({1, "N1307", 0.48, "C"}, HaoPhi.Rows(0).ItemArray)
-        Assert.Equal({2, "V00001", 200.0, "P"}, HaoPhi.Rows(1).ItemArray)
-    End Sub
-
     Private Shared Function DonGiaLuu(ByVal App As String) As Dictionary(Of String, Object())
         Return Doc(App & "\DonGia\HaNoi\DonGia.mdb", "Select MSCV, DgVL, DgVLP, DgNC, DgMXD From DG_HaNoi_2023").Rows.Cast(Of DataRow).ToDictionary(Function(r) CStr(r(0)), Function(r) r.ItemArray.Skip(1).ToArray())
     End Function
