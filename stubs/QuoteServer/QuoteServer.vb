@@ -35,6 +35,7 @@ Public Module QuoteServer
                                                  Loop
                                              Catch ex As SocketException
                                              Catch ex As ObjectDisposedException
+                                             Catch ex As InvalidOperationException
                                              End Try
                                          End Sub) With {.IsBackground = True}
         Vong.Start()

@@ -38,6 +38,7 @@ Public Module WebSites
                                                  Loop
                                              Catch ex As SocketException
                                              Catch ex As ObjectDisposedException
+                                             Catch ex As InvalidOperationException
                                              End Try
                                          End Sub) With {.IsBackground = True}
         Vong.Start()
