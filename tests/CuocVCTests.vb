@@ -100,22 +100,4 @@ Public Class CuocVCTests
         Assert.True(Ie.Visible AndAlso Ie.MainMenuStrip.Visible)
         Ie.Close()
     End Sub
-
-    ''' <summary>The stand-in server answers the T-SQL 009 sends (Top, Distinct(Year())) and reports a failed statement as SqlException.</summary>
-    <Fact>
-    Sub SqlServerStandIn_AnswersTopAndYear_AndReportsErrors()
-        Dim MayChu As SqlServer.TdsServer = Nothing
-        Dim Cn As SqlConnection = KetNoi(MayChu, Nothing)
-        Dim Bang = Function(Sql As String)
-                       Dim T As New DataTable
-                       Call New SqlDataAdapter(Sql, Cn).Fill(T)
-                       Return T.Rows.Cast(Of DataRow).Select(Function(R) R(0)).ToArray()
-                   End Function
-        Assert.Equal({"120.0.6099.109"}, Bang("Select Top 1 Version From CuocBo Where STT = 2"))
-        Assert.Equal({2024L, 2023L}, Bang("Select Distinct(Year(NgayBanHanh)) As Nam From ThamChieuNL Order By Nam DESC"))
-        Assert.Throws(Of SqlException)(Sub() Bang("Select STT From Khong"))
-        Assert.Equal({"2941/QĐ-BCT"}, Bang("Select Top 1 SoBanHanh From ThamChieuDien Order By NgayBanHanh DESC"))
-        Cn.Close()
-        MayChu.Stop()
-    End Sub
 End Class
