@@ -161,6 +161,28 @@ Public Class DuToanEx60Tests
            End Sub)
     End Sub
 
+    ''' <summary>"Xóa VL" drops the table made by "Tạo bảng VL" (a copy) and goes on with the remaining table, with no error.</summary>
+    <Fact>
+    Sub VatLieu_XoaBangVL()
+        Dim App As String = JetFiles.App()
+        Mo(New clsVatLieu, "VL_HaNoi_2023", App, False, "frmVL",
+           Sub(F)
+               NutTrenForm(F, "CmdNew").PerformClick()
+               Assert.Equal("VL_Moi", NutTrenForm(F, "CbVL").Text)
+               F.Enabled = True
+               NutTrenForm(F, "CmdXoaBangVL").PerformClick()
+               Assert.Equal({"VL_HaNoi_2023"}, CType(NutTrenForm(F, "CbVL"), ComboBox).Items.Cast(Of String))
+               Assert.Equal("VL_HaNoi_2023", NutTrenForm(F, "CbVL").Text)
+               Assert.Equal({7, "V00001"}, {Luoi(F).RowCount, NutTrenForm(F, "txtMS").Text})
+           End Sub, "Xác nhận ?|Yes", "Canh bao !|OK",
+           Tuple.Create("frmTen", CType(Sub(F)
+                                            NutTrenForm(F, "TxtDG").Text = "VL_Moi"
+                                            NutTrenForm(F, "CmdCN").PerformClick()
+                                        End Sub, Action(Of Form))))
+        Assert.Equal({"VL_HaNoi_2023"}, cDataProcess.ListTablesInAccessFile(App & "\DonGia\HaNoi\GiaVL.mdb"))
+        Assert.False(IO.File.Exists(App & "/TepTinLoi.text"))
+    End Sub
+
     ''' <summary>The labour editor adds a rate to the province's own GiaNC.mdb (sPath part 4 "C").</summary>
     <Fact>
     Sub NhanCong_ThemDong()

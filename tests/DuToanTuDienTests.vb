@@ -106,6 +106,7 @@ Public Class DuToanTuDienTests
         Khi("frmCM", Sub(F)
                          O(Of TextBox)(F, "txtMa").Text = "AK"
                          O(Of TextBox)(F, "txtTen").Text = "Công tác hoàn thiện"
+                         O(Of RichTextBox)(F, "txtQD").Text = "Đá ốp lát"
                          Bam(F, "cmdThem")
                          Bam(F, "cmdDong")
                      End Sub)
@@ -130,8 +131,41 @@ Public Class DuToanTuDienTests
         Assert.Equal({"Đào kênh, mương", "3", "AB", "AB.1"}, {Moi("Ten"), Moi("Loai").ToString, Moi("MaChuong"), Moi("MaMuc")})
         Assert.Contains("\b", Moi("NoiDung").ToString)
         Assert.Equal(0, Doc(Tep, "Select Ma From TDN_1776 Where Ma = 'AB.1100'").Rows.Count)
-        Assert.Equal("AK", Doc(Tep, "Select MaChuong From TDN_1776 Where Ma = 'AK' And Loai = 1").Rows(0)(0))
+        Dim DongAK As DataRow = Doc(Tep, "Select MaChuong, NoiDung From TDN_1776 Where Ma = 'AK' And Loai = 1").Rows(0)
+        Assert.Equal("AK", DongAK("MaChuong"))
+        Assert.Equal("Đá ốp lát", New RichTextBox With {.Rtf = DongAK("NoiDung")}.Text.Trim)
         Assert.Equal({"TDN_1776"}, cDataProcess.ListTablesInAccessFile(App & Tep))
+    End Sub
+    ''' <summary>A group's Vietnamese text saved by Sửa reads back as typed when the dictionary is opened again (Mono's RTF
+    ''' written with \uN?); deleting the last group of a list then shows the group above it.</summary>
+    <Fact>
+    Sub TuDienNhom_VietnameseText_LastGroupDeleted()
+        Const Chu As String = "Đào đất cấp III, sửa đáy"
+        Khi("frmTDN", Sub(F)
+                          O(Of ComboBox)(F, "cbChuong").SelectedIndex = 1
+                          Phim(O(Of FpSpread)(F, "grdTDN"), Keys.Down)
+                          O(Of RichTextBox)(F, "txtTPCV").Text = Chu
+                          Bam(F, "cmdSua")
+                          Bam(F, "cmdDong")
+                      End Sub)
+        Khi("frmTDN", Sub(F)
+                          O(Of ComboBox)(F, "cbChuong").SelectedIndex = 1
+                          Phim(O(Of FpSpread)(F, "grdTDN"), Keys.Down)
+                          Assert.Equal(Chu, O(Of RichTextBox)(F, "txtTPCV").Text.Trim)
+                          Bam(F, "cmdXoa")
+                          Assert.Equal("AB.1100", O(Of TextBox)(F, "txtMa").Text)
+                          Bam(F, "cmdDong")
+                      End Sub)
+        Khi("Xác nhận ?", Sub(F) Tra(F, "Yes"))
+        Chay(Sub()
+                 For Lan = 1 To 2
+                     Dim TDN As New clsTuDienNhom
+                     TDN.DsFonts = New ComboBox().Items
+                     TDN.pAppPath = App
+                     TDN.NhapSuaTuDienNhom()
+                     TDN.Destructor()
+                 Next
+             End Sub)
     End Sub
     ''' <summary>A section is added under the current chapter; deleting a chapter takes its sections and groups with it.</summary>
     <Fact>
@@ -169,14 +203,22 @@ Public Class DuToanTuDienTests
         GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Luoi, {New KeyEventArgs(Key)})
     End Sub
 
-    ''' <summary>The reference table: a row's sPath parts in its check boxes and back; a new province with a table picked from a file.</summary>
+    ''' <summary>The reference table: a row's sPath parts in its check boxes and back, its unit and material prices picked
+    ''' from the province's own files; a new province with a table picked from the shared file (marked D).</summary>
     <Fact>
     Sub ThamChieu_EditsRowAndAddsProvince()
+        Dim MoTep = Function(Duong As String) New Action(Of Form)(Sub(F)
+                                                                      F.Controls.OfType(Of ComboBox).First(Function(C) C.DropDownStyle = ComboBoxStyle.DropDown).Text = App & Duong
+                                                                      Tra(F, "Open")
+                                                                  End Sub)
         Khi("frmTinh", Sub(F)
                            Dim Luoi = O(Of FpSpread)(F, "grdVT")
                            Assert.Equal(3, Luoi.ActiveSheet.RowCount)
                            Phim(Luoi, Keys.Down) : Phim(Luoi, Keys.Down)
                            Assert.Equal({False, True, True, False, False, False}, {"chkDM", "chkPLV", "chkTDVT", "chkNC", "chkMay", "chkTDNhom"}.Select(Function(C) O(Of CheckBox)(F, C).Checked))
+                           O(Of TextBox)(F, "txtDG").Text = "" : O(Of TextBox)(F, "txtVL").Text = ""
+                           Bam(F, "cmdDG") : Bam(F, "cmdVL")
+                           Assert.Equal({"DG_HaNoi_2023", "VL_HaNoi_2023"}, {O(Of TextBox)(F, "txtDG").Text, O(Of TextBox)(F, "txtVL").Text})
                            O(Of TextBox)(F, "txtLuongVung").Text = "4800000"
                            Bam(F, "cmdSua")
                            Bam(F, "cmdThemTinh")
@@ -185,15 +227,16 @@ Public Class DuToanTuDienTests
                            Bam(F, "cmdThem")
                            Bam(F, "CmdDong")
                        End Sub)
+        Khi("Tên tệp Đơn giá cần mở ?", MoTep("/DonGia/HaNoi/DonGia.mdb"))
+        Khi("frmChon", Sub(F) Bam(F, "cmdCN"))
+        Khi("Tên tệp Vật liệu cần mở ?", MoTep("/DonGia/HaNoi/GiaVL.mdb"))
+        Khi("frmChon", Sub(F) Bam(F, "cmdCN"))
         Khi("frmThemTinh", Sub(F)
                                O(Of TextBox)(F, "TxtTinh").Text = "Hải Phòng"
                                O(Of TextBox)(F, "TxtThuMuc").Text = "HaiPhong"
                                Bam(F, "CmdCN")
                            End Sub)
-        Khi("Tên tệp Từ điển nhóm cần mở ?", Sub(F)
-                                                  F.Controls.OfType(Of ComboBox).First(Function(C) C.DropDownStyle = ComboBoxStyle.DropDown).Text = App & "/DinhMuc/DinhMuc/TdNhom.mdb"
-                                                  Tra(F, "Open")
-                                              End Sub)
+        Khi("Tên tệp Từ điển nhóm cần mở ?", MoTep("/DinhMuc/DinhMuc/TdNhom.mdb"))
         Khi("frmChon", Sub(F) Bam(F, "cmdCN"))
         Chay(Sub()
                  Dim TC As New clsReferences
@@ -204,7 +247,7 @@ Public Class DuToanTuDienTests
              End Sub)
         Dim Tinh As DataTable = Doc("\Templates\Tinh.mdb", "Select ThuMuc, Ten_Tinh, TdNhom, sPath, LuongVung, STT From Tinh Where ID = 5 Or ThuMuc = 'HaiPhong' Order By ID")
         Assert.Equal({"HaNoi", "Hà Nội", "TDN_HaNoi", "T,D,D,T,T,T", "4800000"}, Tinh.Rows(0).ItemArray.Take(5).Select(Function(V) V.ToString))
-        Assert.Equal({"HaiPhong", "Hải Phòng", "TDN_1776", "T,T,T,T,T,T", "0", "1"}, Tinh.Rows(1).ItemArray.Select(Function(V) V.ToString))
+        Assert.Equal({"HaiPhong", "Hải Phòng", "TDN_1776", "T,T,T,T,T,D", "0", "1"}, Tinh.Rows(1).ItemArray.Select(Function(V) V.ToString))
     End Sub
     Private Function PLV(ByVal Ma As String, ByVal Chon As Boolean) As clsPLV
         PLV = New clsPLV

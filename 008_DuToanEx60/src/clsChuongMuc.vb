@@ -697,7 +697,7 @@ ErrorHandler:
         STT = 0
         Ten = txtTen.Text.Trim.Replace("'", String.Empty)
 
-        QuyDinh = TxtQD.Rtf : GhiChu = TxtGC.Rtf
+        QuyDinh = RtfDeLuu(TxtQD) : GhiChu = RtfDeLuu(TxtGC)
 
 
         ' A chapter uses its own code as MaChuong and leaves MaMuc empty. A section takes MaChuong

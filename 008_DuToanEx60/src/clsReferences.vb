@@ -454,7 +454,8 @@ Canhbao:
                     .InitialDirectory = DuongDan & "\DonGia\" & ThuMuc
             End Select
             KQ = .ShowDialog
-            sTenTep = .FileName
+            ' Mono's dialog gives the name with / separators; the checks below read it with \ as on Windows.
+            sTenTep = .FileName.Replace("/", "\")
             ' A cancelled dialog leaves FileName empty, and nothing is changed.
             If sTenTep <> String.Empty Then
                 If System.IO.File.Exists(sTenTep) Then
@@ -512,7 +513,7 @@ Canhbao:
                                     ' folder. For example, with DuongDan "C:\App", the folder
                                     ' "C:\APP\DINHMUC\DINHMUC" gives True and "D:\DINHMUC"
                                     ' gives False.
-                                    ChkObj.Checked = (InStr(1, sThuMuc, "\DINHMUC\") <> 0) And (InStr(1, sThuMuc, DuongDan.ToUpper) <> 0)
+                                    ChkObj.Checked = (InStr(1, sThuMuc, "\DINHMUC\") <> 0) And (InStr(1, sThuMuc, DuongDan.Replace("/", "\").ToUpper) <> 0)
                                 End If
                             End If
                         End If

@@ -995,7 +995,7 @@ ketthuc:
         End If
         Dim SoThuTu As Int16 = 0
         Dim Ten As String = txtTen.Text.Trim.Replace("'", String.Empty)
-        Dim NoiDung As String = txtTPCV.Rtf
+        Dim NoiDung As String = RtfDeLuu(txtTPCV)
         Dim GhiChu As String = String.Empty
         Dim ViTri As Int16 = cbChuong.SelectedIndex
         Dim MaC = MaChuong(ViTri) 'Ma chuong

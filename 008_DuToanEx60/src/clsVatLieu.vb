@@ -1736,7 +1736,13 @@ ErrorHandler:
                 Cn = Nothing
             End If
             SoCot = cbVT.SelectedIndex
+            ' Mono raises SelectedIndexChanged (index -1) on the removal, which must not load a table.
+            DangTinhToan = True
             cbVT.Items.RemoveAt(SoCot)
+            DangTinhToan = False
+            ' Chung stays in step with the items, and the editor goes on with the first remaining table.
+            Array.Copy(Chung, SoCot + 1, Chung, SoCot, cbVT.Items.Count - SoCot)
+            If cbVT.Items.Count > 0 Then cbVT.SelectedIndex = 0
         End If
 
 ' This handler runs on every path, so the grid is always re-enabled.

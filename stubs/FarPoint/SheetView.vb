@@ -184,11 +184,12 @@ Namespace FarPoint.Win.Spread
         ''' <summary>Removes rows; on a bound sheet the table rows are deleted.</summary>
         Public Sub RemoveRows(Row As Integer, Count As Integer)
             If mView IsNot Nothing Then
+                ' Each deleted row moves the selection in ViewChanged.
                 For i = Math.Min(Row + Count, mView.Count) - 1 To Row Step -1 : mView(i).Delete() : Next
             Else
                 RowList.RemoveRange(Row, Math.Max(0, Math.Min(Count, RowList.Count - Row)))
+                ShiftSelection(Row, -Count, True)
             End If
-            ShiftSelection(Row, -Count, True)
             Changed()
         End Sub
 
@@ -262,7 +263,7 @@ Namespace FarPoint.Win.Spread
         Private Sub ViewChanged(sender As Object, e As ListChangedEventArgs)
             Select Case e.ListChangedType
                 Case ListChangedType.ItemAdded : RowList.Insert(e.NewIndex, Nothing)
-                Case ListChangedType.ItemDeleted : RowList.RemoveAt(e.NewIndex)
+                Case ListChangedType.ItemDeleted : RowList.RemoveAt(e.NewIndex) : ShiftSelection(e.NewIndex, -1, True)
                 Case ListChangedType.ItemMoved
                     Dim a = RowList(e.OldIndex) : RowList.RemoveAt(e.OldIndex) : RowList.Insert(e.NewIndex, a)
                 Case ListChangedType.Reset : RowList.Clear() : Resize(RowList, mView.Count)
