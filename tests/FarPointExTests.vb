@@ -23,6 +23,27 @@ Public Class FarPointExTests
         Return Ra.Trim() = ""
     End Function
 
+    ''' <summary>How each page of a PDF from the queue places its page picture (the matrix "a b c d e f" of ghostscript's
+    ''' "q a b c d e f cm /Rn Do" in the page's Flate content stream): upright when b and c are 0.</summary>
+    Private Shared Function AnhTrang(ByVal Tep As String) As Double()()
+        Dim Latin1 As Text.Encoding = Text.Encoding.GetEncoding(28591)
+        Dim Noi As String = Latin1.GetString(IO.File.ReadAllBytes(Tep))
+        Dim Kq As New List(Of Double())
+        For Each M As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(Noi, "/FlateDecode>>\s*stream\r?\n")
+            Dim Dau As Integer = M.Index + M.Length + 2
+            Dim Nen As New IO.MemoryStream(Latin1.GetBytes(Noi.Substring(Dau, Noi.IndexOf("endstream", Dau) - Dau)))
+            Using Doc As New IO.StreamReader(New IO.Compression.DeflateStream(Nen, IO.Compression.CompressionMode.Decompress), Latin1)
+                Try
+                    For Each A As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(Doc.ReadToEnd(), "q ([-\d. ]+) cm\s*/\w+ Do")
+                        Kq.Add(A.Groups(1).Value.Split(" "c).Select(Function(x) Double.Parse(x, Globalization.CultureInfo.InvariantCulture)).ToArray())
+                    Next
+                Catch ex As IO.InvalidDataException
+                End Try
+            End Using
+        Next
+        Return Kq.ToArray()
+    End Function
+
     Private Shared Function O(ByVal F As Form, ByVal Ten As String) As Object
         Return F.Controls.Find(Ten, True)(0)
     End Function
@@ -81,7 +102,7 @@ Public Class FarPointExTests
         Host.Close()
     End Sub
 
-    ''' <summary>Preview keeps none of the dialog's changes; Print keeps them and prints.</summary>
+    ''' <summary>Preview keeps none of the dialog's changes; Print keeps them and prints: landscape, both pages upright.</summary>
     <Fact>
     Sub PageSetup_PreviewRestoresPrintInfo_PrintKeepsIt()
         Dim Grid As FpSpread = Nothing
@@ -99,7 +120,8 @@ Public Class FarPointExTests
                                                           O(F, "BtnIn1").PerformClick()
                                                       End Sub, Sub() F.ShowDialog()))
         Assert.Equal(PrintOrientation.Landscape, Grid.ActiveSheet.PrintInfo.Orientation)
-        Assert.NotEmpty(Pdf)
+        ' Other print jobs of this machine may add their files.
+        Assert.Contains(Pdf, Function(Tep) AnhTrang(Tep).Length = 2 AndAlso AnhTrang(Tep).All(Function(a) a(1) = 0 AndAlso a(2) = 0 AndAlso a(0) > a(3)))
         Host.Close()
     End Sub
 

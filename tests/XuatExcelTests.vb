@@ -1,8 +1,8 @@
 Imports NPOI.SS.UserModel
 
 Public Class XuatExcelTests
-    ''' <summary>Runs XuatExcel.exe on the dump Lines (| for the separator U+0083) with the output file Tep and flag 4 (.xlsx).</summary>
-    Private Shared Sub XuatExcel(ByVal Lines As String(), ByVal Tep As String)
+    ''' <summary>Runs XuatExcel.exe on the dump Lines (| for the separator U+0083) with the output file Tep and Flag (4 .xlsx, 0 .xls).</summary>
+    Private Shared Sub XuatExcel(ByVal Lines As String(), ByVal Tep As String, Optional ByVal Flag As Integer = 4)
         Dim Root As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until IO.File.Exists(IO.Path.Combine(Root, "data", "build.sh"))
             Root = IO.Path.GetDirectoryName(Root.TrimEnd("/"c))
@@ -45,6 +45,31 @@ Public Class XuatExcelTests
         Assert.InRange(Sheet.GetColumnWidth(1) / 256.0, 30, 33)
         Assert.True(Sheet.GetRow(1).GetCell(0).CellStyle.GetFont(Book).IsBold)
         Assert.False(Sheet.GetRow(2).GetCell(1).CellStyle.GetFont(Book).IsBold)
+    End Sub
+
+    ''' <summary>Two sheets, the second active at B3: a summary sheet, then the estimate above.</summary>
+    Private Shared ReadOnly HaiSheet As String() = {"Bảng dự toán", "1|1|2|1", "0|Tổng hợp|1|1|1|Arial|10|1", "1|Dự toán|5|4|1|Arial|10|1",
+        "0|x|0|0", "200|1", "-1|0|TTổng hợp|20|1", "1|x|4|3"}.Concat(Bang.Skip(4)).ToArray()
+
+    ''' <summary>The .xlsx and the .xls open on the dump's active sheet and cell; every sheet prints with 011's page
+    ''' setup: landscape, its margins (inches), the page number centred in the footer, no grid.</summary>
+    <Theory, InlineData("bang.xlsx", 4), InlineData("bang.xls", 0)>
+    Sub XuatExcel_OpensOnActiveSheet_PrintsWithPageSetup(ByVal Ten As String, ByVal Flag As Integer)
+        Dim Tep As String = IO.Path.Combine(JetFiles.NewFolder(), Ten)
+        XuatExcel(HaiSheet, Tep, Flag)
+        Dim Book As IWorkbook
+        Using S = IO.File.OpenRead(Tep)
+            Book = WorkbookFactory.Create(S)
+        End Using
+        Assert.Equal(1, Book.ActiveSheetIndex)
+        Assert.Equal({False, True}, {Book.GetSheetAt(0).IsSelected, Book.GetSheetAt(1).IsSelected})
+        Assert.Equal("B3", Book.GetSheetAt(1).ActiveCell.FormatAsString())
+        For Each Sheet As ISheet In {Book.GetSheetAt(0), Book.GetSheetAt(1)}
+            Assert.True(Sheet.PrintSetup.Landscape)
+            Assert.Equal({1.18, 0, 0.79, 0.79}, {Sheet.GetMargin(MarginType.LeftMargin), Sheet.GetMargin(MarginType.RightMargin), Sheet.GetMargin(MarginType.TopMargin), Sheet.GetMargin(MarginType.BottomMargin)})
+            Assert.Equal({"", "&P", ""}, {Sheet.Footer.Left, Sheet.Footer.Center, Sheet.Footer.Right})
+            Assert.False(Sheet.IsPrintGridlines)
+        Next
     End Sub
 
     ''' <summary>A dump that ends early writes no workbook and leaves an older file where it is.</summary>

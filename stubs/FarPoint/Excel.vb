@@ -99,7 +99,8 @@ Namespace FarPoint.Win.Spread
             End Select
         End Function
 
-        ''' <summary>Writes every sheet to FileName: values, formulas, spans, column widths and fonts.</summary>
+        ''' <summary>Writes every sheet to FileName: values, formulas, spans, column widths, fonts, the active cell and
+        ''' the page setup; the workbook opens on the active sheet.</summary>
         Public Function SaveExcel(FileName As String, Flags As FarPoint.Excel.ExcelSaveFlags) As Boolean
             Dim Book As IWorkbook
             If (Flags And FarPoint.Excel.ExcelSaveFlags.UseOOXMLFormat) <> 0 Then
@@ -168,7 +169,9 @@ Namespace FarPoint.Win.Spread
                     Next
                 Next
                 Target.ForceFormulaRecalculation = True
+                Target.ActiveCell = New CellAddress(Math.Max(0, Sheet.ActiveRowIndex), Math.Max(0, Sheet.ActiveColumnIndex))
                 If DataOnly Then Continue For
+                PageSetup(Sheet.PrintInfo, Target)
                 For C = 0 To Math.Min(Sheet.ColumnCount, 255) - 1
                     Target.SetColumnWidth(C, CInt(Math.Min(255, Sheet.Columns(C).Width / 7.0) * 256))
                     If Not Sheet.Columns(C).Visible Then Target.SetColumnHidden(C, True)
@@ -179,6 +182,7 @@ Namespace FarPoint.Win.Spread
                     If Not Sheet.Rows(R).Visible Then Row.ZeroHeight = True
                 Next
             Next
+            If ActiveSheetIndex >= 0 Then Book.SetActiveSheet(ActiveSheetIndex) : Book.SetSelectedTab(ActiveSheetIndex)
             Try
                 Using Stream = File.Create(FileName)
                     Book.Write(Stream)
@@ -187,6 +191,65 @@ Namespace FarPoint.Win.Spread
                 Return False
             End Try
             Return True
+        End Function
+
+        ''' <summary>The sheet's PrintInfo as Target's page setup: orientation, margins (when any is set), header and
+        ''' footer, grid.</summary>
+        Private Shared Sub PageSetup(Info As PrintInfo, Target As ISheet)
+            If Info.Orientation = PrintOrientation.Landscape Then Target.PrintSetup.Landscape = True
+            Dim m = Info.Margin
+            If m.Left <> 0 OrElse m.Right <> 0 OrElse m.Top <> 0 OrElse m.Bottom <> 0 OrElse m.Header <> 0 OrElse m.Footer <> 0 Then
+                Target.SetMargin(MarginType.LeftMargin, m.Left / 100) : Target.SetMargin(MarginType.RightMargin, m.Right / 100)
+                Target.SetMargin(MarginType.TopMargin, m.Top / 100) : Target.SetMargin(MarginType.BottomMargin, m.Bottom / 100)
+                Target.PrintSetup.HeaderMargin = m.Header / 100 : Target.PrintSetup.FooterMargin = m.Footer / 100
+            End If
+            Dim h = ExcelSections(Info.Header), f = ExcelSections(Info.Footer)
+            If Info.Header <> "" Then Target.Header.Left = h(0) : Target.Header.Center = h(1) : Target.Header.Right = h(2)
+            If Info.Footer <> "" Then Target.Footer.Left = f(0) : Target.Footer.Center = f(1) : Target.Footer.Right = f(2)
+            Target.IsPrintGridlines = Info.ShowGrid
+        End Sub
+
+        ''' <summary>A header or footer in the grid's codes (see SheetPrinter.Sections) as Excel's left, centre and right
+        ''' sections: /p &amp;P, /pc &amp;N, /d &amp;D, /t &amp;T, /n a line break, the font as &amp;"name", &amp;size, &amp;B, &amp;I, &amp;U, &amp;S.</summary>
+        Private Shared Function ExcelSections(Text As String) As String()
+            Dim Result = {"", "", ""}, Sec = 0, p = 0, Style = 0
+            Text = If(Text, "")
+            Do While p < Text.Length
+                If Text(p) <> "/"c OrElse p + 1 >= Text.Length Then
+                    Result(Sec) &= If(Text(p) = "&"c, "&&", Text(p).ToString) : p += 1
+                    Continue Do
+                End If
+                Dim Code = Text(p + 1) : p += 2
+                Select Case Code
+                    Case "l"c : Sec = 0
+                    Case "c"c : Sec = 1
+                    Case "r"c : Sec = 2
+                    Case "n"c : Result(Sec) &= vbLf
+                    Case "d"c : Result(Sec) &= "&D"
+                    Case "t"c : Result(Sec) &= "&T"
+                    Case "p"c
+                        If p < Text.Length AndAlso Text(p) = "c"c Then p += 1 : Result(Sec) &= "&N" Else Result(Sec) &= "&P"
+                    Case "f"c
+                        If p >= Text.Length Then Exit Do
+                        Dim Kind = Text(p) : p += 1
+                        Dim e = If(p < Text.Length AndAlso Text(p) = """"c, Text.IndexOf(""""c, p + 1), -1)
+                        Select Case Kind
+                            Case "n"c : If e >= 0 Then Result(Sec) &= "&""" & Text.Substring(p + 1, e - p - 1) & """" : p = e + 1
+                            Case "z"c
+                                If e < 0 Then Continue Do
+                                Result(Sec) &= "&" & Val(Text.Substring(p + 1, e - p - 1)) : p = e + 1
+                                ' A digit after the size would read as part of it.
+                                If p < Text.Length AndAlso Char.IsDigit(Text(p)) Then Result(Sec) &= " "
+                            Case "b"c, "i"c, "u"c, "k"c
+                                ' Excel's codes switch a style over; the grid's set it on (1 or nothing) or off (0).
+                                Dim Flag = 1 << "biuk".IndexOf(Kind), TurnOn = Not (p < Text.Length AndAlso Text(p) = "0"c)
+                                If TurnOn <> ((Style And Flag) <> 0) Then Result(Sec) &= "&" & "BIUS"("biuk".IndexOf(Kind)) : Style = Style Xor Flag
+                                If p < Text.Length AndAlso (Text(p) = "0"c OrElse Text(p) = "1"c) Then p += 1
+                        End Select
+                    Case Else : Result(Sec) &= "/" & Code
+                End Select
+            Loop
+            Return Result
         End Function
 
     End Class

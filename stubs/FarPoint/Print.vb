@@ -279,8 +279,11 @@ Namespace FarPoint.Win.Spread
 
         Friend Function Document() As PrintDocument
             Dim Doc As New PrintDocument With {.PrinterSettings = Settings, .DocumentName = If(Info.JobName <> "", Info.JobName, Sheet.SheetName)}
-            Doc.DefaultPageSettings.Landscape = Info.Orientation = PrintOrientation.Landscape
             If Info.PaperSize IsNot Nothing Then Doc.DefaultPageSettings.PaperSize = Info.PaperSize
+            ' Landscape goes as paper of the turned size, not as PageSettings.Landscape: Mono's preview draws each
+            ' page upright on its paper size, and Mono hands a landscape job to CUPS with its "landscape" option,
+            ' which turns every page after the first once more.
+            If Info.Orientation = PrintOrientation.Landscape Then Doc.DefaultPageSettings.PaperSize = New PaperSize(Doc.DefaultPageSettings.PaperSize.PaperName, PaperW, PaperH)
             AddHandler Doc.BeginPrint, Sub() Printed = 0
             AddHandler Doc.PrintPage, AddressOf PrintPage
             Return Doc
