@@ -9,8 +9,9 @@ Imports MoRong
 ''' </summary>
 Module MoRongJobs
     ' Columns of 'Công trình' after DuAnMau's STT, code, name, unit and quantity (0-4).
-    Public Const CotMa As Byte = 1, CotTen As Byte = 2, CotKL As Byte = 4, CotKyHieu As Byte = 5, CotDgVL As Byte = 6,
-        CotDgVLP As Byte = 7, CotHaoPhiVL As Byte = 8, CotHaoPhiNC As Byte = 9, CotGhiChu As Byte = 10
+    Public Const CotMa As Byte = 1, CotTen As Byte = 2, CotDonVi As Byte = 3, CotKL As Byte = 4, CotKyHieu As Byte = 5, CotDgVL As Byte = 6,
+        CotDgVLP As Byte = 7, CotHaoPhiVL As Byte = 8, CotHaoPhiNC As Byte = 9, CotGhiChu As Byte = 10, CotDgNC As Byte = 11,
+        CotDgMay As Byte = 12, CotHaoPhiMay As Byte = 13
 
     Function TaoCongTrinh() As cCongTrinh
         Dim CongTrinh As New cCongTrinh
@@ -57,7 +58,7 @@ Module MoRongJobs
         Dim shTL As SheetView = Spread.Sheets(0), shCT As SheetView = Spread.Sheets(1)
         Dim shDT As New SheetView With {.SheetName = "Dự thầu", .RowCount = 20, .ColumnCount = 7}
         Spread.Sheets.Add(shDT)
-        shTL.ColumnCount = 11
+        shTL.ColumnCount = 14
         Dim n As Integer = CongTrinh.TongHangMuc, DongCT As Integer = 0, DongDT As Integer = 0
         ReDim DongTieuDeHM(n), DongCuoiHM(n), DongDuThau(n)
         For i As Integer = 0 To n
@@ -73,6 +74,8 @@ Module MoRongJobs
                 shTL.Cells(c.BatDau, CotKyHieu).Value = "KC-0" & (i + 1)
                 shTL.Cells(c.BatDau, CotDgVL).Value = c.DgVL : shTL.Cells(c.BatDau, CotDgVLP).Value = c.DgVLP
                 shTL.Cells(c.BatDau, CotHaoPhiVL).Value = c.ChuoiHaoPhiVL : shTL.Cells(c.BatDau, CotHaoPhiNC).Value = c.ChuoiHaoPhiNC
+                shTL.Cells(c.BatDau, CotDgNC).Value = c.DgNC : shTL.Cells(c.BatDau, CotDgMay).Value = c.DgMay
+                shTL.Cells(c.BatDau, CotHaoPhiMay).Value = c.ChuoiHaoPhiMay
                 DongCT += 1
                 shCT.Cells(DongCT, 0).Formula = "'Công trình'!A" & (c.BatDau + 1)
                 shCT.Cells(DongCT, 1).Value = c.MaDonGia : shCT.Cells(DongCT, 2).Value = c.TenCongTac : shCT.Cells(DongCT, 3).Value = c.DonVi
@@ -233,15 +236,43 @@ Module MoRongJobs
         DuAnMau.HienThi(Spread, "Host DoiXiCatDat")
     End Sub
 
-    ''' <summary>The norm-update dialog over the project; its choices stay in the form (see README).</summary>
+    ''' <summary>
+    ''' The norm update: frmCapNhatDinhMuc, then CapNhatDinhMuc with the editions of DinhMuc/DinhMuc/DinhMucMoi.mdb under
+    ''' the data folder; "Các công tác được chọn" takes the selection, the rows of 'Thân' (6-7). Prints each item's name,
+    ''' unit, norms (name, quantity x price), unit prices and its row of 'Công trình' before and after.
+    ''' </summary>
     Sub CapNhatDinhMuc(ByVal args As String())
         Dim CongTrinh As cCongTrinh = TaoCongTrinh()
         Dim Spread As FpSpread = TaoBangTinh(CongTrinh, Nothing, Nothing, Nothing)
-        Dim frm As New frmCapNhatDinhMuc With {.CongTrinh = CongTrinh, .shTL = Spread.Sheets(0), .DuongDan = If(args.Length > 0, args(0), ""),
-            .TronHaoPhi = 4, .CotMaDonGia = CotMa, .CotTen = CotTen, .CotDgVL = CotDgVL, .CotDgVLP = CotDgVLP, .CotHaoPhiVL = CotHaoPhiVL,
-            .CotHaoPhiNC = CotHaoPhiNC, .MauCongTacSuaDonGia = Drawing.Color.Red}
-        Console.WriteLine("DialogResult: " & frm.ShowDialog().ToString & ", TongThayDoi: " & frm.TongThayDoi)
+        Spread.ActiveSheetIndex = 0 : Spread.Sheets(0).AddSelection(6, 0, 2, 1)
+        Dim frm As New frmCapNhatDinhMuc With {.CongTrinh = CongTrinh, .shTL = Spread.Sheets(0), .DuongDan = args(0),
+            .TronHaoPhi = 4, .LoaiGia = 1, .CotMaDonGia = CotMa, .CotTen = CotTen, .CotDonVi = CotDonVi, .CotDgVL = CotDgVL,
+            .CotDgVLP = CotDgVLP, .CotDgNC = CotDgNC, .CotDgMay = CotDgMay, .CotHaoPhiVL = CotHaoPhiVL, .CotHaoPhiNC = CotHaoPhiNC,
+            .CotHaoPhiMay = CotHaoPhiMay, .MauCongTacSuaDonGia = Drawing.Color.Red}
+        InCongTac(CongTrinh, Spread.Sheets(0), "Before")
+        If frm.ShowDialog() = DialogResult.OK Then
+            frm.CapNhatDinhMuc()
+            Console.WriteLine("TongThayDoi: " & frm.TongThayDoi)
+            InCongTac(CongTrinh, Spread.Sheets(0), "After")
+        End If
         frm.Destructor() : frm.Dispose()
+        DuAnMau.HienThi(Spread, "Host CapNhatDinhMuc")
+    End Sub
+
+    Private Sub InCongTac(ByVal CongTrinh As cCongTrinh, ByVal shTL As SheetView, ByVal Luc As String)
+        Console.WriteLine(Luc & ":")
+        For i As Integer = 0 To CongTrinh.TongHangMuc
+            For j As Integer = 0 To CongTrinh.HangMucs(i).TongCongTac
+                Dim c As cCongTac = CongTrinh.HangMucs(i).CongTacs(j)
+                Console.WriteLine(c.MaDonGia & " " & c.TenCongTac & " (" & c.DonVi & ") DgVL " & c.DgVL & ", DgVLP " & c.DgVLP & ", DgNC " & c.DgNC & ", DgMay " & c.DgMay)
+                For Each Loai As LoaiVatTu In {LoaiVatTu.VatLieu, LoaiVatTu.NhanCong, LoaiVatTu.Mtc}
+                    Dim HaoPhi = Enumerable.Range(0, c.TongHaoPhiVatTu(Loai) + 1).Select(Function(k) c.HaoPhiVatTu(Loai, k)).ToArray()
+                    Console.WriteLine("  " & Loai.ToString & ": " & String.Join("; ", HaoPhi.Select(Function(h) h.TenVatTu & " " & h.KhoiLuong & " x " & h.DgTB)))
+                Next
+                Console.WriteLine("  row " & c.BatDau & ": " & String.Join(" | ", {CotMa, CotTen, CotDonVi, CotDgVL, CotDgVLP, CotDgNC, CotDgMay, CotHaoPhiVL, CotHaoPhiNC, CotHaoPhiMay}.Select(
+                    Function(k) shTL.Cells(c.BatDau, k).Text)))
+            Next
+        Next
     End Sub
 
     Sub TachVT(ByVal args As String())

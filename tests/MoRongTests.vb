@@ -160,15 +160,22 @@ Public Class MoRongTests
         Nut.Owner.FindForm.Dispose()
     End Sub
 
+    ''' <summary>Asked first: No leaves the form open and deletes nothing; Yes removes the checked categories' rows.</summary>
     <Fact>
-    Sub XoaHangMuc_RemovesTheCheckedCategoriesRows()
+    Sub XoaHangMuc_AsksFirst_YesRemovesTheCheckedCategoriesRows()
         Dim Ten() As String = Nothing, BD() As Integer = Nothing, KT() As Integer = Nothing
         MoRongJobs.DocHangMuc(shTL, Ten, BD, KT)
-        Dim frm As New cXoaHangMuc(shTL, Ten, BD, KT), Nut As ToolStripButton = NutCongCu()
-        KhiHien("frmHienHM", Sub(F)
-                                 C(F, "clbHangMuc").SetItemChecked(0, True) : C(F, "clbHangMuc").SetItemChecked(2, True)
-                                 C(F, "cmdChapNhan").PerformClick()
-                             End Sub, Sub() frm.HienThi(Nut))
+        Dim frm As New cXoaHangMuc(shTL, Ten, BD, KT), Nut As ToolStripButton = NutCongCu(), ConMo As Boolean
+        PressWhenShown("Xác nhận", "No", Sub() KhiHien("frmHienHM", Sub(F)
+                                                                        C(F, "clbHangMuc").SetItemChecked(0, True) : C(F, "cmdChapNhan").PerformClick()
+                                                                        ConMo = F.Visible : C(F, "cmdHuyBo").PerformClick()
+                                                                    End Sub, Sub() frm.HienThi(Nut)))
+        Assert.True(ConMo)
+        Assert.Equal("Móng 1-4, Thân 5-8, Mái 9-11", HangMuc())
+        PressWhenShown("Xác nhận", "Yes", Sub() KhiHien("frmHienHM", Sub(F)
+                                                                         C(F, "clbHangMuc").SetItemChecked(0, True) : C(F, "clbHangMuc").SetItemChecked(2, True)
+                                                                         C(F, "cmdChapNhan").PerformClick()
+                                                                     End Sub, Sub() frm.HienThi(Nut)))
         Assert.Equal({2S, 0S}, frm.DsChon)
         Assert.False(frm.XoaHet)
         Assert.Equal("Thân 1-4", HangMuc())
@@ -257,15 +264,46 @@ Public Class MoRongTests
         Assert.Equal({415.0, 0.45, 0.88}, DinhMuc(1, 0))
     End Sub
 
+    Private Function CapNhat(ByVal Steps As Action(Of Form)) As frmCapNhatDinhMuc
+        CapNhat = New frmCapNhatDinhMuc With {.CongTrinh = CongTrinh, .shTL = shTL, .DuongDan = JetFiles.App(), .LoaiGia = 1,
+            .CotMaDonGia = 1, .CotTen = 2, .CotDonVi = 3, .CotDgVL = 6, .CotDgVLP = 7, .CotDgNC = 11, .CotDgMay = 12,
+            .CotHaoPhiVL = 8, .CotHaoPhiNC = 9, .CotHaoPhiMay = 13, .MauCongTacSuaDonGia = Drawing.Color.Red}
+        Dim frm As frmCapNhatDinhMuc = CapNhat
+        KhiHien("frmCapNhatDinhMuc", Steps, Sub() If frm.ShowDialog() = DialogResult.OK Then frm.CapNhatDinhMuc())
+    End Function
+
+    Private Function Dong(ByVal r As Integer) As String
+        Return String.Join(" | ", {1, 2, 3, 6, 7, 11, 12, 8, 9, 13}.Select(Function(k) shTL.Cells(r, k).Text))
+    End Function
+
+    ''' <summary>The last edition over the whole project: items of the same code get its norms, name and unit; prices of
+    ''' entries matched by name (cement, labour) or else by standard code (sand) stay, new ones are 0; unit prices
+    ''' recalculated; VC.0001, not in the edition, stays and is not counted.</summary>
     <Fact>
-    Sub CapNhatDinhMuc_OkHidesTheFormOnTheLastEdition()
-        Dim frm As New frmCapNhatDinhMuc With {.CongTrinh = CongTrinh, .shTL = shTL}, Chon As Integer
-        KhiHien("frmCapNhatDinhMuc", Sub(F)
-                                         Chon = C(F, "cbDinhMuc").SelectedIndex : C(F, "cmdChapNhan").PerformClick()
-                                     End Sub, Sub() frm.ShowDialog())
-        Assert.Equal(2, Chon)
-        Assert.Equal(DialogResult.OK, frm.DialogResult)
-        frm.Destructor() : frm.Dispose()
+    Sub CapNhatDinhMuc_WholeProjectTakesTheLastEdition()
+        Dim frm = CapNhat(Sub(F) C(F, "cmdChapNhan").PerformClick())
+        Assert.Equal(4, frm.TongThayDoi)
+        Dim Cat As cHaoPhiDinhMuc = CongTrinh.HangMucs(0).CongTacs(0).HaoPhiVLs(1)
+        Assert.Equal({"Cát vàng (cát bê tông)", "CATV", "0.469", "150000"}, {Cat.TenVatTu, Cat.MaChuan, CStr(Cat.KhoiLuong), CStr(Cat.DgTB)})
+        Assert.Equal("AF.11111 | Bê tông móng, chiều rộng <= 250cm, đá 1x2, mác 200 | m3 | 587950 | 5880 | 395000 | 28500 | " &
+                     "V001: 342; V002: 0.469; V003: 0.878; V007: 185; Z999: 1 | N3570: 1.58 | M112: 0.095; M0201: 0.089", Dong(2))
+        Assert.Equal("AK.12220 | Lợp mái tôn múi, chiều dài bất kỳ | 100m2 | 10575000 | 0 | 0 | 0 | V006: 117.5; V009: 350 | N3570: 4.2 | ", Dong(10))
+        Assert.Equal("VC.0001 | Vận chuyển xi măng | tấn | 1000000 | 0 | 0 | 0 | V001: 1000 |  | ", Dong(7))
+        Assert.Equal({Drawing.Color.Blue, Drawing.Color.Black, Drawing.Color.Red}, {shTL.Cells(2, 1).ForeColor, shTL.Cells(7, 1).ForeColor, shTL.Cells(2, 6).ForeColor})
+    End Sub
+
+    ''' <summary>An older edition on the selected rows (Thân), name and prices left: only AF.12313 changes.</summary>
+    <Fact>
+    Sub CapNhatDinhMuc_SelectionKeepsNameAndPricesWhenUnticked()
+        shTL.AddSelection(6, 0, 2, 1)
+        Dim frm = CapNhat(Sub(F)
+                              C(F, "cbDinhMuc").SelectedIndex = 0 : C(F, "cbDoiCho").SelectedIndex = 1
+                              C(F, "chkThayTen").Checked = False : C(F, "chkTinhLaiDonGia").Checked = False
+                              C(F, "cmdChapNhan").PerformClick()
+                          End Sub)
+        Assert.Equal(1, frm.TongThayDoi)
+        Assert.Equal("AF.12313 | Bê tông cột M250 | m3 | 649700 | 0 | 0 | 0 | V001: 416; V002: 0.455; V005: 0.887 | N3570: 3.04 | ", Dong(6))
+        Assert.Equal({350.0, 0.48, 0.9, 1}, DinhMuc(0, 0))
     End Sub
 
     <Fact>
@@ -321,13 +359,23 @@ Public Class MoRongTests
     End Sub
 
     <Fact>
-    Sub AutoUpdate_WritesTheChoiceAsTheFirstLine()
-        Dim App As String = JetFiles.App(), frm As New frmAutoUpdate
+    Sub AutoUpdate_WritesTheChoiceAsTheFirstLine_ReopenedShowsIt()
+        Dim App As String = JetFiles.App(), frm As New frmAutoUpdate, Tep As String = IO.Path.Combine(App, "CauHinh", "AutoUpdate.txt")
         KhiHien("frmAutoUpdate", Sub(F)
                                      C(F, "optHuyBo").Checked = True : C(F, "cmdChapNhan").PerformClick()
                                  End Sub, Sub() frm.HienThi(App))
         Assert.Equal(CByte(3), frm.AutoUpdate)
-        Assert.Equal("3", IO.File.ReadLines(IO.Path.Combine(App, "CauHinh", "AutoUpdate.txt")).First())
+        Assert.Equal("3", IO.File.ReadLines(Tep).First())
         frm.Dispose()
+        frm = New frmAutoUpdate
+        Dim Chon As Boolean
+        KhiHien("frmAutoUpdate", Sub(F)
+                                     Chon = C(F, "optHuyBo").Checked : C(F, "cmdHuyBo").PerformClick()
+                                 End Sub, Sub() frm.HienThi(App))
+        Assert.True(Chon)
+        frm.Dispose()
+        ' A first line other than 1 to 3 gives the middle option.
+        IO.File.WriteAllText(Tep, "4" & vbCrLf & "3")
+        Assert.Equal(CByte(2), frmAutoUpdate.XacDinhAutoUpdate(Tep))
     End Sub
 End Class

@@ -54,7 +54,12 @@ NhanLoi:
     End Sub
 
     Public Shared Function XacDinhAutoUpdate(ByRef TenTepAutoUpdate As String) As Byte
-        ' Always 2, whatever the file holds, so the dialog always opens on the middle option.
+        ' The setting cmdChapNhan writes: the file's first line, 1 to 3; no file or any other line gives 2.
+        Dim DongDau As String = Nothing
+        If IO.File.Exists(TenTepAutoUpdate) Then DongDau = Trim(IO.File.ReadLines(TenTepAutoUpdate).FirstOrDefault())
+        Select Case DongDau
+            Case "1", "2", "3" : Return CByte(DongDau)
+        End Select
         Return 2
     End Function
 End Class

@@ -1,3 +1,4 @@
+Imports System.Data.OleDb
 Imports FarPoint.Win.Spread
 Partial Public Class frmCapNhatDinhMuc
     Public TongThayDoi As Integer
@@ -48,6 +49,103 @@ Partial Public Class frmCapNhatDinhMuc
         Dialogresult = Windows.Forms.DialogResult.Cancel
         Me.Hide()
     End Sub
+    ''' <summary>
+    ''' Gives every work item of the project, or only those inside the sheet selection when the second
+    ''' scope is chosen, the norms of the item of the same code in the edition chosen (DinhMucMoi.mdb in
+    ''' DuongDan\DinhMuc\DinhMuc); with the boxes ticked also its name and unit. Items the edition
+    ''' lacks stay as they are; TongThayDoi counts the others.
+    ''' </summary>
+    Public Sub CapNhatDinhMuc()
+        TongThayDoi = 0
+
+        Dim CongTac As DtEngine.cCongTac, CongTacMoi As DtEngine.cCongTac
+        Dim c1 As Integer, c2 As Integer
+        Dim DoiCho As Boolean = False
+        If cbDoiCho.SelectedIndex = 1 Then DoiCho = True
+        Dim iRowBegin As Integer, iRowEnd As Integer
+
+        Call cUtilities.XacDinhVungChon(shTL, iRowBegin, iRowEnd, c1, c2)
+
+        Dim i As Short, j As Integer
+        Dim HangMuc As DtEngine.cHangMuc
+        Dim Cn As New OleDbConnection(cDataProcess.OleDbCnString & DuongDan & "\DinhMuc\DinhMuc\DinhMucMoi.mdb'")
+        Cn.Open()
+        For i = 0 To CongTrinh.TongHangMuc
+            HangMuc = CongTrinh.HangMucs(i)
+            For j = 0 To HangMuc.TongCongTac
+                CongTac = HangMuc.CongTacs(j)
+                If DoiCho = True Then
+                    If cUtilities.TrongVungChon(CongTac.BatDau, CongTac.KetThuc, iRowBegin, iRowEnd) = False Then Continue For
+                End If
+                CongTacMoi = DocCongTacMoi(Cn, CongTac.MaDonGia)
+                If CongTacMoi Is Nothing Then
+                    shTL.Cells(CongTac.BatDau, CotMaDonGia).ForeColor = Color.Black
+                    Continue For
+                End If
+
+                Call CapNhatDinhMucGiaVT(CongTac, CongTacMoi, DtEngine.LoaiVatTu.VatLieu)
+                Call CapNhatDinhMucGiaVT(CongTac, CongTacMoi, DtEngine.LoaiVatTu.NhanCong)
+                Call CapNhatDinhMucGiaVT(CongTac, CongTacMoi, DtEngine.LoaiVatTu.Mtc)
+                If chkThayTen.Checked Then
+                    CongTac.TenCongTac = CongTacMoi.TenCongTac
+                    shTL.Cells(CongTac.BatDau, CotTen).Value = CongTac.TenCongTac
+                End If
+                If chkThayDonVi.Checked Then
+                    CongTac.DonVi = CongTacMoi.DonVi
+                    shTL.Cells(CongTac.BatDau, CotDonVi).Value = CongTac.DonVi
+                End If
+                TongThayDoi += 1
+                shTL.Cells(CongTac.BatDau, CotMaDonGia).ForeColor = Color.Blue
+            Next
+        Next
+        Cn.Close()
+
+        Cn = Nothing
+        CongTac = Nothing
+        CongTacMoi = Nothing
+        HangMuc = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' The chosen edition's work item of code Ma (table CongTacDM) with its norm rows (table HaoPhiDM,
+    ''' Loai 0 materials, 1 labour, 2 machines, in STT order); Nothing when the edition has no such item.
+    ''' </summary>
+    Private Function DocCongTacMoi(ByRef Cn As OleDbConnection, ByRef Ma As String) As DtEngine.cCongTac
+        Dim dt As New DataTable, dr As DataRow
+        Dim HaoPhi As DtEngine.cHaoPhiDinhMuc
+        Dim Lenh As New OleDbCommand("Select TenCV, DonVi From CongTacDM Where DinhMuc = ? And MaCV = ?", Cn)
+        Lenh.Parameters.AddWithValue("DinhMuc", cbDinhMuc.SelectedIndex)
+        Lenh.Parameters.AddWithValue("MaCV", Ma)
+        KQ = New OleDbDataAdapter(Lenh).Fill(dt)
+        If dt.Rows.Count = 0 Then Return Nothing
+        dr = dt.Rows(0)
+        DocCongTacMoi = New DtEngine.cCongTac
+        With DocCongTacMoi
+            .MaDonGia = Ma : .TenCongTac = dr("TenCV") : .DonVi = dr("DonVi")
+        End With
+
+        Lenh.CommandText = "Select Loai, MaVT, TenVT, DonVi, MaChuan, KhoiLuong From HaoPhiDM Where DinhMuc = ? And MaCV = ? Order By STT"
+        dt = New DataTable
+        KQ = New OleDbDataAdapter(Lenh).Fill(dt)
+        For Each dr In dt.Rows
+            HaoPhi = New DtEngine.cHaoPhiDinhMuc
+            With HaoPhi
+                ' CapNhatDinhMucGiaVT matches on the name and the standard code, so neither may be Nothing.
+                .MaSo = dr("MaVT") & "" : .TenVatTu = dr("TenVT") & "" : .DonVi = dr("DonVi") & ""
+                .MaChuan = dr("MaChuan") & "" : .KhoiLuong = dr("KhoiLuong") : .KhoiLuongGoc = .KhoiLuong
+            End With
+            Select Case CInt(dr("Loai"))
+                Case DtEngine.LoaiVatTu.VatLieu : DocCongTacMoi.ThemHaoPhiVL(HaoPhi)
+                Case DtEngine.LoaiVatTu.NhanCong : DocCongTacMoi.ThemHaoPhiNC(HaoPhi)
+                Case DtEngine.LoaiVatTu.Mtc : DocCongTacMoi.ThemHaoPhiMay(HaoPhi)
+            End Select
+        Next
+
+        HaoPhi = Nothing
+        dr = Nothing
+        dt = Nothing
+        Lenh = Nothing
+    End Function
     'Thay tin hieu Vatlieu
     Private Sub CapNhatDinhMucGiaVT(ByRef CongTacCu As DtEngine.cCongTac, ByRef CongTacMoi As DtEngine.cCongTac, ByRef Loai As DtEngine.LoaiVatTu)
         ' Replaces the old item's norms of one kind (material, labour or machine) with the new

@@ -58,6 +58,14 @@ Public Class frmHienHM
       DuocAn = True
       Exit Sub
     End If
+    If CanXacNhan Then
+      ' Asked the same way; No leaves the form open.
+      DuocAn = False
+      KQ = MessageBox.Show(Me.Text & " đã chọn?", "Xác nhận", _
+                           MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+      DuocAn = True
+      If KQ <> Windows.Forms.DialogResult.Yes Then Exit Sub
+    End If
 
     Me.DialogResult = Windows.Forms.DialogResult.OK
     Me.Hide()
