@@ -113,7 +113,8 @@ Public Class CuocVanChuyenTests
     End Sub
 
     ''' <summary>Them: a copy of the current table in another province, registered in its ThamChieu after the last STT with
-    ''' the settings of the copied table's row there (none: 0 and 10); then the table and its _DB companion dropped.</summary>
+    ''' the settings of the copied table's row there (none: 0 and 10); then the table and its _DB companion dropped, its
+    ''' ThamChieu row deleted and the list without it.</summary>
     <Fact>
     Sub ThemBieuCuoc_CopiesIntoAnotherProvince_RegistersIt_XoaDropsBoth()
         Dim App = JetFiles.App(), File = App & "\DonGia\DaNang\Cuocvc.mdb"
@@ -130,6 +131,23 @@ Public Class CuocVanChuyenTests
         Chay(File, "Create Table Moi_DB (Ma Text)")
         PressWhenShown("Xác nhận thông tin", "Yes", Sub() Lien(F, "LinkXoaBieuCuoc"))
         Assert.Equal({"DaNang_CVC", "ThamChieu"}, Doc(File, "Select name From sqlite_master Order By name"))
+        Assert.Equal({"DaNang_CVC"}, Doc(File, "Select TenBangCuocVC From ThamChieu"))
+        Assert.Equal({"DaNang_CVC"}, CType(Ctl(F, "CbBieuCuoc"), ComboBox).Items.Cast(Of String))
+        F.Close()
+    End Sub
+
+    ''' <summary>A table listed in ThamChieu but missing from the file, chosen after another: the grid and the boxes show
+    ''' none of the other table's rows.</summary>
+    <Fact>
+    Sub BieuCuocKhongCoTrongTep_ShowsNoRowsOfTheTableBefore()
+        Dim App = JetFiles.App()
+        Chay(App & "\DonGia\HaNoi\Cuocvc.mdb", "Insert Into ThamChieu (STT, TenBangCuocVC, Loai) Values (2, 'Cu_CVC', 1)")
+        Dim F = MoBieuCuoc(App)
+        Dim Bc As ComboBox = Ctl(F, "CbBieuCuoc"), Sheet = CType(Ctl(F, "FpSpread1"), FpSpread).ActiveSheet
+        Bc.SelectedIndex = 1
+        Assert.Equal({"DuongBo_CVC", "Ô tô 10T"}, {Bc.Text, Sheet.Cells(0, 0).Text})
+        Bc.SelectedIndex = 0
+        Assert.Equal({"Cu_CVC", "", ""}, {Bc.Text, Sheet.Cells(0, 0).Text, CStr(Ctl(F, "TxtPTVC").Text)})
         F.Close()
     End Sub
 

@@ -228,6 +228,8 @@ Public Class cEditCuocVanChuyen
                     End If
                 Next
                 CbBieuCuoc.SelectedIndex = STTBcvctinh
+            Else
+                LoadSheet(FpSpread1_Sheet1)
             End If
             TenBang = Nothing
             TenBangKhac = Nothing
@@ -320,6 +322,9 @@ Public Class cEditCuocVanChuyen
     ''' edited only through the textboxes.
     ''' </summary>
     Private Function LoadSheet(ByRef sheet As SheetView) As Boolean
+        ' Emptied first: with no table, or one that cannot be read, the grid shows no rows of the
+        ' table viewed before.
+        sheet.DataSource = Nothing : sheet.RowCount = 30 : LamRongTextBox()
         If CbBieuCuoc.Items.Count <= 0 Then Return False
         Dim s As Integer = 0
         Dim ds As New DataSet()
@@ -610,8 +615,8 @@ L0:
     End Function
 
     ''' <summary>
-    ''' Drops the rate table, then its _DB companion. The second drop's result is ignored because
-    ''' the companion may not exist.
+    ''' Drops the rate table, then its _DB companion, and takes it out of ThamChieu. The results of
+    ''' the last two are ignored because the companion or ThamChieu may not exist.
     ''' </summary>
     Private Function XoaBieuCuocHienHanh() As Boolean
         If Len(TenBieuCuoc) < 4 Then Return False
@@ -623,6 +628,12 @@ L0:
         If MessageBox.Show("Bạn có chăc chăn muôn xoá Biểu Cước Vận Chuyển này không ?", "Xác nhận thông tin", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             If oDpCvc.RunSql(sql_cvc) = True Then
                 oDpCvc.RunSql(sql_db)
+                Dim XoaThamChieu As New OleDb.OleDbCommand("DELETE FROM ThamChieu WHERE TenBangCuocVC = ?", oDpCvc.Conn)
+                XoaThamChieu.Parameters.AddWithValue("@Ten", TenBieuCuoc)
+                Try
+                    XoaThamChieu.ExecuteNonQuery()
+                Catch
+                End Try
                 LoadBieuCuocByTinh()
                 Return True
             End If
