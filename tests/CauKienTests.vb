@@ -30,8 +30,8 @@ Public Class CauKienTests
                      Enumerable.Range(0, F.CongTac.TongDienGiai + 1).Select(Function(i) F.CongTac.DienGiais(i).DienGiai))
     End Sub
 
-    ''' <summary>The example's job: the template list; F5 reloads, Del deletes after the confirmation, Chấp nhận hands back
-    ''' the active template.</summary>
+    ''' <summary>The example's job: the template list, its parameter column titled and hidden; F5 reloads, Del deletes after
+    ''' the confirmation, Chấp nhận hands back the active template.</summary>
     <Fact>
     Sub ListCauKien_ReloadsDeletesAndReturnsPick()
         Dim App = JetFiles.App(), File = App & "\CauKien\CauKien.mdb"
@@ -40,6 +40,8 @@ Public Class CauKienTests
                                   Dim Sheet = CType(Ctl(F, "FpSpread2"), FpSpread).ActiveSheet
                                   Assert.Equal("Cột tròn", Sheet.Cells(1, 1).Text)
                                   Assert.IsAssignableFrom(Of Drawing.Image)(Sheet.Cells(1, 0).Value)
+                                  Assert.Equal({"Ảnh", "Tên cấu kiên", "Diễn giải", "Tham số"}, Enumerable.Range(0, 4).Select(Function(c) Sheet.ColumnHeader.Cells(0, c).Text))
+                                  Assert.False(Sheet.Columns(3).Visible)
                                   Chay(File, "Insert Into CauKien (TenCauKien, DienGiai, ThamSo, Anh) Values ('Tấm', 'S: a*b', 'a,b', '')")
                                   Phim(F, Keys.F5)
                                   Assert.Equal("Tấm", Sheet.Cells(2, 1).Text)
@@ -52,16 +54,20 @@ Public Class CauKienTests
         Assert.Equal({"2", "3"}, Doc(File, "Select Ma From CauKien"))
     End Sub
 
-    ''' <summary>The example's job: a new template saved with its parameter list taken from the text after the last ':' of
-    ''' each line, split on operators and functions (any case), numbers dropped, sorted; Sửa rewrites the row.</summary>
+    ''' <summary>The example's job: a new template (refused with no name) saved with its parameter list taken from the text
+    ''' after the last ':' of each line, split on operators and functions (any case), numbers dropped, sorted; Sửa rewrites
+    ''' the row.</summary>
     <Fact>
     Sub ThemCauKien_DerivesParameterList_SuaUpdates()
         Dim App = JetFiles.App(), File = App & "\CauKien\CauKien.mdb"
         Dim DienGiai = "Dài: 2*a+b" & vbLf & "Diện tích: SIN(alpha) * Sqrt(S)/(c-1)" & vbLf & "Ghi chú:" & vbLf & "b*3"
         Dim T As New FThemCauKien With {.DDFileCSDL = File, .DDThuMucChuaAnh = App & "\CauKien\Img"}
         KhiMo("FThemCauKien", Sub(F)
-                                  Ctl(F, "TxtTen").Text = "Dầm"
                                   Ctl(F, "TxtDienGiai").Text = DienGiai
+                                  CType(Ctl(F, "BtnChapNhan"), Button).PerformClick()
+                                  Assert.True(F.Visible)
+                                  Assert.Empty(Doc(File, "Select Ma From CauKien Where Ma = 3"))
+                                  Ctl(F, "TxtTen").Text = "Dầm"
                                   CType(Ctl(F, "BtnChapNhan"), Button).PerformClick()
                               End Sub, Sub() T.ShowDialog())
         Assert.Equal({"3|Dầm|a,alpha,b,c,S|"}, Doc(File, "Select Ma, TenCauKien, ThamSo, Anh From CauKien Where Ma = 3"))

@@ -65,6 +65,7 @@ Public Class FThemCauKien
             StrDienGiai() As String, _
             StrThamSo As String
 
+        If TxtTen.IsError() Then Exit Sub
         StrTen = TxtTen.Text
         ' Parameters are parsed from the separate lines, but the full text, line breaks included,
         ' is what gets stored.
