@@ -35,6 +35,8 @@ Namespace FarPoint.Win.Spread
         Implements ISupportInitialize
         Friend Owner As FpSpread
         Friend RowList As New List(Of AxisData), ColList As New List(Of AxisData)
+        ''' <summary>Columns set up before ColumnCount reaches them; they join ColList when it does.</summary>
+        Friend LaterCols As New Dictionary(Of Integer, AxisData)
         Friend HeaderRowList As New List(Of AxisData), HeaderColList As New List(Of AxisData)
         Friend DefaultRow As New AxisData With {.Size = 20}, DefaultCol As New AxisData With {.Size = 60}
         Friend DefaultHeaderRow As New AxisData With {.Size = 20}, DefaultHeaderCol As New AxisData With {.Size = 35}
@@ -101,7 +103,7 @@ Namespace FarPoint.Win.Spread
         ''' <summary>Back to a new sheet's state (the designer calls it first).</summary>
         Public Sub Reset()
             DataSource = Nothing
-            RowList.Clear() : ColList.Clear() : HeaderRowList.Clear() : HeaderColList.Clear() : CornerCells.Clear() : Selections.Clear()
+            RowList.Clear() : ColList.Clear() : LaterCols.Clear() : HeaderRowList.Clear() : HeaderColList.Clear() : CornerCells.Clear() : Selections.Clear()
             DefaultStyle = New StyleInfo : MaxRowSpan = 1
             DefaultRow = New AxisData With {.Size = 20} : DefaultCol = New AxisData With {.Size = 60}
             RowCount = 3 : ColumnCount = 3
@@ -129,6 +131,10 @@ Namespace FarPoint.Win.Spread
             End Get
             Set(value As Integer)
                 Resize(ColList, value)
+                For Each k In LaterCols.Keys.Where(Function(c) c < value).ToList
+                    If ColList(k) Is Nothing Then ColList(k) = LaterCols(k)
+                    LaterCols.Remove(k)
+                Next
                 For Each a In RowList
                     If a IsNot Nothing Then
                         For Each k In a.Cells.Keys.Where(Function(c) c >= value).ToList : a.Cells.Remove(k) : Next
@@ -161,8 +167,13 @@ Namespace FarPoint.Win.Spread
 
         Friend Function Axis(Area As SheetArea, IsRow As Boolean, Index As Integer, Create As Boolean) As AxisData
             If Index < 0 Then Return AxisDefault(Area, IsRow)
-            Dim l = AxisList(Area, IsRow)
-            ' Past the last row or column a setter's write goes nowhere, as the sheet keeps its size.
+            Dim l = AxisList(Area, IsRow), a As AxisData = Nothing
+            ' A column past the last keeps what is set on it until ColumnCount reaches it.
+            If Index >= l.Count AndAlso l Is ColList Then
+                If Not LaterCols.TryGetValue(Index, a) AndAlso Create Then a = New AxisData : LaterCols(Index) = a
+                Return a
+            End If
+            ' Past the last row a setter's write goes nowhere, as the sheet keeps its size.
             If Index >= l.Count Then Return If(Create, New AxisData, Nothing)
             If l(Index) Is Nothing AndAlso Create Then l(Index) = New AxisData
             Return l(Index)
