@@ -42,6 +42,8 @@ Public Class NhienLieuTests
         Assert.Equal({"M101", 207500.0, 68654.0, 276154.0}, {O(11, 1), O(11, 17), O(11, 20), O(11, 23)})
         Assert.Equal({"Máy khác", 4832.7}, {O(21, 2), O(21, 24)})
         Assert.Equal({"TỔNG CỘNG", 1.1232}, {O(22, 2), O(22, 27)})
+        ' The operator summary's money columns, "Tiền gốc" and "Tiền HT", formatted as the fuel summary's.
+        Assert.Equal({"390,346", "459,000"}, {NL.shPTVT.Cells(30, 12).Text, NL.shPTVT.Cells(30, 15).Text})
         ' M301's three fuels follow one another with their task row, no blank row between.
         Assert.Equal({"Diesel", "Xăng", "Điện"}, {O(49, 11), O(56, 11), O(58, 11)})
         Assert.Equal(1.11089, O(60, 27))

@@ -1250,7 +1250,7 @@ Tiep:
 				Else
 					CellC1.Formula = shPTVT.Columns(CotLuongHT).Label & (ThoMay(I).Dong + 1).ToString
 				End If
-				shPTVT.Cells(Dong, NcHang + 4, Dong, NcHang + 6).CellType = NcTien
+				shPTVT.Cells(Dong, NcHang + 4, Dong, NcHang + 7).CellType = NcTien
 				CellC1 = shPTVT.Cells(Dong, NcHang + 4) : CellC1.ColumnSpan = 3
 				CellC1.Formula = "Round(" & shPTVT.Columns(CotTongKL).Label & (Dong + 1) & "*" & shPTVT.Columns(NcHang).Label & (Dong + 1) & ",0)"
 				CellC1 = shPTVT.Cells(Dong, NcHang + 7) : CellC1.ColumnSpan = 2
