@@ -10,7 +10,7 @@ Public Class XuatExcelTests
         Dim Dump As String = IO.Path.Combine(JetFiles.NewFolder(), "bang.txt")
         IO.File.WriteAllLines(Dump, Lines.Select(Function(l) l.Replace("|", ChrW(131))))
         Dim Exe As String = IO.Path.Combine(Root, "011_XuatExcel", "src", "bin", "Debug", "XuatExcel.exe")
-        Using P As Process = Process.Start(New ProcessStartInfo("mono", """" & Exe & """ """ & Dump & """ """ & Tep & """ 4") With {.UseShellExecute = False})
+        Using P As Process = Process.Start(New ProcessStartInfo("mono", """" & Exe & """ """ & Dump & """ """ & Tep & """ " & Flag) With {.UseShellExecute = False})
             P.WaitForExit()
             Assert.Equal(0, P.ExitCode)
         End Using
