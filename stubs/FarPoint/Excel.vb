@@ -209,46 +209,32 @@ Namespace FarPoint.Win.Spread
             Target.IsPrintGridlines = Info.ShowGrid
         End Sub
 
-        ''' <summary>A header or footer in the grid's codes (see SheetPrinter.Sections) as Excel's left, centre and right
+        ''' <summary>A header or footer in the grid's codes (SheetPrinter.HeaderCodes) as Excel's left, centre and right
         ''' sections: /p &amp;P, /pc &amp;N, /d &amp;D, /t &amp;T, /n a line break, the font as &amp;"name", &amp;size, &amp;B, &amp;I, &amp;U, &amp;S.</summary>
         Private Shared Function ExcelSections(Text As String) As String()
-            Dim Result = {"", "", ""}, Sec = 0, p = 0, Style = 0
-            Text = If(Text, "")
-            Do While p < Text.Length
-                If Text(p) <> "/"c OrElse p + 1 >= Text.Length Then
-                    Result(Sec) &= If(Text(p) = "&"c, "&&", Text(p).ToString) : p += 1
-                    Continue Do
-                End If
-                Dim Code = Text(p + 1) : p += 2
-                Select Case Code
-                    Case "l"c : Sec = 0
-                    Case "c"c : Sec = 1
-                    Case "r"c : Sec = 2
-                    Case "n"c : Result(Sec) &= vbLf
-                    Case "d"c : Result(Sec) &= "&D"
-                    Case "t"c : Result(Sec) &= "&T"
-                    Case "p"c
-                        If p < Text.Length AndAlso Text(p) = "c"c Then p += 1 : Result(Sec) &= "&N" Else Result(Sec) &= "&P"
-                    Case "f"c
-                        If p >= Text.Length Then Exit Do
-                        Dim Kind = Text(p) : p += 1
-                        Dim e = If(p < Text.Length AndAlso Text(p) = """"c, Text.IndexOf(""""c, p + 1), -1)
-                        Select Case Kind
-                            Case "n"c : If e >= 0 Then Result(Sec) &= "&""" & Text.Substring(p + 1, e - p - 1) & """" : p = e + 1
-                            Case "z"c
-                                If e < 0 Then Continue Do
-                                Result(Sec) &= "&" & Val(Text.Substring(p + 1, e - p - 1)) : p = e + 1
-                                ' A digit after the size would read as part of it.
-                                If p < Text.Length AndAlso Char.IsDigit(Text(p)) Then Result(Sec) &= " "
-                            Case "b"c, "i"c, "u"c, "k"c
-                                ' Excel's codes switch a style over; the grid's set it on (1 or nothing) or off (0).
-                                Dim Flag = 1 << "biuk".IndexOf(Kind), TurnOn = Not (p < Text.Length AndAlso Text(p) = "0"c)
-                                If TurnOn <> ((Style And Flag) <> 0) Then Result(Sec) &= "&" & "BIUS"("biuk".IndexOf(Kind)) : Style = Style Xor Flag
-                                If p < Text.Length AndAlso (Text(p) = "0"c OrElse Text(p) = "1"c) Then p += 1
-                        End Select
-                    Case Else : Result(Sec) &= "/" & Code
+            Dim Result = {"", "", ""}, Sec = 0, Style = 0, AfterSize = False
+            For Each c In SheetPrinter.HeaderCodes(Text)
+                ' A digit right after a size would read as part of it.
+                Dim Sized = AfterSize : AfterSize = False
+                Select Case c.Code
+                    Case "" : Result(Sec) &= If(Sized AndAlso Char.IsDigit(c.Value(0)), " ", "") & c.Value.Replace("&", "&&")
+                    Case "l" : Sec = 0
+                    Case "c" : Sec = 1
+                    Case "r" : Sec = 2
+                    Case "n" : Result(Sec) &= vbLf
+                    Case "d" : Result(Sec) &= "&D"
+                    Case "t" : Result(Sec) &= "&T"
+                    Case "p" : Result(Sec) &= "&P"
+                    Case "pc" : Result(Sec) &= "&N"
+                    Case "fn" : If c.Value IsNot Nothing Then Result(Sec) &= "&""" & c.Value & """"
+                    Case "fz" : If c.Value IsNot Nothing Then Result(Sec) &= "&" & Val(c.Value) : AfterSize = True
+                    Case "fb", "fi", "fu", "fk"
+                        ' Excel's codes switch a style over; the grid's set it on (1 or nothing) or off (0).
+                        Dim k = "biuk".IndexOf(c.Code(1)), Flag = 1 << k, TurnOn = c.Value <> "0"
+                        If TurnOn <> ((Style And Flag) <> 0) Then Result(Sec) &= "&" & "BIUS"(k) : Style = Style Xor Flag
+                    Case Else : Result(Sec) &= "/" & c.Code
                 End Select
-            Loop
+            Next
             Return Result
         End Function
 

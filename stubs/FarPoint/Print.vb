@@ -165,6 +165,45 @@ Namespace FarPoint.Win.Spread
             Public Text As String, Font As Font, NewLine As Boolean
         End Class
 
+        ''' <summary>One code of a header or footer: Code "" is plain text (Value), else the letters after the /
+        ''' ("l", "c", "r", "n", "p", "pc", "d", "t", any other letter; "fn" and "fz" with the quoted Value, Nothing
+        ''' when not quoted; "fb", "fi", "fu", "fk" with the Value "0", "1" or "").</summary>
+        Friend Structure HeaderCode
+            Public Code As String, Value As String
+        End Structure
+
+        ''' <summary>The codes of a header or footer text in order (read by Sections and by SaveExcel).</summary>
+        Friend Shared Iterator Function HeaderCodes(Text As String) As IEnumerable(Of HeaderCode)
+            Dim p = 0
+            Text = If(Text, "")
+            Do While p < Text.Length
+                If Text(p) <> "/"c OrElse p + 1 >= Text.Length Then
+                    Dim e = Text.IndexOf("/"c, p + 1)
+                    If e < 0 Then e = Text.Length
+                    Yield New HeaderCode With {.Code = "", .Value = Text.Substring(p, e - p)}
+                    p = e
+                    Continue Do
+                End If
+                Dim Code As String = Text(p + 1), Value As String = Nothing
+                p += 2
+                If Code = "p" AndAlso p < Text.Length AndAlso Text(p) = "c"c Then Code = "pc" : p += 1
+                If Code = "f" Then
+                    If p >= Text.Length Then Exit Do
+                    Code &= Text(p) : p += 1
+                    Select Case Code
+                        Case "fn", "fz"
+                            Dim e = If(p < Text.Length AndAlso Text(p) = """"c, Text.IndexOf(""""c, p + 1), -1)
+                            If e >= 0 Then Value = Text.Substring(p + 1, e - p - 1) : p = e + 1
+                        Case "fb", "fi", "fu", "fk"
+                            Value = ""
+                            If p < Text.Length AndAlso (Text(p) = "0"c OrElse Text(p) = "1"c) Then Value = Text(p) : p += 1
+                        Case Else : Continue Do
+                    End Select
+                End If
+                Yield New HeaderCode With {.Code = Code, .Value = Value}
+            Loop
+        End Function
+
         ''' <summary>
         ''' The three sections (left, centre, right) of a header or footer. Codes: /l /c /r choose the section,
         ''' /n a new line, /p the page number, /pc the page count, /d the date, /t the time,
@@ -177,47 +216,27 @@ Namespace FarPoint.Win.Spread
                           Result(Sec).Add(New Run With {.Text = t, .Font = WorldFont(New Font(Name, Size, Style), 100), .NewLine = NewLine})
                           NewLine = False
                       End Sub
-            Dim Quoted = Function(ByRef i As Integer) As String
-                             Dim e = Text.IndexOf(""""c, i + 1)
-                             If Text(i) <> """"c OrElse e < 0 Then Return ""
-                             Dim v = Text.Substring(i + 1, e - i - 1)
-                             i = e + 1
-                             Return v
-                         End Function
-            Dim p = 0
-            Text = If(Text, "")
-            Do While p < Text.Length
-                If Text(p) <> "/"c OrElse p + 1 >= Text.Length Then
-                    Dim e = Text.IndexOf("/"c, p + 1)
-                    If e < 0 Then e = Text.Length
-                    Add(Text.Substring(p, e - p)) : p = e
-                    Continue Do
-                End If
-                Dim Code = Text(p + 1) : p += 2
-                Select Case Code
-                    Case "l"c : Sec = 0
-                    Case "c"c : Sec = 1
-                    Case "r"c : Sec = 2
-                    Case "n"c : NewLine = True : Add("")
-                    Case "d"c : Add(Date.Now.ToShortDateString)
-                    Case "t"c : Add(Date.Now.ToShortTimeString)
-                    Case "p"c
-                        If p < Text.Length AndAlso Text(p) = "c"c Then p += 1 : Add(PageCount.ToString) Else Add(Page.ToString)
-                    Case "f"c
-                        If p >= Text.Length Then Exit Do
-                        Dim Kind = Text(p) : p += 1
-                        Select Case Kind
-                            Case "n"c : Name = Quoted(p)
-                            Case "z"c : Single.TryParse(Quoted(p), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Size)
-                            Case "b"c, "i"c, "u"c, "k"c
-                                Dim Flag = {FontStyle.Bold, FontStyle.Italic, FontStyle.Underline, FontStyle.Strikeout}("biuk".IndexOf(Kind))
-                                If p < Text.Length AndAlso Text(p) = "0"c Then Style = Style And Not Flag Else Style = Style Or Flag
-                                If p < Text.Length AndAlso (Text(p) = "0"c OrElse Text(p) = "1"c) Then p += 1
-                        End Select
+            For Each c In HeaderCodes(Text)
+                Select Case c.Code
+                    Case "" : Add(c.Value)
+                    Case "l" : Sec = 0
+                    Case "c" : Sec = 1
+                    Case "r" : Sec = 2
+                    Case "n" : NewLine = True : Add("")
+                    Case "d" : Add(Date.Now.ToShortDateString)
+                    Case "t" : Add(Date.Now.ToShortTimeString)
+                    Case "p" : Add(Page.ToString)
+                    Case "pc" : Add(PageCount.ToString)
+                    Case "fn" : Name = c.Value & ""
+                    Case "fz"
+                        Single.TryParse(c.Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Size)
                         If Size <= 0 Then Size = 10
-                    Case Else : Add("/" & Code)
+                    Case "fb", "fi", "fu", "fk"
+                        Dim Flag = {FontStyle.Bold, FontStyle.Italic, FontStyle.Underline, FontStyle.Strikeout}("biuk".IndexOf(c.Code(1)))
+                        If c.Value = "0" Then Style = Style And Not Flag Else Style = Style Or Flag
+                    Case Else : Add("/" & c.Code)
                 End Select
-            Loop
+            Next
             Return Result
         End Function
 
