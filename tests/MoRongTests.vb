@@ -361,9 +361,13 @@ Public Class MoRongTests
     <Fact>
     Sub AutoUpdate_WritesTheChoiceAsTheFirstLine_ReopenedShowsIt()
         Dim App As String = JetFiles.App(), frm As New frmAutoUpdate, Tep As String = IO.Path.Combine(App, "CauHinh", "AutoUpdate.txt")
+        Dim HuongDan As String = Nothing
         KhiHien("frmAutoUpdate", Sub(F)
+                                     HuongDan = C(F, "Label1").Text
                                      C(F, "optHuyBo").Checked = True : C(F, "cmdChapNhan").PerformClick()
                                  End Sub, Sub() frm.HienThi(App))
+        ' The help under the first choice is the one cmdChapNhan writes for it.
+        Assert.StartsWith("Tự động cập nhật mà không làm G8 treo", HuongDan)
         Assert.Equal(CByte(3), frm.AutoUpdate)
         Assert.Equal("3", IO.File.ReadLines(Tep).First())
         frm.Dispose()

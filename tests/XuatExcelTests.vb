@@ -47,12 +47,13 @@ Public Class XuatExcelTests
         Assert.False(Sheet.GetRow(2).GetCell(1).CellStyle.GetFont(Book).IsBold)
     End Sub
 
-    ''' <summary>Two sheets, the second active at B3: a summary sheet, then the estimate above.</summary>
-    Private Shared ReadOnly HaiSheet As String() = {"Bảng dự toán", "1|1|2|1", "0|Tổng hợp|1|1|1|Arial|10|1", "1|Dự toán|5|4|1|Arial|10|1",
+    ''' <summary>Two sheets, the second active at B3: a hidden summary sheet, then the estimate above with zeros not shown.</summary>
+    Private Shared ReadOnly HaiSheet As String() = {"Bảng dự toán", "1|1|2|1", "0|Tổng hợp|1|1|0|Arial|10|1", "1|Dự toán|5|4|1|Arial|10|0",
         "0|x|0|0", "200|1", "-1|0|TTổng hợp|20|1", "1|x|4|3"}.Concat(Bang.Skip(4)).ToArray()
 
-    ''' <summary>The .xlsx and the .xls open on the dump's active sheet and cell; every sheet prints with 011's page
-    ''' setup: landscape, its margins (inches), the page number centred in the footer, no grid.</summary>
+    ''' <summary>The .xlsx and the .xls open on the dump's active sheet and cell, the summary hidden, the estimate's
+    ''' zeros not shown; every sheet prints with 011's page setup: landscape, its margins (inches), the page number
+    ''' centred in the footer, no grid.</summary>
     <Theory, InlineData("bang.xlsx", 4), InlineData("bang.xls", 0)>
     Sub XuatExcel_OpensOnActiveSheet_PrintsWithPageSetup(ByVal Ten As String, ByVal Flag As Integer)
         Dim Tep As String = IO.Path.Combine(JetFiles.NewFolder(), Ten)
@@ -64,6 +65,8 @@ Public Class XuatExcelTests
         Assert.Equal(1, Book.ActiveSheetIndex)
         Assert.Equal({False, True}, {Book.GetSheetAt(0).IsSelected, Book.GetSheetAt(1).IsSelected})
         Assert.Equal("B3", Book.GetSheetAt(1).ActiveCell.FormatAsString())
+        Assert.Equal({True, False}, {Book.IsSheetHidden(0), Book.IsSheetHidden(1)})
+        Assert.Equal({True, False}, {Book.GetSheetAt(0).DisplayZeros, Book.GetSheetAt(1).DisplayZeros})
         For Each Sheet As ISheet In {Book.GetSheetAt(0), Book.GetSheetAt(1)}
             Assert.True(Sheet.PrintSetup.Landscape)
             Assert.Equal({1.18, 0, 0.79, 0.79}, {Sheet.GetMargin(MarginType.LeftMargin), Sheet.GetMargin(MarginType.RightMargin), Sheet.GetMargin(MarginType.TopMargin), Sheet.GetMargin(MarginType.BottomMargin)})

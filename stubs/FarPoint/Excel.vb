@@ -99,8 +99,8 @@ Namespace FarPoint.Win.Spread
             End Select
         End Function
 
-        ''' <summary>Writes every sheet to FileName: values, formulas, spans, column widths, fonts, the active cell and
-        ''' the page setup; the workbook opens on the active sheet.</summary>
+        ''' <summary>Writes every sheet to FileName: values, formulas, spans, column widths, fonts, the active cell,
+        ''' the page setup, hidden sheets, rows and columns, and whether zeros show; the workbook opens on the active sheet.</summary>
         Public Function SaveExcel(FileName As String, Flags As FarPoint.Excel.ExcelSaveFlags) As Boolean
             Dim Book As IWorkbook
             If (Flags And FarPoint.Excel.ExcelSaveFlags.UseOOXMLFormat) <> 0 Then
@@ -172,6 +172,8 @@ Namespace FarPoint.Win.Spread
                 Target.ActiveCell = New CellAddress(Math.Max(0, Sheet.ActiveRowIndex), Math.Max(0, Sheet.ActiveColumnIndex))
                 If DataOnly Then Continue For
                 PageSetup(Sheet.PrintInfo, Target)
+                If Not Sheet.Visible Then Book.SetSheetHidden(I, SheetState.Hidden)
+                Target.DisplayZeros = Sheet.DisplayZero
                 For C = 0 To Math.Min(Sheet.ColumnCount, 255) - 1
                     Target.SetColumnWidth(C, CInt(Math.Min(255, Sheet.Columns(C).Width / 7.0) * 256))
                     If Not Sheet.Columns(C).Visible Then Target.SetColumnHidden(C, True)
