@@ -7,14 +7,18 @@ Module JetFiles
         IO.Directory.CreateDirectory(NewFolder)
     End Function
 
-    ''' <summary>The host program's folder built from data/ by its script.</summary>
-    Function App() As String
-        Dim Root As String = AppDomain.CurrentDomain.BaseDirectory
+    ''' <summary>The repository's folder: the first above the tests' own that holds data/build.sh.</summary>
+    Function Root() As String
+        Root = AppDomain.CurrentDomain.BaseDirectory
         Do Until IO.File.Exists(IO.Path.Combine(Root, "data", "build.sh"))
             Root = IO.Path.GetDirectoryName(Root.TrimEnd("/"c))
         Loop
+    End Function
+
+    ''' <summary>The host program's folder built from data/ by its script.</summary>
+    Function App() As String
         App = NewFolder()
-        Run("bash", """" & IO.Path.Combine(Root, "data", "build.sh") & """ """ & App & """", "")
+        Run("bash", """" & IO.Path.Combine(Root(), "data", "build.sh") & """ """ & App & """", "")
     End Function
 
     ''' <summary>A SQLite file made by sqlite3 from Sql.</summary>

@@ -3,13 +3,9 @@ Imports NPOI.SS.UserModel
 Public Class XuatExcelTests
     ''' <summary>Runs XuatExcel.exe on the dump Lines (| for the separator U+0083) with the output file Tep and Flag (4 .xlsx, 0 .xls).</summary>
     Private Shared Sub XuatExcel(ByVal Lines As String(), ByVal Tep As String, Optional ByVal Flag As Integer = 4)
-        Dim Root As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until IO.File.Exists(IO.Path.Combine(Root, "data", "build.sh"))
-            Root = IO.Path.GetDirectoryName(Root.TrimEnd("/"c))
-        Loop
         Dim Dump As String = IO.Path.Combine(JetFiles.NewFolder(), "bang.txt")
         IO.File.WriteAllLines(Dump, Lines.Select(Function(l) l.Replace("|", ChrW(131))))
-        Dim Exe As String = IO.Path.Combine(Root, "011_XuatExcel", "src", "bin", "Debug", "XuatExcel.exe")
+        Dim Exe As String = IO.Path.Combine(JetFiles.Root(), "011_XuatExcel", "src", "bin", "Debug", "XuatExcel.exe")
         Using P As Process = Process.Start(New ProcessStartInfo("mono", """" & Exe & """ """ & Dump & """ """ & Tep & """ " & Flag) With {.UseShellExecute = False})
             P.WaitForExit()
             Assert.Equal(0, P.ExitCode)
