@@ -160,13 +160,13 @@ Public Class fChiTietTieuDe
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Select Case Active
             Case 1
-                ' "h" is a 12-hour clock with no AM/PM, so 14:05:07 gives "2:5:07". This is fixed
+                ' "HH" is a 24-hour clock, so 14:05:07 gives "14:05:07". This is fixed
                 ' text, not a field filled in at print time.
-                InsertTextToRichTextBox(RtxtLeft, Format(Now, "h:m:ss"))
+                InsertTextToRichTextBox(RtxtLeft, Format(Now, "HH:mm:ss"))
             Case 2
-                InsertTextToRichTextBox(RtxtCenter, Format(Now, "h:m:ss"))
+                InsertTextToRichTextBox(RtxtCenter, Format(Now, "HH:mm:ss"))
             Case 3
-                InsertTextToRichTextBox(RtxtRight, Format(Now, "h:m:ss"))
+                InsertTextToRichTextBox(RtxtRight, Format(Now, "HH:mm:ss"))
         End Select
     End Sub
 
@@ -237,9 +237,10 @@ Public Class fChiTietTieuDe
             ' z, b, i, u or k sets the font.
             If Str.Substring(j, 1) = "/" Then
                 j += 1 'Lấy ký tự đằng sau dấu "/"
+                If j >= Str.Length Then Exit Do
                 Select Case Str.Substring(j, 1)
                     Case "n" 'Là dấu xuống hàng
-                        Strings += vbCr
+                        AppendTextBox(IsAlignment, vbLf)
                     Case "l" 'Trái, mặc định lúc đầu
                         IsAlignment = 1
                     Case "c" 'Đặt chữ giữa
@@ -331,14 +332,14 @@ Public Class fChiTietTieuDe
     ''' Tạo chuỗi tiêu đề từ ba RichTextBox và gán vào đầu trang hoặc cuối trang
     ''' </summary>
     Private Sub SetHeaderorFooter()
-        Dim StrLeft As String = RtxtLeft.Text.Replace("&[SoTrang]", "/p")
+        Dim StrLeft As String = RtxtLeft.Text.Replace("&[SoTrang]", "/p").Replace(vbLf, "/n")
         ' The page count is taken now, so it is stored as digits. Reloading shows the number, not
         ' the placeholder.
         StrLeft = StrLeft.Replace("&[TongSoTrang]", CStr(Fp.GetPrintPageCount(Fp.ActiveSheetIndex)))
         Dim StrCenter As String
-        StrCenter = RtxtCenter.Text.Replace("&[SoTrang]", "/p")
+        StrCenter = RtxtCenter.Text.Replace("&[SoTrang]", "/p").Replace(vbLf, "/n")
         StrCenter = StrCenter.Replace("&[TongSoTrang]", CStr(Fp.GetPrintPageCount(Fp.ActiveSheetIndex)))
-        Dim StrRight As String = RtxtRight.Text.Replace("&[SoTrang]", "/p")
+        Dim StrRight As String = RtxtRight.Text.Replace("&[SoTrang]", "/p").Replace(vbLf, "/n")
         StrRight = StrRight.Replace("&[TongSoTrang]", CStr(Fp.GetPrintPageCount(Fp.ActiveSheetIndex)))
         Dim Result As String = ""
         If RtxtLeft.Text <> "" Then
