@@ -311,7 +311,14 @@ Public Class fPageSetup
                 i += 1
                 Select Case StrTieuDe.Substring(i, 1)
                     Case "n"
-                        StrKq &= ControlChars.Cr
+                        Select Case Mode
+                            Case 1
+                                TextLeft &= ControlChars.Cr
+                            Case 2
+                                TextCenter &= ControlChars.Cr
+                            Case 3
+                                TextRight &= ControlChars.Cr
+                        End Select
                     Case "l"
                         Mode = 1
                     Case "c"
@@ -371,10 +378,13 @@ Public Class fPageSetup
                         Dim Fo As New Font(FontName, FontSize, Style, GraphicsUnit.Point)
                         Select Case Mode
                             Case 1
+                                If FontLeft IsNot Nothing Then FontLeft.Dispose()
                                 FontLeft = Fo
                             Case 2
+                                If FontCenter IsNot Nothing Then FontCenter.Dispose()
                                 FontCenter = Fo
                             Case 3
+                                If FontRight IsNot Nothing Then FontRight.Dispose()
                                 FontRight = Fo
                         End Select
                         Fo = Nothing
@@ -524,6 +534,7 @@ Public Class fPageSetup
         ' Rebuilds the previews from PrintInfo after fChiTietTieuDe has had the chance to change
         ' the header or footer.
         PreviewHeaderFooter()
+        Fm.Dispose()
         Fm = Nothing
     End Sub
     Private Sub BtnTieuDeDuoi_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnTieuDeDuoi.Click
@@ -532,6 +543,7 @@ Public Class fPageSetup
         Fm.LaTieuDeTren = False
         Fm.ShowDialog()
         PreviewHeaderFooter()
+        Fm.Dispose()
         Fm = Nothing
     End Sub
     ''' <summary>
@@ -543,13 +555,11 @@ Public Class fPageSetup
         g.DrawLine(Pens.LightGray, 73, 16, 392, 16)
         g.DrawLine(Pens.LightGray, 38, 84, 392, 84)
         g.DrawLine(Pens.LightGray, 8, 160, 392, 160)
-        g.Dispose()
         g = Nothing
     End Sub
     Private Sub TabPage2_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TabPage2.Paint
         Dim g As Graphics = e.Graphics
         g.DrawLine(Pens.LightGray, 87, 246, 392, 246)
-        g.Dispose()
         g = Nothing
     End Sub
     Private Sub TabPage3_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TabPage3.Paint
@@ -557,7 +567,6 @@ Public Class fPageSetup
         g.DrawLine(Pens.LightGray, 60, 45, 392, 45)
         g.DrawLine(Pens.LightGray, 48, 118, 392, 118)
         g.DrawLine(Pens.LightGray, 93, 234, 392, 234)
-        g.Dispose()
         g = Nothing
     End Sub
     Private Sub fPageSetup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
