@@ -351,7 +351,7 @@ Public Class MaterialAnalysis
             Me.shTongHopVL.ColumnCount = SoCot
             Me.VeTieuDeBanDau()
 
-            Me.shTongHopVL.Cells(DongTieuDe - 3, 0).Text = Me.TenCongTrinh
+            Me.shTongHopVL.Cells(DongTieuDe - 3, 0).Text = "CÔNG TRÌNH : " & Me.TenCongTrinh
             Me.LanDauTien = False
         End If
         ExchangeRowCount = Me.shTongHopVL.RowCount
@@ -646,12 +646,12 @@ errTrap:
                                        CotBD, _
                                        DongBD, _
                                        MaxCol)
-            NoiDung = New cVungDinhDang(DongBD, _
+            NoiDung = New cVungDinhDang(DongBD + 1, _
                                         CotBD, _
                                         DongKT - 1, _
                                         MaxCol)
             KQ = SetGridBorder(TieuDe)
-            KQ = SetGridBorder(NoiDung)
+            KQ = SetGridBorder(NoiDung, True)
         ElseIf DongKT - DongBD > 3 Then
             TieuDe = New cVungDinhDang(DongBD, _
                                        CotBD, _
