@@ -315,7 +315,7 @@ ExitErr:
         CongTac = Nothing
 
         If Err.Number <> 0 Then
-            TongCot = Err.Number
+            TongCot = -1
             ErrHdObject.pFileName = "TepTinLoi.text"
             ErrHdObject.Trap(Err.Number, Err.Description, "Dßng : " & Erl() & ". Module : cThongKeVatLieuNgang.TongCot")
             Err.Clear()
@@ -347,7 +347,7 @@ ExitErr:
 ExitFunction:
         HPDM = Nothing
         If Err.Number <> 0 Then
-            KhoiLuongTungVatLieu = Err.Number
+            KhoiLuongTungVatLieu = 0
             ErrHdObject.pFileName = "TepTinLoi.text"
             ErrHdObject.Trap(Err.Number, Err.Description, "Dßng : " & Erl() & ". Module : cThongKeVatLieuNgang.KhoiLuongTungVatLieu")
             Err.Clear()
