@@ -395,8 +395,8 @@ L0:
             ThongTin = ThongTin & "Email : " & Rd("Email") & vbCrLf
             ThongTin = ThongTin & "Website : " & Rd("WebSite") & vbCrLf
 
-            MaSoTinh = Rd("Tinh")
-            For ChiSo = 0 To MaTinh.GetUpperBound(0)
+            MaSoTinh = Rd("Tinh").ToString()
+            For ChiSo = 0 To If(MaTinh Is Nothing, -1, MaTinh.GetUpperBound(0))
                 If MaSoTinh = MaTinh(ChiSo) Then
                     TenTinh = lstTinh.Items.Item(ChiSo)
                     Exit For
@@ -407,6 +407,8 @@ L0:
             ThongTin = ThongTin & "Thành phố : " & Rd("ThanhPho")
 
             rtThongTin.Text = ThongTin
+        Else
+            rtThongTin.Text = String.Empty
         End If
 
         SqlRead = Nothing
@@ -489,7 +491,7 @@ L0:
         Dim j As Integer
 
         j = shBaoGia.Rows.Count - 1
-        If j <= 0 Then Exit Sub
+        If j < 0 Then Exit Sub
 
         top = grdBaoGia.GetViewportTopRow(0)
         bottom = grdBaoGia.GetViewportBottomRow(0)
