@@ -82,6 +82,7 @@ Public Class cWebClient
         If DaDung Then Exit Sub
         If TongDungLuongFile = 0 Then TongDungLuongFile = e.TotalBytesToReceive
         DungLuongFileDaTai = e.BytesReceived
+        If TongDungLuongFile <= 0 Then Exit Sub
         ' E.g. 512 of 2048 bytes gives 25; 2.5 rounds up to 3.
         Dim MyPercent As Int16 = Math.Round((DungLuongFileDaTai / TongDungLuongFile) * 100, 0, MidpointRounding.AwayFromZero)
         prTienTrinh.Value = MyPercent
