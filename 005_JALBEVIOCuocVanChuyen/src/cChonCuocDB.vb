@@ -82,7 +82,7 @@ Public Class cChonCuocDB
         dsCuocDB.Dispose()
         dsCuocDB = Nothing
         cData = Nothing
-        KetQua = False
+        Return KetQua
     End Function
 #End Region
 
