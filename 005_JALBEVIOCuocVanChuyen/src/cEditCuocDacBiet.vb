@@ -574,11 +574,11 @@ Public Class cEditCuocDacBiet
 
         Dim sql As String = ""
         If KieuTimKiem = 1 Then
-            ' The pattern has a leading % only, so it matches codes that end with the typed text.
+            ' The pattern has % on both sides, so it matches codes that contain the typed text.
             ' The name search below works the same way.
-            sql = "SELECT  *  FROM [" + TenBieuCuoc + "] WHERE Ma LIKE '%" + Replace(Str, "'", "''") + "' ORDER BY Ma"
+            sql = "SELECT  *  FROM [" + TenBieuCuoc + "] WHERE Ma LIKE '%" + Replace(Str, "'", "''") + "%' ORDER BY Ma"
         Else
-            sql = "SELECT  *  FROM [" + TenBieuCuoc + "] WHERE Ten LIKE '%" + Replace(Str, "'", "''") + "' ORDER BY Ma"
+            sql = "SELECT  *  FROM [" + TenBieuCuoc + "] WHERE Ten LIKE '%" + Replace(Str, "'", "''") + "%' ORDER BY Ma"
         End If
         Dim FileName As String = Me.DDDenDonGiaCacTinh + "\" + Me.TenThuMuc + "\" + Me.TenFileCuocvc
         If oDpCuocDb.Connect(FileName) Then
