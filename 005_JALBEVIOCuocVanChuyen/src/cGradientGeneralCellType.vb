@@ -50,9 +50,9 @@ Public Class cGradientGeneralCellType
             stringFormat.Alignment = StringAlignment.Center
             stringFormat.LineAlignment = StringAlignment.Center
             g.DrawString(CType(value, String), appearance.Font, textBrush, New RectangleF(r.X, r.Y, r.Width, r.Height), stringFormat)
-            gradientBrush.Dispose()
-            textBrush.Dispose()
             stringFormat.Dispose()
         End If
+        gradientBrush.Dispose()
+        textBrush.Dispose()
     End Sub
 End Class
