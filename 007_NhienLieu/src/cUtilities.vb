@@ -82,8 +82,7 @@ Public Class cUtilities
             If Chuoi.Substring(5, 2) = "12" Then Return "YYYY/MM/DD"
             If Chuoi.Substring(5, 2) = "13" Then Return "YYYY/DD/MM"
         End If
-        ' Returns Nothing when the system layout matches none of these patterns. Callers that take
-        ' Substring of the result need a value here.
+        ' Returns Nothing when the system layout matches none of these patterns.
         Return Nothing
     End Function
     Public Shared Function CDblK(ByVal Chuoi As String) As Double 'Chỉ chuyển không kiểm tra
@@ -128,11 +127,14 @@ Public Class cUtilities
                     Exit For
                 End If
             Next i
+            If CTY Is Nothing AndAlso Pos <= Max Then CTY = Chuoi.Substring(Pos)
         End If
         If NAM Is Nothing = False AndAlso THANG Is Nothing = False AndAlso CTY Is Nothing = False Then
             ' CDate parses in the current culture, so the parts are reordered to the system date
             ' layout first.
-            Format = WindowsDateFormat() : Format = Format.Substring(0, 2)
+            Format = WindowsDateFormat()
+            If Format Is Nothing Then Return Nothing
+            Format = Format.Substring(0, 2)
             If Format = "MM" Then
                 NAM = THANG & "/" & NAM & "/" & CTY
             ElseIf Format = "DD" Then
