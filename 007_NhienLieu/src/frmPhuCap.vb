@@ -93,9 +93,11 @@ Public Class frmPhuCap
             KieuPhanTram.ShowSeparator = True
             shPhuCap.Columns(CotTyLePC).CellType = KieuPhanTram
 
-            HM = CongTrinh.HangMucs(SttHmHT)
-            If Not HM.PhuCap Is Nothing Then
-                HienThiPhuCapHienTai(HM)
+            If SttHmHT > -1 Then
+                HM = CongTrinh.HangMucs(SttHmHT)
+                If Not HM.PhuCap Is Nothing Then
+                    HienThiPhuCapHienTai(HM)
+                End If
             End If
         End If
         CauSQL = Nothing
@@ -220,6 +222,7 @@ Public Class frmPhuCap
             RowView("TyLe") = TyLe * 100
             RowView("TinhTheo") = shPhuCap.Cells(I, CotTinhTheo).Text.Trim.ToUpper
             RowView("LanPhuCap") = Lan
+            If ThuTu > LastRowInView Then Tinh_DT.Rows.Add(RowView)
         Next
         KQ = DaChinh.Update(Tinh_DT)
         Tinh_DT = Nothing
