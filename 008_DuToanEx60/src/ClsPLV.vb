@@ -145,11 +145,11 @@ Thoat:
         'Hiện hữu toàn bộ các vật tư vào grdVT & Text
         KQ = NapDuLieuLenForm()
 
-        If KQ <> 0 Then Exit Function
+        If KQ <> 0 Then NhapSua = KQ : Exit Function
 
         'Kết nối cơ sở dữ liệu vật tư tham chiếu, mở cho nhập từ điển vật tư
         KQ = KetNoiCSDLVatTu()
-        If KQ <> 0 Then Exit Function
+        If KQ <> 0 Then NhapSua = KQ : Exit Function
 
         ' Returns to the code that was open last time and raises LeaveCell by hand so its material
         ' rows are shown before the form opens.
@@ -289,8 +289,8 @@ Thoat:
 
         On Error GoTo Thoat
 
-        ' Editing needs a selected row; adding does not. Duplicate codes are rejected only when
-        ' adding.
+        ' Editing needs a selected row; adding does not. Duplicate codes are rejected when adding
+        ' or when an edit changes the code.
         If Not Them Then
             If shVT.Rows.Count = gCSDLRong OrElse shVT.ActiveRowIndex < 0 Then
                 ThemSuaBanGhi = KhoatErr
@@ -310,7 +310,7 @@ Thoat:
             GoTo Thoat
         End If
 
-        If Them Then
+        If Them OrElse MaxStr <> shVT.Cells(shVT.ActiveRowIndex, 0).Text.Replace(" ", gcRong).ToUpper Then
             If KiemTraDaCoBanGhi(MaxStr) Then
                 ThemSuaBanGhi = KhoatErr
                 KQ = MessageBox.Show("Đã có mã số PLV " & MaxStr & " rồi.", "Thông báo !", MessageBoxButtons.OK, MessageBoxIcon.Information)
