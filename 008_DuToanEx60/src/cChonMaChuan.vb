@@ -103,6 +103,7 @@ Public Class cChonMaChuan
         ' The connection opened in NapLuatTinh stays open while the dialog is shown and is closed
         ' only here.
         CloseConnection(Cn, True)
+        Me.frmMaChuan.Dispose()
         Me.frmMaChuan = Nothing
         '
     End Sub
@@ -132,8 +133,8 @@ Public Class cChonMaChuan
             Case clsDinhMuc.eLoaiVT.NhanCong
                 ' The list table differs per rule, so its name is built into the query text.
                 Cau = "Select MaNC, TenNC From [" & Me.DsLuat(I).TenBangDanhSach & "]"
-                ' Codes beginning with B are left out while Luat is below 6.
-                If Me.Luat < 6 Then
+                ' Codes beginning with B are left out while the chosen rule's STT is below 6.
+                If Me.DsLuat(I).STT < 6 Then
                     Cau = Cau & " Where Left(MaNC,1) <> 'B'"
                 End If
                 Cau = Cau & " Order By TenNC"
