@@ -371,7 +371,7 @@ ErrHandler:
         For LoaiVatTuTruoc = eLoaiVT.VatLieu To eLoaiVT.May
             For I = 0 To Tong
                 If SX(I) Then Continue For
-                Select Case CChar(VT(I).MaVT.Substring(0, 1).ToUpper)
+                Select Case CChar((VT(I).MaVT & " ").Substring(0, 1).ToUpper)
                     Case "N"c : LoaiVatTu = eLoaiVT.NhanCong
                     Case "M"c : LoaiVatTu = eLoaiVT.May
                     Case Else : LoaiVatTu = eLoaiVT.VatLieu
@@ -811,6 +811,7 @@ ErrHandler:
                         .ForeColor = Color.Blue
                         .Value = DanhSachLoaiVT(LoaiVTTrenLuoi - 1)
                     End With
+                    shHP.Cells(Dong, 5).Value = CByte(LoaiVTTrenLuoi)
                 End If
 
                 For I = 0 To TongVT
