@@ -351,11 +351,11 @@ ErrorHandler:
 
         ' Any nonzero step result stops before the form is shown.
         KQ = NapDuLieuLenForm()
-        If KQ Then Exit Function
+        If KQ Then Return KQ
         KQ = KetNoiCSDLVatTu()
-        If KQ Then Exit Function
+        If KQ Then Return KQ
         KQ = NapCongViecDinhMuc()
-        If KQ Then Exit Function
+        If KQ Then Return KQ
         TraDinhMuc()
         KQ = frmVT.ShowDialog()
         Exit Function
@@ -1021,7 +1021,7 @@ ErrorHandler:
                 RowTanSu = RowCV(I)
                 HoSoTinhToan(I).MSVT = RowTanSu("MSVT").Trim.ToUpper
                 HoSoTinhToan(I).KL = RowTanSu("KL")
-                Dim LVL As Char = RowTanSu("LVL").Trim.ToUpper
+                Dim LVL As Char = RowTanSu("LVL").ToString.Trim.ToUpper
                 HoSoTinhToan(I).Chinh = Not (LVL = "P"c)
             Next
         End If
@@ -1204,6 +1204,10 @@ ErrorHandler:
         KQ = MyBase.ComBoChange(DoiTinh)
         DangTinhToan = True
         KQ = KetNoiCSDLVatTu()
+        If KQ Then
+            DangTinhToan = False
+            Return KQ
+        End If
         KQ = NapCongViecDinhMuc()
         TraDinhMuc()
         DangTinhToan = False
@@ -1429,7 +1433,7 @@ ErrorHandler:
                 TuMa = DenMa
                 DenMa = Tam
             End If
-            Sql = "MSCV >= '" & TuMa & "' And MSCV <= '" & DenMa & "'"
+            Sql = "MSCV >= '" & Replace(TuMa, "'", "''") & "' And MSCV <= '" & Replace(DenMa, "'", "''") & "'"
             RowsTinh = BangVT.Select(Sql)
         End If
         If Not RowsTinh Is Nothing AndAlso RowsTinh.Length > 0 Then
@@ -1442,6 +1446,7 @@ ErrorHandler:
                 MaCV = RowsTinh(I)("MSDM").Trim.ToUpper
                 MaPLV = RowsTinh(I)("PLV").Trim.ToUpper
                 KQ = TinhDonGia1CongTac(MaCV, MaPLV, TenCV, DV, VL, VLP, NC, May, False)
+                If KQ Then Continue For
                 RowsTinh(I)("DgVL") = VL
                 RowsTinh(I)("DgVLP") = VLP
                 RowsTinh(I)("DgNC") = NC
@@ -1481,6 +1486,15 @@ ErrorHandler:
         KQ = MessageBox.Show("Đã tính lại xong toàn bộ đơn giá !", "Thông báo !", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
 ErrorHandler:
+        If DaTinh AndAlso shVT.DataSource Is Nothing Then
+            shVT.DataSource = BangVT
+            If shVT.Rows.Count > 0 Then
+                ReDim ReSize(shVT.Rows.Count - 1)
+            Else
+                ReSize = Nothing
+            End If
+            frmVT.Text = CurentText
+        End If
 
         CurentText = Nothing
         Sql = Nothing
@@ -1496,6 +1510,7 @@ ErrorHandler:
         RowsTinh = Nothing
         frmMa = Nothing
         If GanDM AndAlso Not TenTepTam Is Nothing AndAlso TenTepTam <> String.Empty Then
+            cDataProcess.CloseConnection(Cn, True)
             If File.Exists(TenTepTam) Then
                 File.Delete(TenTepTam)
             End If
@@ -1719,7 +1734,7 @@ ErrorHandler:
                     ' already done.
                     Sql = "Select Top 1 MSPLV From [" & TenBangPLV & "] Where MSPLV = '" & Replace(MaPLV, "'", "''") & "'"
                     KQ = cDataProcess.CreateReadOnlyTable(TenTepPLV, Rd, CnPLV, Sql, False)
-                    If Rd.HasRows Then
+                    If Rd.HasRows AndAlso MaPLV <> shVT.Cells(I1, 2).Text.Trim.ToUpper Then
                         shVT.Cells(I1, 2).Value = MaPLV
                         ' Assumes grid row I1 is BangVT.Rows(I1), which holds only while the
                         ' grid shows the table in its own order.
