@@ -374,6 +374,7 @@ Canhbao:
         End With
         'Ghi ban ghi
         KQ = MyBase.ThemSuaBanGhi(Them)
+        ThemSuaBanGhi = KQ
         '------------------------------------------
         'Sap xep lai thu tu
         If KQ = 0 Then
