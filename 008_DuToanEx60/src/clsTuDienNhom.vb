@@ -321,8 +321,10 @@ ketthuc:
     Private Sub cbFont_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbFont.SelectedIndexChanged
         Dim Fo As Font
         If Not cbFont.Text.Trim = String.Empty Then
-            ' Only the face changes. The size, style and unit of the current selection are kept.
-            Fo = New Font(cbFont.Text.Trim, txtTPCV.SelectionFont.Size, txtTPCV.SelectionFont.Style, txtTPCV.SelectionFont.Unit)
+            ' Only the face changes. The size, style and unit of the current selection are kept;
+            ' a selection of several fonts has no SelectionFont and takes the box's own font.
+            Dim Cu As Font = If(txtTPCV.SelectionFont, txtTPCV.Font)
+            Fo = New Font(cbFont.Text.Trim, Cu.Size, Cu.Style, Cu.Unit)
             txtTPCV.SelectionFont = Fo
         End If
         Fo = Nothing
@@ -338,7 +340,8 @@ ketthuc:
             ' Non-numeric input falls back to 12. The size is rounded to a whole number, for
             ' example "9.6" becomes 10, and it is always applied in points.
             Dim i As Int16 = Val(str2)
-            Dim Fo As New Font(txtTPCV.SelectionFont.Name, i, txtTPCV.SelectionFont.Style, GraphicsUnit.Point)
+            Dim Cu As Font = If(txtTPCV.SelectionFont, txtTPCV.Font)
+            Dim Fo As New Font(Cu.Name, i, Cu.Style, GraphicsUnit.Point)
             txtTPCV.SelectionFont = Fo
             str2 = Nothing
             Fo = Nothing
@@ -503,6 +506,7 @@ ketthuc:
         ' then MaMuc.
         DangTinhToan = True
         LanDau = True
+        DaNapTDN = False
         KQ = NapCacThanhPho() 'Nap ten cac tinh co trong phan mem.
         If KQ = 0 Then KQ = NhayDenTDNBenNgoai(DaCo) 'Nhay den bang TDN set truoc
         If KQ = 0 Then KQ = NapTenBangTdNhom(DaCo) 'Nap ten cac bang TDN cua tinh hien hanh
@@ -850,6 +854,7 @@ GiaiPhong:
         TepTT = Nothing
         Dat = Nothing
         cDataProcess.CloseTable(Rs, True)
+        cDataProcess.CloseConnection(Cn, True)
         If Err.Number Then
             NhayDenTDNBenNgoai = Err.Number
             ErrHdObject.Trap(Err.Number, Err.Description, "Dòng : " & Erl() & ". Module : ClsVatLieu.NhayDenTDNBenNgoai")
@@ -1078,6 +1083,7 @@ KetThuc:
         Dim Cm As OleDb.OleDbCommand
         Dim Ma As String
         Dim Ten As String
+        On Error GoTo ketthuc
         DaBam = shTDN.ActiveRowIndex
         If DaBam < 0 Then Exit Sub
         KQ = MessageBox.Show("Có chắc chắn xóa Nhóm hiện tại không ?", "Xác nhận ?", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
@@ -1085,21 +1091,26 @@ KetThuc:
         Ma = shTDN.Cells(DaBam, 0).Text
         Ten = shTDN.Cells(DaBam, 1).Text
         ' Ma and Ten are read from the grid before RemoveAt shifts the rows. The database row is
-        ' then deleted by Ma, Ten and Loai = Nhom.
-        BangTDN.Rows.RemoveAt(DaBam)
+        ' deleted by Ma, Ten and Loai = Nhom, and the grid row is removed after that succeeds.
         Lenh = "Delete * From [" & BangTDNHT & "] Where Ma = ? And Ten = ? And Loai = " & eChungLoai.Nhom
         Cm = New OleDb.OleDbCommand(Lenh, CnTDN)
         Cm.Parameters.AddWithValue("@Ma", Ma)
         Cm.Parameters.AddWithValue("@Ten", Ten)
         KQ = Cm.ExecuteNonQuery
+        BangTDN.Rows.RemoveAt(DaBam)
         ' After the removal, the active row points at a neighbouring row, or at -1, which
         ' HienVatTuTuSheetLenTxt ignores.
         DaBam = shTDN.ActiveRowIndex
         HienVatTuTuSheetLenTxt(DaBam)
+ketthuc:
         Lenh = Nothing
         Ma = Nothing
         Ten = Nothing
         Cm = Nothing
+        If Err.Number Then
+            ErrHdObject.Trap(Err.Number, Err.Description, "Dòng : " & Erl() & ". Module : ClsTuDienNhom.CmdXoa_Click")
+            Err.Clear()
+        End If
     End Sub
 
     Private Sub CmdXoaBang_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdXoaBang.Click
