@@ -163,8 +163,8 @@ HienDinhMucGoc:
 					
 					KQ = CreateReadOnlyTable(vbNullString, MaUb, CnDm, SQL, False)
 					
-					' A non-zero result means the query failed, so the merge stops.
-					If KQ Then GoTo ExitFunction
+					' A non-zero result means the query failed, so the merge stops and changes nothing.
+					If KQ Then Me.Tag = String.Empty : GoTo ExitFunction
 					If MaUb.HasRows Then
 						HeSo = shGop.Cells(RowGopDM, 3).Value
 						' A weight of 0 is treated as 1.
@@ -173,9 +173,11 @@ HienDinhMucGoc:
 						KQ = LayHaoPhi(MaUb, VLTam, NCTam, MayTam, TongVLTam, TongNCTam, TongMayTam, HeSo)
 						' Each item is filtered on its own before merging, so a region override
 						' only replaces the shared entry within the same work item.
-						KQ = LocHaoPhi(VLTam, TongVLTam)
-						KQ = LocHaoPhi(NCTam, TongNCTam)
-						KQ = LocHaoPhi(MayTam, TongMayTam)
+						If KQ = 0 Then KQ = LocHaoPhi(VLTam, TongVLTam)
+						If KQ = 0 Then KQ = LocHaoPhi(NCTam, TongNCTam)
+						If KQ = 0 Then KQ = LocHaoPhi(MayTam, TongMayTam)
+						' A failed read or filter clears Tag, so the caller keeps its norms unchanged.
+						If KQ Then Me.Tag = String.Empty : GoTo ExitFunction
 						
 						' The first item with rows seeds the totals. Later items are added to
 						' them.
