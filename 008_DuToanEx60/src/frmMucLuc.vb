@@ -108,6 +108,12 @@ Err_:
             Me.TenTepTdNhomCu = Me.TenTepTdNhom
             Me.TenBangTdNhomCu = Me.TenBangTdNhom
             KQ = Me.NapTdNhom()
+            If KQ <> 0 Then
+                Me.TenTepTdNhomCu = String.Empty
+                Me.TenBangTdNhomCu = String.Empty
+                HienThi = KQ
+                Exit Function
+            End If
         End If
 
         '4.Mở giao diện
