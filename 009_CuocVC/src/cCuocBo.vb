@@ -14,6 +14,8 @@ Public Class cCuocBo
     Private ONguon As WebElement
 
     Private Const SoGiayCho As Double = 0.1
+    Private Const SoLanTaiLaiToiDa As Integer = 10
+    Private Const SoLanQuetToiDa As Integer = 100
 
     Private Const AcceptAll As String = "ACCEPTALL"
     Private Const IAgree As String = "IAGREE"
@@ -126,6 +128,8 @@ L1:
         '---------------------------------------------------------------------------------------------------
         Dim DaDichChuyen As Boolean
         Dim NutDich As WebElement
+        Dim SoLanTaiLai As Integer
+        Dim SoLanQuet As Integer
 
         Dim ChapNhanChuyen As String
         '---------------------------------------------------------------------------------------------------
@@ -205,18 +209,27 @@ NhanNutDich:
                     If Not CuLy = 0 Then Call XoaLoi()
                     KQDich = LayClipboard(Obj)
                     ' An empty copy result restarts from loading the page and typing the text
-                    ' again.
+                    ' again, up to SoLanTaiLaiToiDa times.
                     If KQDich = String.Empty Then
-                        GoTo thuLai
+                        SoLanTaiLai = SoLanTaiLai + 1
+                        If SoLanTaiLai <= SoLanTaiLaiToiDa Then GoTo thuLai
                     End If
                 Else
                     ' The copy button exists but is not shown yet, so the buttons are checked
                     ' again for a failure prompt.
-                    GoTo NhanNutDich
+                    SoLanQuet = SoLanQuet + 1
+                    If SoLanQuet <= SoLanQuetToiDa Then
+                        Call ChoDoi(SoGiayCho)
+                        GoTo NhanNutDich
+                    End If
                 End If
             End If
         Else
-            GoTo NhanNutDich
+            SoLanQuet = SoLanQuet + 1
+            If SoLanQuet <= SoLanQuetToiDa Then
+                Call ChoDoi(SoGiayCho)
+                GoTo NhanNutDich
+            End If
         End If
 
 L1:
