@@ -58,6 +58,7 @@ Public Class cCuocOto : Inherits cPhuongTien
         txtDenDong = Nothing
         If Frm IsNot Nothing Then
             Frm.Close()
+            Frm.Dispose()
             Frm = Nothing
         End If
     End Sub
@@ -145,6 +146,7 @@ Public Class cCuocOto : Inherits cPhuongTien
             Trang = Trang + 1
             lblTrang.Text = "Trang " & Trang.ToString
             Application.DoEvents()
+            If DangTai = False Then Exit For
 
             If TongTrang > 0 Then OTrang.SelectByIndex(i)
             DienDuLieuTrangHienTai(ObjTieu, UpDu)
@@ -161,6 +163,7 @@ Public Class cCuocOto : Inherits cPhuongTien
         Next
 
         If TongTrang > 0 Then OTrang.SelectByIndex(0)
+        If DangTai = False Then GoTo Bye
         Dim tgKetThuc As DateTime = DateTime.Now
         ' Elapsed minutes keep one decimal and never show below 0.1. A 2-second run gives 0.03,
         ' which rounds to 0.0 and is raised to 0.1.
@@ -179,7 +182,7 @@ Public Class cCuocOto : Inherits cPhuongTien
         Mode = MessageBoxIcon.Information
         ' Website inputs ran out before the sheet did. Dong is 0-based and already incremented, so
         ' it equals the 1-based number of the last row filled.
-        If Dong < DenDong Then
+        If Dong <= DenDong Then
             Mode = MessageBoxIcon.Warning
             NoiDung = NoiDung & vbNewLine & vbNewLine & "Tuy nhiên, mới tải lên dòng thứ " & Dong.ToString & "/" & (DenDong + 1).ToString &
                       " thì đã đến dòng cuối trên website." & vbNewLine &
