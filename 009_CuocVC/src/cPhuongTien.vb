@@ -321,7 +321,7 @@ L0:
       '--
       With Process.StartInfo : .FileName = DuongDanTep : .Arguments = SearchStr : .WindowStyle = ProcessWindowStyle.Hidden : End With : OK = Process.Start() : Process.WaitForExit()
       '--
-      Process = Nothing
+      Process.Dispose() : Process = Nothing
       '--
       If Not File.Exists(TepDich) Then
       Else
@@ -368,7 +368,7 @@ L0:
     DuongDanTep = DuongDan & "\.wget-hsts" : If File.Exists(DuongDanTep) Then : File.Delete(DuongDanTep) : End If
 L2:
     Noi = Nothing : SearchStr = Nothing : DuongDanTep = Nothing : TepDich = Nothing
-    Erase DanhSach1 : Ds1 = Nothing : Ds2 = Nothing : VerText = Nothing : Process = Nothing : If Err.Number <> 0 Then : Err.Clear() : End If
+    Erase DanhSach1 : Ds1 = Nothing : Ds2 = Nothing : VerText = Nothing : If Process IsNot Nothing Then : Process.Dispose() : End If : Process = Nothing : If Err.Number <> 0 Then : Err.Clear() : End If
   End Function
 
   Private Sub TaiVeChromeDriverStable(ByRef VerHTText As String)
