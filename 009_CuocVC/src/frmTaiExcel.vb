@@ -62,13 +62,13 @@ Public Class frmTaiExcel
 
     Private Sub XacDinhDongCot(ByRef Sheet As SheetView)
         'Xác định dòng cột cần tải lên
-        Dim LastRow As Short
+        Dim LastRow As Integer
         Dim LastCol As Short
         Dim KhoiLuong As Short
         Dim DonGia As Short
 
         ' Keeps four spare rows past the last data row, e.g. data ending at row 120 gives 124
-        ' rows. Short holds at most 32767, so a larger result throws OverflowException.
+        ' rows. Integer holds the row count of any sheet.
         LastRow = Sheet.GetLastNonEmptyRow(NonEmptyItemFlag.Data) + 4
         If Sheet.RowCount > LastRow Then Sheet.RowCount = LastRow
 
