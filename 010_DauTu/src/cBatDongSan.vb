@@ -293,12 +293,12 @@ Public Class cBatDongSan
             shBDS.Cells(Dong, 0).Value = Nothing
         Next
         DongLast = -1
-        ' Grade 3 means cash flow of at least zero but less than 25% of rent. In that band, or
-        ' above it, the verdict depends on the total return grade. Below it, the property is
-        ' rejected whatever the return.
-        If DanhGiaDT.Bac < 3 Then ' TRA TIEN DE D< 1
+        ' Grade 1 means negative cash flow, and the property is rejected whatever the return.
+        ' Grades 2 and 3 (cash flow from zero to under half the rent) and the grades above them
+        ' take the verdict from the total return grade.
+        If DanhGiaDT.Bac < 2 Then ' TRA TIEN DE D< 1
             ThemDanhGia(DanhGia, DongLast, "Nếu chỉ dùng BĐS này để cho thuê thì : RẤT TỒI TỆ, KHÔNG MUA vì hàng tháng bạn phải bù lỗ chi phí quản lý vận hành")
-        ElseIf DanhGiaDT.Bac = 3 Then ' TRA TIEN DE D=1
+        ElseIf DanhGiaDT.Bac <= 3 Then ' TRA TIEN DE D=1
             If DanhGiaTROI.Bac < 3 Then ' TRA TIEN DE D=1 nhung Troi < stk
                 ThemDanhGia(DanhGia, DongLast, "Nếu chỉ dùng BĐS này để cho thuê thì : KHÔNG BẰNG GỬI TIẾT KIỆM NGÂN HÀNG")
             ElseIf DanhGiaTROI.Bac = 3 Then ' TRA TIEN DE D=1 nhung Troi = stk
