@@ -42,7 +42,7 @@ Friend Class frmLinkExcel
     End Sub
 
     Private Sub LayGiaTri()
-        ' Reset first, so that every path that returns without a usable cell leaves Cancel and
+        ' Reset first, so that every path that closes without a usable cell leaves Cancel and
         ' Nothing.
         GiaTri = Nothing
         CongThuc = Nothing
@@ -54,6 +54,7 @@ Friend Class frmLinkExcel
             If oCell Is Nothing Then
                 oSheet = Nothing
                 KQ = MessageBox.Show("Xin hãy chọn ô để lấy giá trị", "Thông báo !", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.DialogResult = Windows.Forms.DialogResult.None
                 ' The dialog stays open so the user can pick a cell.
                 Exit Sub
             End If
