@@ -51,6 +51,11 @@ Public Class FListCauKien
     Private Sub LoadCauKien()
         Dim DoiTuong As FarPoint.Win.Spread.SheetView = ShCauKien
         ' xóa mọi dữ liệu
+        For ViTri As Integer = 0 To SoDong - 1
+            If TypeOf DoiTuong.Cells(ViTri, 0).Value Is Image Then
+                CType(DoiTuong.Cells(ViTri, 0).Value, Image).Dispose()
+            End If
+        Next
         DoiTuong.Reset()
         ' Reset clears header text and column widths too, so the styling has to be applied again
         ' after it.
@@ -178,8 +183,10 @@ Public Class FListCauKien
             Case Keys.F5
                 LoadCauKien()
             Case Keys.Enter
-                ChapNhan()
-                Me.DialogResult = Windows.Forms.DialogResult.OK
+                If BtnChapNhan.Enabled Then
+                    ChapNhan()
+                    Me.DialogResult = Windows.Forms.DialogResult.OK
+                End If
             Case Keys.Delete
                 ' The handler does not read its sender or arguments, so Nothing is passed for
                 ' both.
@@ -252,7 +259,7 @@ Public Class FListCauKien
             LoadCauKien()
             ' After a delete the active row can point past the last data row; move it back onto
             ' the last one.
-            If ShCauKien.ActiveRowIndex > SoDong - 1 Then
+            If SoDong > 0 AndAlso ShCauKien.ActiveRowIndex > SoDong - 1 Then
                 ShCauKien.RowHeader.Cells(ShCauKien.ActiveRowIndex, 0).CellType = DefaultCellType
                 ShCauKien.SetActiveCell(SoDong - 1, ShCauKien.ActiveColumnIndex)
                 ShCauKien.RowHeader.Cells(ShCauKien.ActiveRowIndex, 0).CellType = ActiveCellType
@@ -332,7 +339,7 @@ Public Class FListCauKien
 
         DoiTuong.RowHeader.Cells(e.Row, 0).CellType = DefaultCellType
         ' Keep the cursor off the padding rows by snapping back to the last data row.
-        If e.NewRow < SoDong Then
+        If e.NewRow < SoDong OrElse SoDong = 0 Then
             DoiTuong.RowHeader.Cells(e.NewRow, 0).CellType = ActiveCellType
         Else
             e.Cancel = True
