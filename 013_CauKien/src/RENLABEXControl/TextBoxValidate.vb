@@ -137,12 +137,12 @@ Public Class TextBoxValidate : Inherits System.Windows.Forms.TextBox
         If (err) Then
             ToolTips.Show(mess, Me, PointToolTip.X, PointToolTip.Y, Me.DTooltip)
             ToolTips.Show(mess, Me, PointToolTip.X, PointToolTip.Y, Me.DTooltip)
-            Me.BackColor = BcolorErr
+            MyBase.BackColor = BcolorErr
             Me.Focus()
         Else
             ToolTips.RemoveAll()
             Me.ReadOnly = False
-            Me.BackColor = Bcolor
+            MyBase.BackColor = Bcolor
         End If
     End Sub
 
