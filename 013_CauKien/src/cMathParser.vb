@@ -313,10 +313,12 @@ Public Class cMathParser
                 Select Case Op.PrecedenceLevel
                     Case cSymbol.LEVEL.LEVEL1
                         Return Operand1 - Operand2
+                    Case cSymbol.LEVEL.LEVEL4
+                        Return -Operand1
                 End Select
             Case "*"
                 Return Operand2 * Operand1
-            Case "/"
+            Case "/", ":"
                 Return Operand1 / Operand2
         End Select
     End Function
