@@ -140,6 +140,7 @@ Public Class cThongKeThep
         Dim mDocFile As cDocFile
         Dim STT As Integer
         Dim KhoiLuong As Double
+        Dim DaMoDong As Boolean
         Dim i As Integer
         Dim mHangMuc As cHangMuc
         Dim HangMuc As Integer
@@ -176,6 +177,8 @@ Public Class cThongKeThep
             If TongSoThanh = 0 Then
                 Me.shtThep.Cells.Get(1, 0).Value = "CÔNG TRÌNH : " & Me.TenCT
                 Me.shtThep.Cells.Get(2, 0).Value = "HẠNG MỤC : " & mHangMuc.Ten
+                If UCase(DonVi) = UCase(cmbDonVi.Items(0)) Then shtThep.Cells(3, 2).Text = "Khối lượng (Tấn)"
+                If UCase(DonVi) = UCase(Me.cmbDonVi.Items(1)) Then shtThep.Cells(3, 2).Text = "Khối lượng (Kg)"
             Else
                 VeTieuDe(DongTemp, mHangMuc.Ten)
             End If
@@ -187,6 +190,7 @@ Public Class cThongKeThep
 
             For Duongkinh = 0 To mDocFile.TongDuongKinh
                 KhoiLuong = 0
+                DaMoDong = False
                 For TongCongTac = 0 To mHangMuc.TongCongTac
                     mCongTac = mHangMuc.CongTacs(TongCongTac)
                     If IsNumeric(mDocFile.DuongKinhs(Duongkinh).ToString) AndAlso
@@ -203,12 +207,13 @@ Public Class cThongKeThep
                                 ' Unparsable ones give -1 and never match, since cDocFile
                                 ' keeps only positive diameters.
                                 If mDocFile.DuongKinhs(Duongkinh).ToString = LayDuongKinh(mDienGiai.DienGiai).ToString Then
-                                    ' A new row is opened and numbered only while this
-                                    ' diameter's running total is still zero. Later matches
+                                    ' A new row is opened and numbered only for this
+                                    ' diameter's first match. Later matches
                                     ' rewrite the same row with the growing total.
-                                    If KhoiLuong = 0 Then
+                                    If Not DaMoDong Then
                                         SoThanh += 1
                                         STT += 1
+                                        DaMoDong = True
                                     End If
                                     ' The total is kept in kilograms. Work items whose unit is
                                     ' KG, in any case, add the value as it is; all others are
