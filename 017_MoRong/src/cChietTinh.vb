@@ -317,11 +317,11 @@ L0:
 
     ''' <summary>
     ''' Double quotes become single quotes, and the value is wrapped in double quotes only when it
-    ''' holds a comma: Ống "PVC", D20 becomes "Ống 'PVC', D20".
+    ''' holds a comma or a line break: Ống "PVC", D20 becomes "Ống 'PVC', D20".
     ''' </summary>
     Private Sub ThemNhayKep(ByRef Text As String)
         Text = Text.Replace(NhayKep, NhayDon)
-        If Text.Contains(Phay) Then Text = """" & Text & """"
+        If Text.Contains(Phay) OrElse Text.Contains(vbCr) OrElse Text.Contains(vbLf) Then Text = """" & Text & """"
     End Sub
 
     ''' <summary>
