@@ -222,6 +222,7 @@ Partial Public Class frmCapNhatDinhMuc
                     shTL.Cells(ViTri, CotDgVLP).Value = CongTacCu.DgVLP
                     ' Recalculated price cells are coloured so edited items stand out.
                     shTL.Cells(ViTri, CotDgVL).ForeColor = MauCongTacSuaDonGia
+                    shTL.Cells(ViTri, CotDgVLP).ForeColor = MauCongTacSuaDonGia
 
                 End If
                 shTL.Cells(ViTri, CotHaoPhiVL).Value = CongTacCu.ChuoiHaoPhiVL
