@@ -760,9 +760,9 @@ L0:
 #Region "Cac ham tim kiem cuoc theo PTVC ,theo CuLy ,..."
     Private Sub TimKiemTheoTen(ByVal ten As String)
         Dim ds As New DataSet, sql As String = "", i As Integer, R As Integer, s As Integer
-        ' Only a leading wildcard is added, so the text matches names ending with it. An empty
-        ' search matches every row.
-        sql = "SELECT  *  FROM [" & TenBieuCuoc & "] WHERE PTVC LiKE '%" & Replace(ten, "'", "''") & "' ORDER BY PTVC,CuLy"
+        ' The wildcards on both sides match names that contain the text. An empty search matches
+        ' every row.
+        sql = "SELECT  *  FROM [" & TenBieuCuoc & "] WHERE PTVC LiKE '%" & Replace(ten, "'", "''") & "%' ORDER BY PTVC,CuLy"
         If TenBangHopLe(TenBieuCuoc) AndAlso oDpCvc.OpenDataset(ds, sql) = True Then
             FpSpread1_Sheet1.DataSource = ds.Tables(0)
             If FpSpread1_Sheet1.RowCount <= 0 Then
