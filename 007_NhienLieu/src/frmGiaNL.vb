@@ -16,12 +16,13 @@ Public Class frmGiaNL
     Private Function NapBangGiaNhienLieu() As Integer
         Dim O_Thu As DataTable
         Dim fpdbTypeString As New FarPoint.Win.Spread.CellType.NumberCellType
-        Dim HM As cHangMuc = CongTrinh.HangMucs(SttHmHT)
+        Dim HM As cHangMuc = If(SttHmHT > -1, CongTrinh.HangMucs(SttHmHT), Nothing)
         Dim SQL As String
 
-        ' A stage with no fuels (TongNhienLieu = -1) loads from the database; only codes present
-        ' in both GiaGoc and GiaHienTai appear, ordered by MaSo.
-        If HM.TongNhienLieu = -1 Then
+        ' With no current stage (SttHmHT -1), or a stage with no fuels (TongNhienLieu = -1), the
+        ' list loads from the database; only codes present in both GiaGoc and GiaHienTai appear,
+        ' ordered by MaSo.
+        If HM Is Nothing OrElse HM.TongNhienLieu = -1 Then
             SQL = "Select GiaGoc.MaSo, GiaGoc.Ten, GiaGoc.DonVi, GiaGoc.DonGia, " & _
                     "GiaHienTai.DonGia AS [DonGiaHT] From GiaGoc Inner Join GiaHienTai " & _
                     "On GiaGoc.MaSo = GiaHienTai.MaSo " & _
@@ -63,7 +64,7 @@ Public Class frmGiaNL
         shGiaNL.Columns(3, 4).CellType = fpdbTypeString
         ' Filled after the column setup so the stage's own fuel values land in the formatted price
         ' columns.
-        If HM.TongNhienLieu > -1 Then Call HienThiNhienLieuHienTai(HM)
+        If HM IsNot Nothing AndAlso HM.TongNhienLieu > -1 Then Call HienThiNhienLieuHienTai(HM)
 
         SQL = Nothing
         HM = Nothing
