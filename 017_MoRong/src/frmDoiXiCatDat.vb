@@ -174,6 +174,7 @@ Public Class frmDoiXiCatDat
                         shTL.Cells(CongTac.BatDau, CotDgVLP).Value = CongTac.DgVLP
 
                         shTL.Cells(CongTac.BatDau, CotDgVL).ForeColor = MauCongTacSuaDonGia
+                        shTL.Cells(CongTac.BatDau, CotDgVLP).ForeColor = MauCongTacSuaDonGia
                     End If
 
                     shTL.Cells(CongTac.BatDau, CotMaDonGia).ForeColor = Color.Blue
