@@ -44,14 +44,19 @@ Public Class BrivaLiaTests
         Dim CongTrinh As New cCongTrinh
         Dim HangMuc As New cHangMuc With {.Ten = "A"}
         Dim CongTac As New cCongTac With {.DonVi = "KG"}
-        For Each d In {"d12: 10", "D12: 2*2.5", "12: 7", "D0: 5", "D16: 9"}
+        For Each d In {"D12: 0", "d12: 10", "D12: 2*2.5", "12: 7", "D0: 5", "D16: 9"}
             CongTac.ThemDienGiaiKhoiLong(New cDienGiaiKhoiLuongClass With {.DienGiai = d})
         Next
         HangMuc.ThemCongTac(CongTac)
         CongTrinh.ThemHangMuc(HangMuc)
-        Dim Thep = Job(CongTrinh, New ComboBox)
+        Dim DonVi As New ComboBox
+        Dim Thep = Job(CongTrinh, DonVi)
         Assert.False(Thep.ThongKeThep())
+        ' D12's first match weighs 0, and its later matches still add to the same one row.
         Assert.Equal(0.015, CDbl(Thep.shtThongKeThep.Cells(4, 2).Value), 9)
         Assert.Null(Thep.shtThongKeThep.Cells(5, 1).Value)
+        ' With one category the kg heading is set too.
+        DonVi.SelectedIndex = 1
+        Assert.Equal("Khối lượng (Kg)", Thep.shtThongKeThep.Cells(3, 2).Text)
     End Sub
 End Class

@@ -109,6 +109,10 @@ Public Class CuocVanChuyenTests
         Ctl(F, "TextBox2").Text = "10"
         Phim(Ctl(F, "TextBox2"), Keys.Enter)
         Assert.Equal({"Ô tô 5T", "Ô tô 5T"}, {Sheet.Cells(0, 0).Text, Sheet.Cells(1, 0).Text})
+        ' The vehicle search finds the names that contain the text.
+        Ctl(F, "TextBox1").Text = "tô 10"
+        Phim(Ctl(F, "TextBox1"), Keys.Enter)
+        Assert.Equal({"Ô tô 10T", "Ô tô 10T", ""}, Enumerable.Range(0, 3).Select(Function(r) Sheet.Cells(r, 0).Text))
         F.Close()
     End Sub
 
@@ -167,6 +171,9 @@ Public Class CuocVanChuyenTests
         CType(Ctl(F, "BtnSua"), Button).PerformClick()
         Assert.Equal({"B1|Bốc xếp|15|%", "B3|Vận chuyển|40|%", "C1|Phí qua cầu phà|25000|®ång", "D1|Cước đêm|20|%"},
                      Doc(File, "Select * From DuongBo_DB Order By Ma"))
+        Ctl(F, "TextBox1").Text = "B"
+        Phim(Ctl(F, "TextBox1"), Keys.Enter)
+        Assert.Equal({"B1", "B3", ""}, Enumerable.Range(0, 3).Select(Function(r) G.ActiveSheet.Cells(r, 0).Text))
         Ctl(F, "TextBox1").Text = "1"
         Phim(Ctl(F, "TextBox1"), Keys.Enter)
         Assert.Equal({"B1", "C1", "D1"}, Enumerable.Range(0, 3).Select(Function(r) G.ActiveSheet.Cells(r, 0).Text))

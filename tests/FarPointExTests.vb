@@ -161,7 +161,8 @@ Public Class FarPointExTests
     End Sub
 
     ''' <summary>The header editor: the codes split into the three boxes (/p as the page placeholder); Accept writes
-    ''' the boxes that hold text back, the total page count as a number.</summary>
+    ''' the boxes that hold text back, the total page count as a number. A /n is a line break in its box and is written
+    ''' back as /n; a header ending in "/" still loads.</summary>
     <Fact>
     Sub ChiTietTieuDe_SplitsCodes_WritesPageNumberAndCount()
         Dim Grid As FpSpread = Nothing
@@ -179,6 +180,13 @@ Public Class FarPointExTests
                    End Sub, Sub() F.ShowDialog())
         Dim TieuDe As String = Grid.ActiveSheet.PrintInfo.Header
         Assert.Matches("^/l/fn""[^""]+""/fz""12""Trang 2/c/fn""[^""]+""/fz""\d+""/p$", TieuDe)
+        Grid.ActiveSheet.PrintInfo.Header = "/lTrái/nHai/"
+        F = New fChiTietTieuDe(True) With {.FpSpread = Grid, .LaTieuDeTren = True}
+        KhiHien(F, Sub()
+                       Assert.Equal("Trái" & vbLf & "Hai", O(F, "RtxtLeft").Text)
+                       O(F, "Button1").PerformClick()
+                   End Sub, Sub() F.ShowDialog())
+        Assert.EndsWith("Trái/nHai", Grid.ActiveSheet.PrintInfo.Header)
         Host.Close()
     End Sub
 
