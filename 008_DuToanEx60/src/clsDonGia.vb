@@ -1699,8 +1699,7 @@ ErrorHandler:
         CapNhatHT = frmVT.Text
         If DungPLV Then
             KQ = MessageBox.Show("Bạn có chắc chắn chuyển đổi Phụ lục vữa sang sử dụng xi măng PC " & cbLoaiVua.Text & " cho các công tác hiện hành không ?", "Xác nhận ?", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-            ' 7 is DialogResult.No.
-            If KQ = 7 Then Exit Sub
+            If KQ = vbNo Then Exit Sub
             Cursor.Current = Cursors.WaitCursor
             If cbLoaiVua.SelectedIndex = 1 Then
                 PLVHT = 1
@@ -1840,7 +1839,7 @@ NextI:
         If shVT.Rows.Count = 0 Then GoTo ErrorHandler
         NapCacBangCSDL()
         KQ = MessageBox.Show("Bạn có chắc chắn kiểm tra lại đơn giá VL, NC và Máy của các công tác hiện hành không ?", "Xác nhận", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        If KQ = 7 Then GoTo ErrorHandler
+        If KQ = vbNo Then GoTo ErrorHandler
         StartTime = Now
         ' Set before chkHienCongTacSai is unchecked below, so its handler returns early
         ' instead of hiding rows mid-check.

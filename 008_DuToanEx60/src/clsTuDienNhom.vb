@@ -1087,7 +1087,7 @@ KetThuc:
         DaBam = shTDN.ActiveRowIndex
         If DaBam < 0 Then Exit Sub
         KQ = MessageBox.Show("Có chắc chắn xóa Nhóm hiện tại không ?", "Xác nhận ?", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        If KQ = 7 Then Exit Sub 'vbNo = 7
+        If KQ = vbNo Then Exit Sub
         Ma = shTDN.Cells(DaBam, 0).Text
         Ten = shTDN.Cells(DaBam, 1).Text
         ' Ma and Ten are read from the grid before RemoveAt shifts the rows. The database row is
@@ -1121,8 +1121,7 @@ ketthuc:
 
         On Error GoTo ketthuc
         KQ = MessageBox.Show("Bạn có chắc chắn xoá toàn bộ bảng Từ điển nhóm """ & BangTDNHT & """ không ?", "Xác nhận ?", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        ' 6 is DialogResult.Yes.
-        If KQ = 6 Then
+        If KQ = vbYes Then
             grdTDN.Enabled = False
             grdTDN.DataSource = Nothing
             cbChuong.Items.Clear()
