@@ -182,7 +182,7 @@ Public Class cPhuCap
         Dim CauSQL As String
         Dim TepCSDL As String
         Dim CachTinh As String
-        Dim LaCauSQL As Boolean
+        Dim KetNoiLai As Boolean
         Dim BangPhuCap As String
         Dim LanPhuCap As Short
 
@@ -215,7 +215,7 @@ Public Class cPhuCap
             Rst = Nothing
 
 
-            LaCauSQL = False
+            KetNoiLai = False
             ' Zero rates are dropped for province lists. The standard list keeps every row.
             CauSQL = "Select * From TyLePhuCap Where Tinh = '" & _
                         Replace(CongTrinh.CSDL.TenThuMuc, "'", "''") & "' And TyLe <> 0 And " & _
@@ -224,11 +224,11 @@ Public Class cPhuCap
         Else
             TepCSDL = DuongDan & "\DinhMuc\DinhMuc\NLMay.mdb"
             CauSQL = "Select * From PhuCapChuan Order By STT"
-            LaCauSQL = True
+            KetNoiLai = True
         End If
 
         'Cau nay cua bang don gia
-        KQ = cDataProcess.CreateReadOnlyTable(TepCSDL, Rst, Cnn, CauSQL, LaCauSQL)
+        KQ = cDataProcess.CreateReadOnlyTable(TepCSDL, Rst, Cnn, CauSQL, KetNoiLai)
 
         If KQ Then
             DocDanhSachPhuCap = KQ
