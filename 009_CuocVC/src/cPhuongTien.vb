@@ -305,7 +305,7 @@ L0:
 
   Private Function XacDinhTepChromeDriverMoiNhat() As KieuTep
     On Error GoTo L2
-    Dim DuongDanTep, TepDich, Noi, SearchStr, VerText As String : Dim I, Cx, L, Idx, Stop_Renamed As Int16
+    Dim DuongDanTep, TepDich, Noi, SearchStr, VerText As String : Dim I, Cx, L, Idx, DiemDung As Int16
     Dim Ver As Double = 0.0 : XacDinhTepChromeDriverMoiNhat.Version = 0.0 : XacDinhTepChromeDriverMoiNhat.VersionText = Nothing
     Dim DanhSach1(0) As String : Dim Ds1(), Ds2() As String : Dim C As Char
     Dim Process As Process
@@ -314,7 +314,7 @@ L0:
     '--
     SearchStr = "-O """ & TepDich & """ ""https://googlechromelabs.github.io/chrome-for-testing/last-known-good-versions-with-downloads.json"""
     '--
-    Stop_Renamed = 1
+    DiemDung = 1
     '--
     Do While True
       Process = New Process
@@ -341,7 +341,7 @@ L0:
         End If
       End If
       '--
-      If Stop_Renamed = 5 Then : GoTo L2 : End If : Stop_Renamed += 1 : Threading.Thread.Sleep(300)
+      If DiemDung = 5 Then : GoTo L2 : End If : DiemDung += 1 : Threading.Thread.Sleep(300)
     Loop
     '--
     DanhSach1(0) = """" & "channel" & """" & ":" & """" & "Stable" & """"
@@ -350,9 +350,9 @@ L0:
     For I = 0 To Cx
       If Not (Ds1(I).Contains("chromedriver-win32.zip")) Then : Continue For : End If
       '--
-      Noi = Ds1(I) : DanhSach1(0) = """platform"":""win32"",""url"":" : Ds2 = Noi.Split(DanhSach1, StringSplitOptions.None) : Stop_Renamed = Ds2.Length() - 1
+      Noi = Ds1(I) : DanhSach1(0) = """platform"":""win32"",""url"":" : Ds2 = Noi.Split(DanhSach1, StringSplitOptions.None) : DiemDung = Ds2.Length() - 1
       '--
-      For Idx = 0 To Stop_Renamed
+      For Idx = 0 To DiemDung
         L = Ds2(Idx).IndexOf("chromedriver-win32.zip") : If L <= 0 Then : Continue For : End If
         '--
         XacDinhTepChromeDriverMoiNhat.Version = Ver : XacDinhTepChromeDriverMoiNhat.VersionText = VerText
