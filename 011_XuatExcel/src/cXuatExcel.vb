@@ -124,7 +124,7 @@ Friend Class cXuatExcel
             For Lh_SheetIndex = 0 To Lh_SoSheet
                 Lh_Line = Lh_FileRowData.ReadLine()
                 ' Header of Sheet Data
-                ' - SheetHR, RowCount, ColCount
+                ' - SheetHR, a field not read here, RowCount, ColCount
                 Lh_Temp = Lh_Line.Split(ChrW(131))
                 Lh_SheetHR = Lh_Temp(0)
                 ' Field 0 picks the sheet, so sheet blocks may come in any order.
