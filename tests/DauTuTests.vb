@@ -63,6 +63,14 @@ Public Class DauTuTests
                        Assert.Equal({"RẤT TỐT", "TỐT", "RẤT TỐT", "RẤT TỐT", "RẤT TỐT"}, XepLoai(KetQua))
                        Assert.Contains("QUÁ TỐT, MUA NGAY", KetQua.Cells(14, 0).Text)
                        Assert.Equal("", KetQua.Cells(16, 0).Text)
+                       ' Costs of 20,000,000 a month leave a small positive cash flow (KÉM): no loss to cover.
+                       BamTab(Grid, 0)
+                       Grid.ActiveSheet.SetActiveCell(6, 3)
+                       O.Text = "20000000"
+                       Goi(O, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                       BamTab(Grid, 1)
+                       Assert.Equal("KÉM", KetQua.Cells(6, 2).Text)
+                       Assert.DoesNotContain("KHÔNG MUA", KetQua.Cells(14, 0).Text)
                    End Sub, AddressOf BDS.TinhBDS)
         BDS.Destructor()
     End Sub
