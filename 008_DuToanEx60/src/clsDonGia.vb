@@ -1470,13 +1470,7 @@ ErrorHandler:
         End If
         RowsTinh = Nothing
         frmVT.Text = "Đang định dạng. Xin hãy đợi ..."
-        ' Rebinding drops the fitted row heights, so ReSize is rebuilt with one flag per row.
-        shVT.DataSource = BangVT
-        If shVT.Rows.Count > 0 Then
-            ReDim ReSize(shVT.Rows.Count - 1)
-        Else
-            ReSize = Nothing
-        End If
+        GanBangVTLenLuoi()
         DinhDang()
         TraDinhMuc()
         frmVT.Text = CurentText
@@ -1487,12 +1481,7 @@ ErrorHandler:
 
 ErrorHandler:
         If DaTinh AndAlso shVT.DataSource Is Nothing Then
-            shVT.DataSource = BangVT
-            If shVT.Rows.Count > 0 Then
-                ReDim ReSize(shVT.Rows.Count - 1)
-            Else
-                ReSize = Nothing
-            End If
+            GanBangVTLenLuoi()
             frmVT.Text = CurentText
         End If
 

@@ -2107,6 +2107,20 @@ ErrorHandler:
         cDataProcess.CloseTable(DocDuoc, True)
     End Function
 
+    ''' <summary>
+    ''' Binds BangVT to the grid. ReSize is sized to the new row count with all flags False before
+    ''' DinhDang runs, since rebinding drops the fitted row heights and DinhDang calls
+    ''' TuDongCoGianDong, which indexes ReSize.
+    ''' </summary>
+    Friend Sub GanBangVTLenLuoi()
+        shVT.DataSource = BangVT
+        If shVT.Rows.Count > 0 Then
+            ReDim ReSize(shVT.Rows.Count - 1)
+        Else
+            ReSize = Nothing
+        End If
+    End Sub
+
     Friend Function GanDataTableChoSheet( _
             ByRef SQL As String, _
             ByRef NhayDong As Boolean, _
@@ -2126,14 +2140,7 @@ ErrorHandler:
                             Adapter, CnVT, _
                             IDFieldName, False)
 
-        shVT.DataSource = BangVT
-        If shVT.Rows.Count > 0 Then
-            ' ReSize is sized to the new row count with all flags False before DinhDang runs.
-            ' DinhDang calls TuDongCoGianDong, which indexes ReSize.
-            ReDim ReSize(shVT.Rows.Count - 1)
-        Else
-            ReSize = Nothing
-        End If
+        GanBangVTLenLuoi()
 
         ' The select column is added before DinhDang because TraVeDoRongCot reads its width at
         ' index TongField + 1.
