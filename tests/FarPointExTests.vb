@@ -76,7 +76,7 @@ Public Class FarPointExTests
     End Sub
 
     ''' <summary>Page setup: the boxes show PrintInfo (no repeat rows as the whole sheet, to its last row); Accept
-    ''' writes orientation, fit to one page, the print area, repeat rows and the grid flag back.</summary>
+    ''' writes orientation, fit to one page, the print area (two-letter columns too), repeat rows and the grid flag back.</summary>
     <Fact>
     Sub PageSetup_ShowsAndWritesPrintInfo()
         Dim Grid As FpSpread = Nothing
@@ -87,14 +87,15 @@ Public Class FarPointExTests
                        Assert.True(O(F, "RdoChiemTyLe").Checked)
                        O(F, "RdoNgang").Checked = True
                        O(F, "RadioButton4").Checked = True
-                       O(F, "TxtVungIn").Text = "$B$2:$C$40"
+                       Grid.ActiveSheet.ColumnCount = 30
+                       O(F, "TxtVungIn").Text = "$AB$2:$AC$40"
                        O(F, "TxtRRows").Text = "$A$1:$G$1"
                        O(F, "ChkDuongLuoi").Checked = False
                        O(F, "BtnDongY").PerformClick()
                    End Sub, Sub() F.ShowDialog())
         With Grid.ActiveSheet.PrintInfo
             Assert.Equal({PrintOrientation.Landscape, PrintType.CellRange}, {CObj(.Orientation), .PrintType})
-            Assert.Equal({1, 39, 1, 2, 0, 0}, {.RowStart, .RowEnd, .ColStart, .ColEnd, .RepeatRowStart, .RepeatRowEnd})
+            Assert.Equal({1, 39, 27, 28, 0, 0}, {.RowStart, .RowEnd, .ColStart, .ColEnd, .RepeatRowStart, .RepeatRowEnd})
             Assert.True(.UseSmartPrint)
             Assert.False(.ShowGrid)
         End With
@@ -162,7 +163,7 @@ Public Class FarPointExTests
 
     ''' <summary>The header editor: the codes split into the three boxes (/p as the page placeholder); Accept writes
     ''' the boxes that hold text back, the total page count as a number. A /n is a line break in its box and is written
-    ''' back as /n; a header ending in "/" still loads.</summary>
+    ''' back as /n, a slash as //; a header ending in "/" still loads.</summary>
     <Fact>
     Sub ChiTietTieuDe_SplitsCodes_WritesPageNumberAndCount()
         Dim Grid As FpSpread = Nothing
@@ -180,13 +181,13 @@ Public Class FarPointExTests
                    End Sub, Sub() F.ShowDialog())
         Dim TieuDe As String = Grid.ActiveSheet.PrintInfo.Header
         Assert.Matches("^/l/fn""[^""]+""/fz""12""Trang 2/c/fn""[^""]+""/fz""\d+""/p$", TieuDe)
-        Grid.ActiveSheet.PrintInfo.Header = "/lTrái/nHai/"
+        Grid.ActiveSheet.PrintInfo.Header = "/lTrái/nHai 1//2/"
         F = New fChiTietTieuDe(True) With {.FpSpread = Grid, .LaTieuDeTren = True}
         KhiHien(F, Sub()
-                       Assert.Equal("Trái" & vbLf & "Hai", O(F, "RtxtLeft").Text)
+                       Assert.Equal("Trái" & vbLf & "Hai 1/2", O(F, "RtxtLeft").Text)
                        O(F, "Button1").PerformClick()
                    End Sub, Sub() F.ShowDialog())
-        Assert.EndsWith("Trái/nHai", Grid.ActiveSheet.PrintInfo.Header)
+        Assert.EndsWith("Trái/nHai 1//2", Grid.ActiveSheet.PrintInfo.Header)
         Host.Close()
     End Sub
 

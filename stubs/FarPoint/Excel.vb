@@ -224,6 +224,7 @@ Namespace FarPoint.Win.Spread
                     Case "c" : Sec = 1
                     Case "r" : Sec = 2
                     Case "n" : Result(Sec) &= vbLf
+                    Case "/" : Result(Sec) &= "/"
                     Case "d" : Result(Sec) &= "&D"
                     Case "t" : Result(Sec) &= "&T"
                     Case "p" : Result(Sec) &= "&P"

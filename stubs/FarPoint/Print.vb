@@ -206,7 +206,7 @@ Namespace FarPoint.Win.Spread
 
         ''' <summary>
         ''' The three sections (left, centre, right) of a header or footer. Codes: /l /c /r choose the section,
-        ''' /n a new line, /p the page number, /pc the page count, /d the date, /t the time,
+        ''' /n a new line, // a slash, /p the page number, /pc the page count, /d the date, /t the time,
         ''' /fn"name" /fz"size" the font, /fb /fi /fu /fk followed by 1 or 0 bold, italic, underline, strikeout.
         ''' </summary>
         Friend Shared Function Sections(Text As String, Page As Integer, PageCount As Integer) As List(Of Run)()
@@ -223,6 +223,7 @@ Namespace FarPoint.Win.Spread
                     Case "c" : Sec = 1
                     Case "r" : Sec = 2
                     Case "n" : NewLine = True : Add("")
+                    Case "/" : Add("/")
                     Case "d" : Add(Date.Now.ToShortDateString)
                     Case "t" : Add(Date.Now.ToShortTimeString)
                     Case "p" : Add(Page.ToString)

@@ -13,10 +13,10 @@ Friend Class cCommon
         Dim VungToaDo As Vung
         ' Empty text sets RowStart, RowEnd and ColumnStart to -1. ColumnEnd stays 0.
         If Str = String.Empty Then VungToaDo.RowStart = -1 : VungToaDo.RowEnd = -1 : VungToaDo.ColumnStart = -1 : Return VungToaDo
-        ' Each end is a dollar sign, one letter and 1 to 8 digits, as in $A$1 or $A$1:$C$5.
+        ' Each end is a dollar sign, letters and 1 to 8 digits, as in $A$1, $A$1:$C$5 or $A$1:$AB$5.
         ' Lowercase letters also match and are upper-cased before they are compared with the
         ' column labels.
-        Dim Pt As String = "^(\" & Chr(36) & "([a-zA-Z])\" & Chr(36) & "([0-9]{1,8}))|(\" & Chr(36) & "([a-zA-Z])\" & Chr(36) & "([0-9]{1,8}):\" & Chr(36) & "([a-zA-Z])\" & Chr(36) & "([0-9]{1,8}))$"
+        Dim Pt As String = "^(\" & Chr(36) & "([a-zA-Z]+)\" & Chr(36) & "([0-9]{1,8}))|(\" & Chr(36) & "([a-zA-Z]+)\" & Chr(36) & "([0-9]{1,8}):\" & Chr(36) & "([a-zA-Z]+)\" & Chr(36) & "([0-9]{1,8}))$"
         Dim R As New Regex(Pt)
         Dim i, c, Dong1, Dong2 As Integer
         ' Text that does not match the pattern returns every field as 0.

@@ -241,6 +241,8 @@ Public Class fChiTietTieuDe
                 Select Case Str.Substring(j, 1)
                     Case "n" 'Là dấu xuống hàng
                         AppendTextBox(IsAlignment, vbLf)
+                    Case "/" ' "//" is a slash of the text, as SetHeaderorFooter writes it
+                        AppendTextBox(IsAlignment, "/")
                     Case "l" 'Trái, mặc định lúc đầu
                         IsAlignment = 1
                     Case "c" 'Đặt chữ giữa
@@ -332,14 +334,14 @@ Public Class fChiTietTieuDe
     ''' Tạo chuỗi tiêu đề từ ba RichTextBox và gán vào đầu trang hoặc cuối trang
     ''' </summary>
     Private Sub SetHeaderorFooter()
-        Dim StrLeft As String = RtxtLeft.Text.Replace("&[SoTrang]", "/p").Replace(vbLf, "/n")
+        Dim StrLeft As String = RtxtLeft.Text.Replace("/", "//").Replace("&[SoTrang]", "/p").Replace(vbLf, "/n")
         ' The page count is taken now, so it is stored as digits. Reloading shows the number, not
         ' the placeholder.
         StrLeft = StrLeft.Replace("&[TongSoTrang]", CStr(Fp.GetPrintPageCount(Fp.ActiveSheetIndex)))
         Dim StrCenter As String
-        StrCenter = RtxtCenter.Text.Replace("&[SoTrang]", "/p").Replace(vbLf, "/n")
+        StrCenter = RtxtCenter.Text.Replace("/", "//").Replace("&[SoTrang]", "/p").Replace(vbLf, "/n")
         StrCenter = StrCenter.Replace("&[TongSoTrang]", CStr(Fp.GetPrintPageCount(Fp.ActiveSheetIndex)))
-        Dim StrRight As String = RtxtRight.Text.Replace("&[SoTrang]", "/p").Replace(vbLf, "/n")
+        Dim StrRight As String = RtxtRight.Text.Replace("/", "//").Replace("&[SoTrang]", "/p").Replace(vbLf, "/n")
         StrRight = StrRight.Replace("&[TongSoTrang]", CStr(Fp.GetPrintPageCount(Fp.ActiveSheetIndex)))
         Dim Result As String = ""
         If RtxtLeft.Text <> "" Then
