@@ -102,7 +102,7 @@ Public Class cVungDinhDang
     ''' <summary>
     ''' Same layout as the black version, with every line in the given color.
     ''' </summary>
-    Friend Function KeLuoiNoiDung(ByRef Sheet As FarPoint.Win.Spread.SheetView, ByRef Color As System.Drawing.Color) As Integer
+    Friend Function KeLuoiNoiDung(ByVal Sheet As FarPoint.Win.Spread.SheetView, ByRef Color As System.Drawing.Color) As Integer
         Dim Cell As FarPoint.Win.Spread.Cell
         Dim Line1, Line2, Line3, Line4 As FarPoint.Win.ComplexBorderSide
         Dim Border1 As FarPoint.Win.ComplexBorder
