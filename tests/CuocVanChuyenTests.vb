@@ -92,10 +92,11 @@ Public Class CuocVanChuyenTests
         Assert.Equal("DuongBo_CVC", Ctl(F, "CbBieuCuoc").Text)
         Assert.Equal({"Ô tô 10T", "1", "1", "6.200"}, Enumerable.Range(0, 4).Select(Function(c) Sheet.Cells(0, c).Text))
         Go(Ctl(F, "FpSpread1"), 0, 3, "6300")
-        Nhap(F, "Xe ben", "7", "2", "1500")
+        Nhap(F, "Xe ben", "7", "Đồi", "1500") ' a road type in words
         CType(Ctl(F, "BtThem"), Button).PerformClick()
-        Nhap(F, "Xe ben", "7", "2", "1500") ' the same vehicle, distance and road: refused
+        Nhap(F, "Xe ben", "7", "Đồi", "1500") ' the same vehicle, distance and road: refused
         CType(Ctl(F, "BtThem"), Button).PerformClick()
+        Assert.Equal({"7|Đồi"}, Doc(File, "Select CuLy, LoaiDuong From DuongBo_CVC Where PTVC = 'Xe ben'"))
         Sheet.SetActiveCell(Enumerable.Range(0, 6).First(Function(r) Sheet.Cells(r, 0).Text = "Xe ben"), 0)
         Nhap(F, "Xe ben", "8", "2", "1750")
         CType(Ctl(F, "BtSua"), Button).PerformClick()
@@ -106,6 +107,9 @@ Public Class CuocVanChuyenTests
         Ctl(F, "TextBox1").Text = "5T"
         Phim(Ctl(F, "TextBox1"), Keys.Enter)
         Assert.Equal({"Ô tô 5T", "Ô tô 5T", "Ô tô 5T"}, Enumerable.Range(0, 3).Select(Function(r) Sheet.Cells(r, 0).Text))
+        Dim Dong = Sheet.ActiveRowIndex ' an edit in the grid after a search changes the row it is made in
+        Go(Ctl(F, "FpSpread1"), Dong, 3, "6400")
+        Assert.Equal({Sheet.Cells(Dong, 0).Text & "|" & Sheet.Cells(Dong, 1).Text & "|6400", "Ô tô 10T|1|6300"}, Doc(File, "Select PTVC, CuLy, Cuoc From DuongBo_CVC Where Cuoc In (6300, 6400) Order By Cuoc Desc"))
         Ctl(F, "TextBox2").Text = "10"
         Phim(Ctl(F, "TextBox2"), Keys.Enter)
         Assert.Equal({"Ô tô 5T", "Ô tô 5T"}, {Sheet.Cells(0, 0).Text, Sheet.Cells(1, 0).Text})
@@ -113,6 +117,9 @@ Public Class CuocVanChuyenTests
         Ctl(F, "TextBox1").Text = "tô 10"
         Phim(Ctl(F, "TextBox1"), Keys.Enter)
         Assert.Equal({"Ô tô 10T", "Ô tô 10T", ""}, Enumerable.Range(0, 3).Select(Function(r) Sheet.Cells(r, 0).Text))
+        Nhap(F, "Xe tải", "2.5", "1", "900") ' a fractional distance is kept
+        CType(Ctl(F, "BtThem"), Button).PerformClick()
+        Assert.Equal({"2.5"}, Doc(File, "Select CuLy From DuongBo_CVC Where PTVC = 'Xe tải'"))
         F.Close()
     End Sub
 
@@ -177,6 +184,9 @@ Public Class CuocVanChuyenTests
         Ctl(F, "TextBox1").Text = "1"
         Phim(Ctl(F, "TextBox1"), Keys.Enter)
         Assert.Equal({"B1", "C1", "D1"}, Enumerable.Range(0, 3).Select(Function(r) G.ActiveSheet.Cells(r, 0).Text))
+        Dim Dong = G.ActiveSheet.ActiveRowIndex ' an edit in the grid after a search changes the row it is made in
+        Go(G, Dong, 1, "Phí cân")
+        Assert.Equal({"B1|Bốc xếp", "B3|Vận chuyển", "C1|Phí cân", "D1|Cước đêm"}, Doc(File, "Select Ma, Ten From DuongBo_DB Order By Ma"))
         Ctl(F, "Txtma").Text = "C1"
         PressWhenShown("Xác nhận thông tin", "Yes", Sub() CType(Ctl(F, "BtnXoa"), Button).PerformClick())
         Assert.Equal({"B1", "B3", "D1"}, Doc(File, "Select Ma From DuongBo_DB Order By Ma"))
@@ -185,6 +195,9 @@ Public Class CuocVanChuyenTests
         Assert.True(CType(Ctl(F, "LinkTaoBieuCuoc"), Control).Visible)
         PressWhenShown("Xác nhận thông tin", "Yes", Sub() Lien(F, "LinkTaoBieuCuoc"))
         Assert.Equal({"0"}, Doc(File, "Select Count(*) From DuongBo_DB"))
+        Ctl(F, "Txtma").Text = "E1" : Ctl(F, "TxtTen").Text = "Phí cân" : Ctl(F, "TxtGiaTri").Text = "2.5"
+        CType(Ctl(F, "BtnThem"), Button).PerformClick()
+        Assert.Equal({"E1|2.5"}, Doc(File, "Select Ma, GiaTri From DuongBo_DB"))
         F.Close()
     End Sub
 

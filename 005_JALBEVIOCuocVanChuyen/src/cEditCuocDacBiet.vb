@@ -9,7 +9,7 @@ Public Class cEditCuocDacBiet
     Public Structure SheetRow
         Public Ma As String
         Public Ten As String
-        Public GiaTri As Integer
+        Public GiaTri As Double
         Public DonVi As String
     End Structure
 #Region "khai bao bien va thuoc tinh"
@@ -193,8 +193,8 @@ Public Class cEditCuocDacBiet
         DaTa.Dispose()
 
         ' This stores the active row as the restore point and old key for FpSpread1_Change. GiaTri
-        ' is kept as an Integer, matching the Int column in CREATE TABLE.
-        SetValue(CStr(sheet.Cells(sheet.ActiveRowIndex, 0).Value), CStr(sheet.Cells(sheet.ActiveRowIndex, 1).Value), CInt(sheet.Cells(sheet.ActiveRowIndex, 2).Value), CStr(sheet.Cells(sheet.ActiveRowIndex, 3).Value))
+        ' is kept as a Double, matching the Double column in CREATE TABLE.
+        SetValue(CStr(sheet.Cells(sheet.ActiveRowIndex, 0).Value), CStr(sheet.Cells(sheet.ActiveRowIndex, 1).Value), CDbl(sheet.Cells(sheet.ActiveRowIndex, 2).Value), CStr(sheet.Cells(sheet.ActiveRowIndex, 3).Value))
 
         DaTa = Nothing
         LoadSheetCuocDacBiet = False
@@ -254,7 +254,7 @@ Public Class cEditCuocDacBiet
         With SheetCuocDacBiet
             ' The snapshot is retaken for the row being entered so that a later in-place edit can
             ' be undone or keyed on this row's code.
-            SetValue(CStr(.Cells(e.NewRow, 0).Value), CStr(.Cells(e.NewRow, 1).Value), CInt(.Cells(e.NewRow, 2).Value), CStr(.Cells(e.NewRow, 3).Value))
+            SetValue(CStr(.Cells(e.NewRow, 0).Value), CStr(.Cells(e.NewRow, 1).Value), CDbl(.Cells(e.NewRow, 2).Value), CStr(.Cells(e.NewRow, 3).Value))
         End With
 
 
@@ -485,7 +485,7 @@ Public Class cEditCuocDacBiet
         ' This column order must stay in step with the INSERT in Insert, grid columns 0-3 and the
         ' SheetRow fields. DonVi Text(5) has to hold every unit offered in ComboDonVi and in the
         ' grid combo.
-        cm = "CREATE TABLE [" + TenBieuCuoc + "](Ma Text(50),Ten Memo,GiaTri Int,DonVi Text(5))"
+        cm = "CREATE TABLE [" + TenBieuCuoc + "](Ma Text(50),Ten Memo,GiaTri Double,DonVi Text(5))"
         If MessageBox.Show("Bạn có chắc chắn muốn Tạo mới Biểu Cước Đặc Biệt không ?", "Xác nhận thông tin", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             If Me.oDpCuocDb.RunSql(cm) Then
                 Return True
@@ -498,7 +498,7 @@ Public Class cEditCuocDacBiet
     End Function
 
 
-    Private Sub SetValue(ByVal ma As String, ByVal ten As String, ByVal gt As Integer, ByVal dv As String)
+    Private Sub SetValue(ByVal ma As String, ByVal ten As String, ByVal gt As Double, ByVal dv As String)
         Value.Ma = ma
         Value.Ten = ten
         Value.GiaTri = gt
@@ -612,6 +612,10 @@ Public Class cEditCuocDacBiet
                     NapDuLieuVaoTextBox()
                 End If
                 Call StyleFp()
+                ' The snapshot FpSpread1_Change keys an in-grid edit on is retaken for the rows found.
+                With SheetCuocDacBiet
+                    SetValue(CStr(.Cells(.ActiveRowIndex, 0).Value), CStr(.Cells(.ActiveRowIndex, 1).Value), CDbl(.Cells(.ActiveRowIndex, 2).Value), CStr(.Cells(.ActiveRowIndex, 3).Value))
+                End With
             End If
         End If
 

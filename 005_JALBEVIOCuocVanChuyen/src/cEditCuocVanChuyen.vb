@@ -12,7 +12,7 @@ Public Class cEditCuocVanChuyen
     Public Structure SheetRow
         Dim PTVC As String
         Dim CuLy As Double
-        Dim LoaiDuong As Double
+        Dim LoaiDuong As String
         Dim GiaCuoc As Double
     End Structure
     Public TinhHienTai As String = String.Empty
@@ -533,11 +533,10 @@ L0:
         If TxtLoaiDuong.IsError Then Exit Function
         If TxtCuoc.IsError Then Exit Function
 
-        Dim strSQl As String, cuocSql As String = String.Empty
-        If Not TenBangHopLe(TenBieuCuoc) OrElse Not SoSql(TxtCuoc.Text, cuocSql) Then Return False
-        ' Values are positional in the CREATE TABLE order. CInt rounds halves to even, so 2.5
-        ' stores 2 and 3.5 stores 4.
-        strSQl = "INSERT INTO [" & TenBieuCuoc & "] Values('" & Replace(TxtPTVC.Text, "'", "''") & "'," & CInt(TxtCuLy.Text) & ",'" & Replace(TxtLoaiDuong.Text, "'", "''") & "'," & cuocSql & ")"
+        Dim strSQl As String, cuLySql As String = String.Empty, cuocSql As String = String.Empty
+        If Not TenBangHopLe(TenBieuCuoc) OrElse Not SoSql(TxtCuLy.Text, cuLySql) OrElse Not SoSql(TxtCuoc.Text, cuocSql) Then Return False
+        ' Values are positional in the CREATE TABLE order.
+        strSQl = "INSERT INTO [" & TenBieuCuoc & "] Values('" & Replace(TxtPTVC.Text, "'", "''") & "'," & cuLySql & ",'" & Replace(TxtLoaiDuong.Text, "'", "''") & "'," & cuocSql & ")"
         If oDpCvc.RunSql(strSQl) = True Then
             Return True
         Else
@@ -679,7 +678,7 @@ L0:
                             done = False
                             ' Column order must match the positional INSERTs elsewhere: PTVC,
                             ' CuLy, LoaiDuong, Cuoc.
-                            sql = "CREATE TABLE [" & TenBieuCuocMoi & "](PTVC Text(255),CuLy Single,LoaiDuong Text(100),Cuoc Integer)"
+                            sql = "CREATE TABLE [" & TenBieuCuocMoi & "](PTVC Text(255),CuLy Single,LoaiDuong Text(100),Cuoc Double)"
                             If oDpMoi.RunSql(sql) = True Then
                                 If ofThem.KieuThem = 2 Then
                                     'keThuaTuBangCuocVC
@@ -714,7 +713,7 @@ L0:
                         done = True
                         ofThem.IsError = True
                     Else
-                        sql = "CREATE TABLE [" & TenBieuCuocMoi & "](PTVC Text(255),CuLy Single,LoaiDuong Text(100),Cuoc Integer)"
+                        sql = "CREATE TABLE [" & TenBieuCuocMoi & "](PTVC Text(255),CuLy Single,LoaiDuong Text(100),Cuoc Double)"
                         If oDpCvc.RunSql(sql) = True Then
                             If ofThem.KieuThem = 2 Then
                                 'keThuaTuBangCuocVC
@@ -786,6 +785,10 @@ L0:
                 NapDuLieuVaoTextBox()
             End If
             StyleFp()
+            With FpSpread1_Sheet1
+                ' The snapshot FpSpread1_Change keys an in-grid edit on is retaken for the rows found.
+                SetValue(.Cells(.ActiveRowIndex, 0).Value, .Cells(.ActiveRowIndex, 1).Value, .Cells(.ActiveRowIndex, 2).Value, .Cells(.ActiveRowIndex, 3).Value)
+            End With
         End If
         ds.Dispose()
         ds = Nothing
@@ -823,6 +826,10 @@ L0:
             FpSpread1_Sheet1.Rows(0).Locked = True
         End If
         StyleFp()
+        With FpSpread1_Sheet1
+            ' The snapshot FpSpread1_Change keys an in-grid edit on is retaken for the rows found.
+            SetValue(.Cells(.ActiveRowIndex, 0).Value, .Cells(.ActiveRowIndex, 1).Value, .Cells(.ActiveRowIndex, 2).Value, .Cells(.ActiveRowIndex, 3).Value)
+        End With
         ds.Dispose()
         ds = Nothing
     End Sub

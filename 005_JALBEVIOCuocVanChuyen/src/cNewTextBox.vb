@@ -135,13 +135,13 @@ Friend Class cNewTextBox
         If err = True Then
             ToolTips.Show(mess, Me, PointToolTip.X, PointToolTip.Y, DTooltip)
             ToolTips.Show(mess, Me, PointToolTip.X, PointToolTip.Y, DTooltip)
-            BackColor = BcolorErr
+            MyBase.BackColor = BcolorErr
             ' Focus returns to the box so the user corrects the value where the tooltip points.
             Me.Focus()
         Else
             ToolTips.RemoveAll()
             Me.ReadOnly = False
-            BackColor = Bcolor
+            MyBase.BackColor = Bcolor
         End If
     End Sub
     ''' <summary>

@@ -13,7 +13,7 @@ INSERT INTO DuongBo_CVC VALUES ('Ô tô 5T', 10, '2', 3400);
 INSERT INTO DuongBo_CVC VALUES ('Ô tô 10T', 1, '1', 6200);
 INSERT INTO DuongBo_CVC VALUES ('Ô tô 10T', 20, '3', 2100.25);
 
-CREATE TABLE DuongBo_DB (Ma TEXT(50) COLLATE NOCASE, Ten TEXT COLLATE NOCASE, GiaTri INT, DonVi TEXT(5) COLLATE NOCASE);
+CREATE TABLE DuongBo_DB (Ma TEXT(50) COLLATE NOCASE, Ten TEXT COLLATE NOCASE, GiaTri DOUBLE, DonVi TEXT(5) COLLATE NOCASE);
 INSERT INTO DuongBo_DB VALUES ('B1', 'Bốc xếp thủ công lên xe', 15, '%');
 INSERT INTO DuongBo_DB VALUES ('B2', 'Vận chuyển hàng cồng kềnh', 30, '%');
 INSERT INTO DuongBo_DB VALUES ('C1', 'Phí qua cầu phà', 25000, '®ång');
