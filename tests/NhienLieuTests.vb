@@ -131,6 +131,14 @@ Public Class NhienLieuTests
     Sub NhapGiaNhienLieu_SavesEachPriceUnderItsFuelAndUpdatesAllCategories()
         NL.TinhBuGiaNhienLieuLuongTho()
         Dim DaSua As Boolean
+        For i = 0 To 1 ' each category has fuels of its own and keeps the coefficient its diesel had
+            Dim HM As DtEngine.cHangMuc = NL.CongTrinh.HangMucs(i)
+            Dim Cu As DtEngine.cNhienLieu() = Enumerable.Range(0, HM.TongNhienLieu + 1).Select(Function(k) HM.NhienLieus(k)).ToArray()
+            HM.XoaNhienLieu()
+            For Each Goc In Cu
+                HM.ThemNhienLieu(New DtEngine.cNhienLieuClass With {.MaSo = Goc.MaSo, .Ten = Goc.Ten, .DonVi = Goc.DonVi, .DonGiaGoc = Goc.DonGiaGoc, .DonGiaHT = Goc.DonGiaHT, .HeSo = {1.1, 1.2}(i)})
+            Next
+        Next
         KhiMo("frmGiaNL", Sub(F)
                               CType(Ctl(F, "grdGiaNL"), FpSpread).Sheets(0).Cells(1, 4).Value = 21500
                               CType(Ctl(F, "cmdLuu"), Button).PerformClick()
@@ -139,6 +147,7 @@ Public Class NhienLieuTests
         Assert.True(DaSua)
         Assert.Equal(9999, cNhienLieu.NhapGiaNhienLieu(App & "\x.mdb", NL.CongTrinh, NL.GiaiDoanTinh, 0, DaSua))
         Assert.Equal({21500.0, 21500.0}, {NL.CongTrinh.HangMucs(0).NhienLieus(1).DonGiaHT, NL.CongTrinh.HangMucs(1).NhienLieus(1).DonGiaHT})
+        Assert.Equal({1.1, 1.2}, {NL.CongTrinh.HangMucs(0).NhienLieus(1).HeSo, NL.CongTrinh.HangMucs(1).NhienLieus(1).HeSo})
         Dim T As DataTable = G8Data.cDataProcess.CreateMoveAbleTable(App & NhienLieuJobs.TepGiaNL, "Select GiaGoc.MaSo, GiaGoc.Ten, GiaGoc.DonGia, GiaHienTai.DonGia From GiaGoc, GiaHienTai Where GiaGoc.MaSo = GiaHienTai.MaSo Order By GiaGoc.MaSo")
         Assert.Equal({"1 Xăng 20000 22500", "2 Diesel 18000 21500", "3 Điện 1800 2100"}, T.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)))
     End Sub
@@ -166,6 +175,7 @@ Public Class NhienLieuTests
     <Fact>
     Sub SharedHelpers_PublishedTablesRegionsAndRuleNames()
         Dim TepLuong As String = App & "\DonGia\HaNoi\LuongCB.mdb", Luong As New ComboBox, Vung As New ComboBox, DsVung As String() = Nothing
+        Chay(TepLuong, "Alter Table ThamChieu Add Column GhiChu Memo") ' a memo column's size is far above 32767
         cNhienLieu.DienVanBanLuongTinhCongBo(TepLuong, Luong, True, True)
         cNhienLieu.DienVungLuongTinhCongBo(TepLuong, "Luong_HaNoi_2024", Vung, DsVung)
         Assert.Equal({"Luong_HaNoi_2024", "Ba Đình. Vùng 1", "Sóc Sơn"}, {Luong.Items(0), Vung.Items(0), DsVung(1)})

@@ -95,8 +95,7 @@ Public Class cDataProcess
 			Result(i) = New cOleDbField
 			DataRow = DataTable.Rows(i)
 			Result(i).Name = CStr(DataRow("ColumnName"))
-			' CShort throws OverflowException if the provider reports a column size above 32767.
-			Result(i).Size = CShort(DataRow("ColumnSize"))
+			Result(i).Size = CInt(DataRow("ColumnSize"))
 			Result(i).OleDbType = CType(CInt(DataRow("ProviderType")), OleDbType)
 			Result(i).AllowDbNull = CBool(DataRow("AllowDbNull"))
 			Result(i).IsReadOnly = CBool(DataRow("IsReadOnly"))
@@ -134,7 +133,7 @@ Public Class cDataProcess
 			Result(i) = New cOleDbField
 			DataRow = DataTable.Rows(i)
 			Result(i).Name = CStr(DataRow("ColumnName"))
-			Result(i).Size = CShort(DataRow("ColumnSize"))
+			Result(i).Size = CInt(DataRow("ColumnSize"))
 			Result(i).OleDbType = CType(CInt(DataRow("ProviderType")), OleDbType)
 			Result(i).AllowDbNull = CBool(DataRow("AllowDbNull"))
 			Result(i).IsReadOnly = CBool(DataRow("IsReadOnly"))
@@ -543,8 +542,10 @@ Public Class cDataProcess
 		End If
 
 		'Khai bào các biến
+		' The ID column is left out of the field list: it is selected once, after the fields, and
+		' is never inserted or updated, as in the overloads that take the fields.
 		Dim IDName As String = IDField.Name, Field() As cOleDbField = _
-				ListFieldsInTable(TableName, Cn), ThLoaded As Integer
+				Array.FindAll(ListFieldsInTable(TableName, Cn), Function(F) UCase(F.Name) <> UCase(IDName)), ThLoaded As Integer
 		' CShort caps the column count. Above 32768 columns the conversion throws.
 		Dim i As Short, UBound As Short = CShort(Field.GetUpperBound(0))
 		Dim dtTable As System.Data.DataTable

@@ -6,7 +6,7 @@ Imports System.Data.OleDb
 Public Class cOleDbField
     Inherits cBaseField
     Public OleDbType As OleDbType
-    Public Size As Short
+    Public Size As Integer
     Public AllowDbNull As Boolean
     Public IsReadOnly As Boolean
     Public IsUnique As Boolean

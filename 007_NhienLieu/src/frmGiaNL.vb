@@ -229,6 +229,11 @@ Public Class frmGiaNL
             End If
             HM.XoaNhienLieu()
             For SttNLat = 0 To SoNhienLieu
+                ' Each later stage gets fuels of its own, so the HeSo copied below stays that stage's.
+                If SttHm > sttHM_Start Then
+                    NhienLieuHienTai(SttNLat) = New DtEngine.cNhienLieuClass With {.MaSo = NhienLieuHienTai(SttNLat).MaSo, .Ten = NhienLieuHienTai(SttNLat).Ten, .DonVi = NhienLieuHienTai(SttNLat).DonVi, .DonGiaGoc = NhienLieuHienTai(SttNLat).DonGiaGoc, .DonGiaHT = NhienLieuHienTai(SttNLat).DonGiaHT}
+                    NhienLieuHienTai(SttNLat).XacDinhHeSo()
+                End If
                 HM.ThemNhienLieu(NhienLieuHienTai(SttNLat))
                 ' When the stage had no fuels, SoNhienLieuGoc is -1 and this loop never touches
                 ' the empty NhienLieuGoc.
