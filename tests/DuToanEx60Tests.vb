@@ -183,6 +183,18 @@ Public Class DuToanEx60Tests
         Assert.False(IO.File.Exists(App & "/TepTinLoi.text"))
     End Sub
 
+    ''' <summary>A province whose price file is missing fails to load; the next province chosen loads.</summary>
+    <Fact>
+    Sub VatLieu_TinhKhongCoTep_TinhSauVanNap()
+        Mo(New clsVatLieu, "VL_HaNoi_2023", JetFiles.App(), False, "frmVL",
+           Sub(F)
+               Dim Tinh As ComboBox = NutTrenForm(F, "cbTinh")
+               Tinh.SelectedIndex = Tinh.Items.Cast(Of Object).ToList().FindIndex(Function(x) x.ToString() = "Hồ Chí Minh")
+               Tinh.SelectedIndex = Tinh.Items.Cast(Of Object).ToList().FindIndex(Function(x) x.ToString() = "Đà Nẵng")
+               Assert.Equal({"VL_DaNang_2023", "V00001"}, {NutTrenForm(F, "CbVL").Text, NutTrenForm(F, "txtMS").Text})
+           End Sub, "Canh bao !|OK")
+    End Sub
+
     ''' <summary>The labour editor adds a rate to the province's own GiaNC.mdb (sPath part 4 "C").</summary>
     <Fact>
     Sub NhanCong_ThemDong()

@@ -370,7 +370,14 @@ Thoat:
 
 
         Dim rsChon() As DataRow, STTChon As Short
-        Dim rd As OleDb.OleDbCommand, DongHienTai As Integer
+        Dim rd As OleDb.OleDbCommand, DongHienTai As Integer, GiaoDich As OleDb.OleDbTransaction
+
+        ' The table for the new rows is read first. The delete and the insert then run in one
+        ' transaction, so a failed insert leaves the code's old rows in place.
+        sSQL = "Select Top 1 * From [" & TenBangVT & "]"
+        TBladoADO = CreateEditableTable(sSQL, TenBangVT, TenTepVT, rsADO, CnVT, IDFieldName, False)
+        GiaoDich = CnVT.BeginTransaction()
+        rsADO.InsertCommand.Transaction = GiaoDich
 
         If Them Then
             shVT.DataSource = Nothing : BangVT = Nothing
@@ -380,13 +387,10 @@ Thoat:
             shVT.DataSource = Nothing : BangVT = Nothing
 
             sSQL = "Delete * From [" & TenBangVT & "] Where MSPLV = '" & Replace(MaGoc, "'", "''") & "'"
-            rd = New OleDb.OleDbCommand(sSQL, CnVT)
+            rd = New OleDb.OleDbCommand(sSQL, CnVT, GiaoDich)
             KQ = rd.ExecuteNonQuery()
             rd = Nothing
         End If
-
-        sSQL = "Select Top 1 * From [" & TenBangVT & "]"
-        TBladoADO = CreateEditableTable(sSQL, TenBangVT, TenTepVT, rsADO, CnVT, IDFieldName, False)
 
         ' Rows are numbered from 51 upward in sheet order, and TraDinhMuc reads them back sorted
         ' by STT. Rows with a blank material code are skipped.
@@ -422,8 +426,10 @@ Thoat:
         If STTChon > -1 Then
             KQ = rsADO.Update(rsChon)
         End If
+        GiaoDich.Commit()
 
 Thoat:
+        If Err.Number <> 0 AndAlso GiaoDich IsNot Nothing Then GiaoDich.Rollback()
         sSQL = Nothing
         MaPLV = Nothing
         Ten = Nothing

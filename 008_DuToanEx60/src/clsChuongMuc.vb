@@ -323,8 +323,9 @@ ErrorHandler:
                 If I = 2 AndAlso TxtGC.SelectionLength > 0 Then TxtBox = TxtGC
                 If TxtBox IsNot Nothing Then
                     ' Only the font name changes. Size, style and unit come from the current
-                    ' selection.
-                    F = New Font(CbFont.Text.Trim, TxtBox.SelectionFont.Size, TxtBox.SelectionFont.Style, TxtBox.SelectionFont.Unit)
+                    ' selection; a selection of several fonts has no SelectionFont and takes the box's own font.
+                    F = If(TxtBox.SelectionFont, TxtBox.Font)
+                    F = New Font(CbFont.Text.Trim, F.Size, F.Style, F.Unit)
                     TxtBox.SelectionFont = F
                 End If
             Next
@@ -349,7 +350,8 @@ ErrorHandler:
             If TxtBox IsNot Nothing Then
                 ' The size is always set in points, while the style and font name of the selection
                 ' are kept.
-                F = New Font(TxtBox.SelectionFont.Name, intS, TxtBox.SelectionFont.Style, GraphicsUnit.Point)
+                F = If(TxtBox.SelectionFont, TxtBox.Font)
+                F = New Font(F.Name, intS, F.Style, GraphicsUnit.Point)
                 TxtBox.SelectionFont = F
             End If
         Next
@@ -366,8 +368,9 @@ ErrorHandler:
             If TxtBox IsNot Nothing Then
                 ' The new style replaces the whole style, so this toggle also clears italic and
                 ' underline on the selection.
-                If TxtBox.SelectionFont.Bold Then FontStyle = FontStyle.Regular Else FontStyle = FontStyle.Bold
-                FontChu = New Font(TxtBox.SelectionFont, FontStyle)
+                FontChu = If(TxtBox.SelectionFont, TxtBox.Font)
+                If FontChu.Bold Then FontStyle = FontStyle.Regular Else FontStyle = FontStyle.Bold
+                FontChu = New Font(FontChu, FontStyle)
                 TxtBox.SelectionFont = FontChu
             End If
         Next
@@ -385,8 +388,9 @@ ErrorHandler:
             If TxtBox IsNot Nothing Then
                 ' The new style replaces the whole style, so this toggle also clears bold and
                 ' underline on the selection.
-                If TxtBox.SelectionFont.Italic Then FontStyle = FontStyle.Regular Else FontStyle = FontStyle.Italic
-                FontChu = New Font(TxtBox.SelectionFont, FontStyle)
+                FontChu = If(TxtBox.SelectionFont, TxtBox.Font)
+                If FontChu.Italic Then FontStyle = FontStyle.Regular Else FontStyle = FontStyle.Italic
+                FontChu = New Font(FontChu, FontStyle)
                 TxtBox.SelectionFont = FontChu
             End If
         Next
@@ -404,8 +408,9 @@ ErrorHandler:
             If TxtBox IsNot Nothing Then
                 ' The new style replaces the whole style, so this toggle also clears bold and
                 ' italic on the selection.
-                If TxtBox.SelectionFont.Underline Then FontStyle = FontStyle.Regular Else FontStyle = FontStyle.Underline
-                FontChu = New Font(TxtBox.SelectionFont, FontStyle)
+                FontChu = If(TxtBox.SelectionFont, TxtBox.Font)
+                If FontChu.Underline Then FontStyle = FontStyle.Regular Else FontStyle = FontStyle.Underline
+                FontChu = New Font(FontChu, FontStyle)
                 TxtBox.SelectionFont = FontChu
             End If
         Next

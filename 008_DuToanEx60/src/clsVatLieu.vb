@@ -851,6 +851,8 @@ ErrorHandler:
 
         If Err.Number <> 0 Then
             ComBoChange = Err.Number
+            ' The guard is released, so the next province or table change loads again.
+            DangTinhToan = False
             ErrHdObject.Trap(Err.Number, Err.Description, "Dòng : " & CStr(Erl()) & ". Module : clsVatLieu.ComboChange")
             Err.Clear()
         End If

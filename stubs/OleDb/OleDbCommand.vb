@@ -22,12 +22,26 @@ Namespace System.Data.OleDb
             Cn = Connection
         End Sub
 
+        Public Sub New(ByVal CommandText As String, ByVal Connection As OleDbConnection, ByVal Transaction As OleDbTransaction)
+            Me.New(CommandText, Connection)
+            Me.Transaction = Transaction
+        End Sub
+
         Public Overrides Property CommandText As String = ""
         Public Overrides Property CommandTimeout As Integer = 30
         Public Overrides Property CommandType As CommandType = CommandType.Text
         Public Overrides Property DesignTimeVisible As Boolean
         Public Overrides Property UpdatedRowSource As UpdateRowSource = UpdateRowSource.Both
         Protected Overrides Property DbTransaction As DbTransaction
+
+        Public Shadows Property Transaction As OleDbTransaction
+            Get
+                Return DirectCast(DbTransaction, OleDbTransaction)
+            End Get
+            Set(ByVal value As OleDbTransaction)
+                DbTransaction = value
+            End Set
+        End Property
 
         Public Shadows Property Connection As OleDbConnection
             Get

@@ -84,7 +84,11 @@ Namespace System.Data.OleDb
         End Sub
 
         Protected Overrides Function BeginDbTransaction(ByVal isolationLevel As IsolationLevel) As DbTransaction
-            Throw New NotSupportedException("Transactions are not served by the Jet stand-in.")
+            Return New OleDbTransaction(Me, Db.BeginTransaction())
+        End Function
+
+        Public Shadows Function BeginTransaction() As OleDbTransaction
+            Return DirectCast(BeginDbTransaction(IsolationLevel.Unspecified), OleDbTransaction)
         End Function
 
         Public Overrides Sub ChangeDatabase(ByVal databaseName As String)
