@@ -30,6 +30,29 @@ Public Class CauKienTests
                      Enumerable.Range(0, F.CongTac.TongDienGiai + 1).Select(Function(i) F.CongTac.DienGiais(i).DienGiai))
     End Sub
 
+    ''' <summary>The rows of chosen components: with none a move in the grid does nothing; a move below the last one keeps
+    ''' that one in the editors; an empty entry in a parameter list is skipped in the preview.</summary>
+    <Fact>
+    Sub CauKien_MoveBelowRowsKeepsLastOne_SkipsEmptyParameter()
+        Dim App = JetFiles.App(), File = App & "\CauKien\CauKien.mdb"
+        Chay(File, "Insert Into CauKien (TenCauKien, DienGiai, ThamSo, Anh) Values ('Tấm', 'S: a*b', 'a,,b', '')")
+        Dim F As New FCauKien With {.DDFileCSDL = File, .DDThuMucChuaAnh = App & "\CauKien\Img"}
+        KhiMo("FListCauKien", ChonDong(1), Sub() F.Show())
+        Dim G As FpSpread = Ctl(F, "FpSpread1"), ThamSo As FpSpread = Ctl(F, "FpThamSo")
+        Phim(G, Keys.Down)
+        Lien(F, "LnkThem")
+        KhiMo("FListCauKien", ChonDong(0), Sub() Lien(F, "LinkChonCauKien"))
+        Lien(F, "LnkThem")
+        G.ActiveSheet.SetActiveCell(1, 0)
+        Phim(G, Keys.Down)
+        Assert.Equal({"1", "Khối hộp chữ nhật"}, {G.ActiveSheet.ActiveRowIndex.ToString, CStr(Ctl(F, "LabTen").Text)})
+        KhiMo("FListCauKien", ChonDong(2), Sub() Lien(F, "LinkChonCauKien"))
+        ThamSo.ActiveSheet.Cells(0, 1).Value = 2
+        Go(ThamSo, 1, 1, "3")
+        Assert.Equal("S: 2*3", Ctl(F, "TxtDienGiai").Text)
+        F.Close()
+    End Sub
+
     ''' <summary>The example's job: the template list, its parameter column titled and hidden; F5 reloads, Del deletes after
     ''' the confirmation, Chấp nhận hands back the active template.</summary>
     <Fact>
@@ -68,6 +91,10 @@ Public Class CauKienTests
                                   Assert.True(F.Visible)
                                   Assert.Empty(Doc(File, "Select Ma From CauKien Where Ma = 3"))
                                   Ctl(F, "TxtTen").Text = "Dầm"
+                                  T.DDFileCSDL = App & "\CauKien\x.mdb" ' a failed save keeps the dialog open
+                                  CType(Ctl(F, "BtnChapNhan"), Button).PerformClick()
+                                  Assert.Equal(DialogResult.None, F.DialogResult)
+                                  T.DDFileCSDL = File
                                   CType(Ctl(F, "BtnChapNhan"), Button).PerformClick()
                               End Sub, Sub() T.ShowDialog())
         Assert.Equal({"3|Dầm|a,alpha,b,c,S|"}, Doc(File, "Select Ma, TenCauKien, ThamSo, Anh From CauKien Where Ma = 3"))

@@ -371,14 +371,14 @@ Public Class FCauKien
                 .RowHeader.Cells(e.NewRow, 0).CellType = ActiveCellType
             Else
                 e.Cancel = True
+                ' With no components there is no row to select and nothing to load into the editors.
+                If TongCK = 0 Then Exit Sub
                 .SetActiveCell(TongCK - 1, e.NewColumn)
                 .RowHeader.Cells(.ActiveRowIndex, 0).CellType = ActiveCellType
             End If
 
-
-            ' With no components there is nothing to load into the editors.
-            If TongCK = 0 Then Exit Sub
-            LoadCauKien(.Cells(e.NewRow, 2).Text, .Cells(e.NewRow, 0).Text, .Cells(e.NewRow, 1).Text, CStr(.Cells(e.NewRow, 1).Tag), CStr(.Cells(e.NewRow, 0).Tag), CStr(.Cells(e.NewRow, 2).Tag))
+            Dim Dong As Integer = Math.Min(e.NewRow, TongCK - 1)
+            LoadCauKien(.Cells(Dong, 2).Text, .Cells(Dong, 0).Text, .Cells(Dong, 1).Text, CStr(.Cells(Dong, 1).Tag), CStr(.Cells(Dong, 0).Tag), CStr(.Cells(Dong, 2).Tag))
         End With
     End Sub
     Private Sub FpThamSo_Change(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.ChangeEventArgs) Handles FpThamSo.Change
@@ -421,7 +421,8 @@ Public Class FCauKien
         ' With no parameter list, both arrays stay Nothing and every formula passes through
         ' unchanged.
         If Not ThamSo Is Nothing AndAlso ThamSo <> String.Empty Then
-            MangThamSo = ThamSo.Split(","c)
+            ' Empty names are dropped, as LoadThamSo skips them, so name i matches grid row i.
+            MangThamSo = ThamSo.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
             MangGiaTriThamSo = New String(MangThamSo.Length - 1) {}
 
             ' Row i of the parameter grid is read as the value of the i-th name in ThamSo.

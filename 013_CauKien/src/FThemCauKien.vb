@@ -63,7 +63,8 @@ Public Class FThemCauKien
         Dim _
             StrTen As String, _
             StrDienGiai() As String, _
-            StrThamSo As String
+            StrThamSo As String, _
+            DaLuu As Boolean
 
         If TxtTen.IsError() Then Exit Sub
         StrTen = TxtTen.Text
@@ -74,17 +75,17 @@ Public Class FThemCauKien
         If Kieu = KieuChon.ThemMoi Then
             ' Only the file name is stored; FThemCauKien_Load rebuilds the full path from
             ' DDThuMucChuaAnh.
-            Call Me.ThemCauKien(StrTen, TxtDienGiai.Text, StrThamSo, Path.GetFileName(PathFileImage))
+            DaLuu = Me.ThemCauKien(StrTen, TxtDienGiai.Text, StrThamSo, Path.GetFileName(PathFileImage))
         Else
-            Call Me.SuaCauKien(Ma, StrTen, TxtDienGiai.Text, StrThamSo, Path.GetFileName(PathFileImage))
+            DaLuu = Me.SuaCauKien(Ma, StrTen, TxtDienGiai.Text, StrThamSo, Path.GetFileName(PathFileImage))
         End If
 
         StrThamSo = Nothing
         StrDienGiai = Nothing
 
         ' The OK button has no DialogResult of its own; setting it here is what closes the modal
-        ' dialog.
-        Me.DialogResult = Windows.Forms.DialogResult.OK
+        ' dialog, once the record is saved.
+        If DaLuu Then Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 #End Region
 
