@@ -183,13 +183,13 @@ Public Class DuToanEx60Tests
         Assert.False(IO.File.Exists(App & "/TepTinLoi.text"))
     End Sub
 
-    ''' <summary>A province whose price file is missing fails to load; the next province chosen loads.</summary>
+    ''' <summary>A province change that fails (no province chosen) does not block the next one: it loads.</summary>
     <Fact>
-    Sub VatLieu_TinhKhongCoTep_TinhSauVanNap()
+    Sub VatLieu_DoiTinhLoi_TinhSauVanNap()
         Mo(New clsVatLieu, "VL_HaNoi_2023", JetFiles.App(), False, "frmVL",
            Sub(F)
                Dim Tinh As ComboBox = NutTrenForm(F, "cbTinh")
-               Tinh.SelectedIndex = Tinh.Items.Cast(Of Object).ToList().FindIndex(Function(x) x.ToString() = "Hồ Chí Minh")
+               Tinh.SelectedIndex = -1
                Tinh.SelectedIndex = Tinh.Items.Cast(Of Object).ToList().FindIndex(Function(x) x.ToString() = "Đà Nẵng")
                Assert.Equal({"VL_DaNang_2023", "V00001"}, {NutTrenForm(F, "CbVL").Text, NutTrenForm(F, "txtMS").Text})
            End Sub, "Canh bao !|OK")
